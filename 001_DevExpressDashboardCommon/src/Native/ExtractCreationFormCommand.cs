@@ -1,0 +1,7 @@
+namespace DevExpress.DashboardCommon.Native {
+    /// <summary>
+    /// These members fit the Enum parameter of IDashboardWaitFormActivator.SendCommand, which
+    /// accepts any enum type.
+    /// </summary>
+    public enum ExtractCreationFormCommand { SetWaitFormObject, SetPosition, StartTimer, ReadRow}
+}

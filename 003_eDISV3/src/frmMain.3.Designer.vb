@@ -1,0 +1,54 @@
+Partial Class frmMain
+    Inherits DevExpress.XtraBars.Ribbon.RibbonForm
+
+    Friend WithEvents BarStaticItem16 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents iLogOut As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPageGroup2 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents NavBarGroup2 As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents NavBarItem21 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents Menu3 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarItem5 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents WorkspaceManager2 As DevExpress.Utils.WorkspaceManager
+    Friend WithEvents NavBarItem11 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents btProgress As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents RepositoryItemProgressBar1 As DevExpress.XtraEditors.Repository.RepositoryItemProgressBar
+    Friend WithEvents BarEditItem1 As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents RepositoryItemMarqueeProgressBar1 As DevExpress.XtraEditors.Repository.RepositoryItemMarqueeProgressBar
+    Friend WithEvents BarStaticItem19 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents btConnect As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents NavBarGroup3 As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents NavBarItem31 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents BarButtonItem7 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPage1 As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents RibbonPageGroup4 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RibbonPage2 As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents NavBarItem22 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarGroup4 As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents NavBarItem41 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarItem12 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents BarEditItem2 As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents RepositoryItemPictureEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents NavBarItem32 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarGroup5 As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents NavBarItem51 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarItem52 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarItem53 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents BarButtonItem8 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem10 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPageGroup5 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents NavBarItem42 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarItem43 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarItem71 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarGroup7 As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents NavBarItem72 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarItem73 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarItem23 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarItem54 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents BarButtonItem11 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPageGroup7 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents BarButtonItem12 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents NavBarItem74 As DevExpress.XtraNavBar.NavBarItem
+    Private WithEvents printingSystem1 As DevExpress.XtraPrinting.PrintingSystem
+End Class
