@@ -181,13 +181,13 @@ Public Class XtraForm52
     End Sub
     Private Sub GetExcelSheetNamesXLSX(ByVal fileName As String)
         Dim cnStr As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & fileName & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";"
-        Dim cn As New Data.OleDb.OleDbConnection(cnStr)
+        Dim cn As New System.Data.OleDb.OleDbConnection(cnStr)
         cn.Open()
         ' TABLE_NAME keeps the provider's sheet form, such as a trailing $, and is placed as-is
         ' inside the brackets of the data query.
-        Dim schemaTable As Data.DataTable = cn.GetOleDbSchemaTable(Data.OleDb.OleDbSchemaGuid.Tables, Nothing)
+        Dim schemaTable As System.Data.DataTable = cn.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Tables, Nothing)
         Dim sheetNames As New List(Of String)
-        For Each row As Data.DataRow In schemaTable.Rows
+        For Each row As System.Data.DataRow In schemaTable.Rows
 
 
             sheetNames.Add(row("TABLE_NAME").ToString())
@@ -206,11 +206,11 @@ Public Class XtraForm52
 
     Private Sub GetExcelSheetNamesXLS(ByVal fileName As String)
         Dim cnStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & fileName & ";Extended Properties=""Excel 8.0;HDR=YES"";"
-        Dim cn As New Data.OleDb.OleDbConnection(cnStr)
+        Dim cn As New System.Data.OleDb.OleDbConnection(cnStr)
         cn.Open()
-        Dim schemaTable As Data.DataTable = cn.GetOleDbSchemaTable(Data.OleDb.OleDbSchemaGuid.Tables, Nothing)
+        Dim schemaTable As System.Data.DataTable = cn.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Tables, Nothing)
         Dim sheetNames As New List(Of String)
-        For Each row As Data.DataRow In schemaTable.Rows
+        For Each row As System.Data.DataRow In schemaTable.Rows
             sheetNames.Add(row("TABLE_NAME").ToString())
         Next
 

@@ -263,11 +263,18 @@ Public Class XtraForm60
     End Sub
 
 
+    ''' <summary>
+    ''' The trial records nothing; the E-Test screen (XtraForm58) records the confirmed test.
+    ''' </summary>
+    Protected Overridable Sub ConfirmTest(serial As String)
+    End Sub
+
     Private Sub txtETEST_KeyDown(sender As Object, e As KeyEventArgs) Handles txtETEST.KeyDown
 
         ' Enter confirms the test whatever the test field holds, then resets the screen for the
         ' next unit.
         If e.KeyCode = Keys.Enter Then
+            ConfirmTest(txtSerial.Text)
             ' The message is built before txtSerial is cleared below, so it still shows the
             ' confirmed serial number.
             lbSN_Status.Text = "ทดสอบ  SERIAL NO.: " & txtSerial.Text & " เรียบร้อย!" & "   " & Format(Date.Now, "dd.MM.yyyy HH:mm:ss")

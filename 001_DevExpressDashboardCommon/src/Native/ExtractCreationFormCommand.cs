@@ -3,5 +3,5 @@ namespace DevExpress.DashboardCommon.Native {
     /// These members fit the Enum parameter of IDashboardWaitFormActivator.SendCommand, which
     /// accepts any enum type.
     /// </summary>
-    public enum ExtractCreationFormCommand { SetWaitFormObject, SetPosition, StartTimer, ReadRow}
+    public enum ExtractCreationFormCommand { SetCanceler, SetBounds, StartTimer, ReadRow}
 }

@@ -123,7 +123,7 @@ namespace DevExpress.DashboardCommon.DataProcessing.InMemoryDataProcessor {
 		protected override SingleFlowOperation ResolveCore(MeasureModel model, FilterContextType filterContextType) {
 			// Only the default unbound mode is handled here. Any other mode throws with the mode's
 			// name.
-			if(model.UnboundMode != UnboundMeasureMode.Default) {
+			if(model.UnboundMode != ExpressionMode.Default) {
 				throw new InvalidOperationException(model.UnboundMode.ToString());
 			}
 			return DataItemModelToFlowHelper.CreateMeasureFlow(model, false, null, Manager, filterContextType);

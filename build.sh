@@ -1,0 +1,26 @@
+#!/usr/bin/env bash
+# Build and test: builds every project (.NET SDK, net48) and the sign-in stand-in, then runs every
+# test project under Mono on an Xvfb display, with the SQL Server stand-in on a fresh database.
+# Exits non-zero when a build step or a test fails.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build eDIS.sln -nologo -v q -clp:ErrorsOnly
+dotnet build stubs/SqlServer/SqlServer.csproj -nologo -v q -clp:ErrorsOnly
+for out in 003_eDISV3/src/bin/Debug 003_eDISV3/tests/bin/Debug; do
+  gcc -shared -fPIC -O2 -o "$out/libadvapi32.so" stubs/advapi32/advapi32.c
+  cp stubs/advapi32/accounts.txt "$out/"
+done
+[ "${1:-}" = "--no-test" ] && exit 0
+
+runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+run=$(mktemp -d)
+dotnet stubs/SqlServer/bin/SqlServer.dll --port 1433 --db "$run/test.db" --user edis --password edis \
+  --database eDISV3 --schema 003_eDISV3/db/schema.sql > "$run/sql.log" 2>&1 &
+sql=$!
+trap 'kill $sql 2>/dev/null; rm -rf "$run"' EXIT
+for _ in $(seq 100); do grep -q listening "$run/sql.log" && break; sleep 0.2; done
+grep -q listening "$run/sql.log" || { cat "$run/sql.log"; exit 1; }
+HOME="$run/home" MONO_IOMAP=all xvfb-run -a -s "-screen 0 1920x1080x24" mono "$runner" \
+  003_eDISV3/tests/bin/Debug/eDISV3.Tests.dll \
+  001_DevExpressDashboardCommon/tests/bin/Debug/DevExpress.DashboardCommon.Tests.dll \
+  -noappdomain -parallel none

@@ -1,0 +1,406 @@
+// Stand-in for DevExpress.XtraEditors: forms, labels, buttons, panels and editors, each built on the
+// nearest Windows Forms control. Values, text, checked state, items and events work for real;
+// skins and appearance are stored and, where simple, copied onto the control.
+using System;
+using System.ComponentModel;
+using System.Data;
+using System.Drawing;
+using System.Windows.Forms;
+using DevExpress.LookAndFeel;
+using DevExpress.Utils;
+using DevExpress.XtraEditors.Controls;
+using DevExpress.XtraEditors.Repository;
+
+namespace DevExpress.XtraEditors
+{
+    public enum LabelAutoSizeMode { Default, None, Horizontal, Vertical }
+    public enum FormBorderEffect { Default, None, Shadow, Glow }
+    public enum SplitFixedPanel { None, Panel1, Panel2 }
+
+    public partial class XtraForm : Form
+    {
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        public FormBorderEffect FormBorderEffect { get; set; }
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public bool AllowFormSkin { get; set; } = true;
+        public string IconOptionsImage { get; set; }
+    }
+
+    public partial class XtraUserControl : UserControl
+    {
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+    }
+
+    /// <summary>Message box; shows the Windows Forms one.</summary>
+    public static partial class XtraMessageBox
+    {
+        public static DialogResult Show(string text) => MessageBox.Show(text);
+        public static DialogResult Show(string text, string caption) => MessageBox.Show(text, caption);
+        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons) => MessageBox.Show(text, caption, buttons);
+        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon) => MessageBox.Show(text, caption, buttons, icon);
+        public static DialogResult Show(IWin32Window owner, string text) => MessageBox.Show(owner, text);
+        public static DialogResult Show(IWin32Window owner, string text, string caption) => MessageBox.Show(owner, text, caption);
+        public static DialogResult Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons) => MessageBox.Show(owner, text, caption, buttons);
+        public static DialogResult Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon) => MessageBox.Show(owner, text, caption, buttons, icon);
+    }
+
+    public partial class LabelControl : Label
+    {
+        public LabelControl()
+        {
+            Appearance.Changed += (s, e) => Appearance.ApplyTo(this);
+        }
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public LabelAutoSizeMode AutoSizeMode
+        {
+            get => AutoSize ? LabelAutoSizeMode.Horizontal : LabelAutoSizeMode.None;
+            set => AutoSize = value == LabelAutoSizeMode.Horizontal || value == LabelAutoSizeMode.Default;
+        }
+        public bool AllowHtmlString { get; set; }
+        public LabelControl StyleController { get; set; }
+        public new BorderStyles BorderStyle { get; set; }
+        public Utils.Drawing.ImageAlignToText ImageAlignToText { get; set; }
+        public ContentAlignment ImageAlignment { get; set; }
+        public new ContentAlignment TextAlign { get; set; }
+    }
+
+    public partial class SimpleButton : Button
+    {
+        public SimpleButton()
+        {
+            Appearance.Changed += (s, e) => Appearance.ApplyTo(this);
+        }
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        public BorderStyles ButtonStyle { get; set; }
+        public bool AllowFocus { get; set; } = true;
+        public ImageOptions ImageOptions { get; } = new ImageOptions();
+        public object StyleController { get; set; }
+    }
+
+    public partial class ImageOptions
+    {
+        public Image Image { get; set; }
+        public ContentAlignment ImageAlignment { get; set; }
+        public ImageLocation Location { get; set; }
+    }
+
+    public enum ImageLocation { Default, TopCenter, MiddleCenter, MiddleLeft, MiddleRight, BottomCenter }
+
+    /// <summary>Text editor on a TextBox: EditValue is the text, EditValueChanged follows TextChanged.</summary>
+    public partial class TextEdit : TextBox
+    {
+        RepositoryItemTextEdit properties;
+        public TextEdit() { Properties = CreateProperties(); }
+        protected virtual RepositoryItemTextEdit CreateProperties() => new RepositoryItemTextEdit();
+        public RepositoryItemTextEdit Properties
+        {
+            get => properties;
+            private set
+            {
+                properties = value;
+                properties.OwnerEdit = this;
+                properties.Appearance.Changed += (s, e) => properties.Appearance.ApplyTo(this);
+            }
+        }
+        public event EventHandler EditValueChanged;
+        public event EventHandler EditValueChanging;
+        public virtual object EditValue { get => Text; set => Text = value == null || value is DBNull ? "" : value.ToString(); }
+        protected override void OnTextChanged(EventArgs e)
+        {
+            EditValueChanging?.Invoke(this, e);
+            base.OnTextChanged(e);
+            EditValueChanged?.Invoke(this, e);
+        }
+        public bool IsModified { get; set; }
+        public object StyleController { get; set; }
+        public new BorderStyles BorderStyle { get; set; }
+        public bool EnterMoveNextControl { get; set; }
+    }
+
+    public partial class ButtonEdit : TextEdit { }
+
+    public partial class MemoEdit : TextEdit
+    {
+        public MemoEdit() { Multiline = true; ScrollBars = ScrollBars.Vertical; }
+        protected override RepositoryItemTextEdit CreateProperties() => new RepositoryItemMemoEdit();
+        public new RepositoryItemMemoEdit Properties => (RepositoryItemMemoEdit)base.Properties;
+    }
+
+    /// <summary>Number editor: the text must stay a number, Value reads it.</summary>
+    public partial class SpinEdit : TextEdit
+    {
+        protected override RepositoryItemTextEdit CreateProperties() => new RepositoryItemSpinEdit();
+        public new RepositoryItemSpinEdit Properties => (RepositoryItemSpinEdit)base.Properties;
+        public decimal Value
+        {
+            get => decimal.TryParse(Text, out var v) ? v : 0m;
+            set => Text = value.ToString();
+        }
+        public override object EditValue { get => Value; set => base.EditValue = value; }
+    }
+
+    /// <summary>Date editor on a DateTimePicker; EditValue is a DateTime (or Nothing when cleared).</summary>
+    public partial class DateEdit : DateTimePicker
+    {
+        public DateEdit()
+        {
+            Properties = new RepositoryItemDateEdit { OwnerEdit = this };
+            Format = DateTimePickerFormat.Custom;
+            CustomFormat = "dd/MM/yyyy";
+        }
+        public RepositoryItemDateEdit Properties { get; }
+        public event EventHandler EditValueChanged;
+        public object EditValue
+        {
+            get => Value;
+            set => Value = value == null || value is DBNull ? DateTime.Today : Convert.ToDateTime(value);
+        }
+        public DateTime DateTime { get => Value; set => Value = value; }
+        protected override void OnValueChanged(EventArgs e)
+        {
+            base.OnValueChanged(e);
+            EditValueChanged?.Invoke(this, e);
+        }
+        protected override void OnCreateControl()
+        {
+            var mask = Properties.Mask.EditMask;
+            if (!string.IsNullOrEmpty(mask) && mask.IndexOfAny(new[] { 'd', 'M', 'y' }) >= 0) CustomFormat = mask;
+            base.OnCreateControl();
+        }
+    }
+
+    /// <summary>Combo box editor on a ComboBox; Properties.Items are its items.</summary>
+    public partial class ComboBoxEdit : ComboBox
+    {
+        public ComboBoxEdit()
+        {
+            Properties = new RepositoryItemComboBox { OwnerEdit = this };
+            Properties.Items.Owner = this;
+        }
+        public RepositoryItemComboBox Properties { get; }
+        public event EventHandler EditValueChanged;
+        public object EditValue { get => SelectedItem ?? Text; set => Text = value?.ToString() ?? ""; }
+        protected override void OnTextChanged(EventArgs e)
+        {
+            base.OnTextChanged(e);
+            EditValueChanged?.Invoke(this, e);
+        }
+        protected override void OnCreateControl()
+        {
+            if (Properties.TextEditStyle == TextEditStyles.DisableTextEditor) DropDownStyle = ComboBoxStyle.DropDownList;
+            base.OnCreateControl();
+        }
+    }
+
+    /// <summary>Look-up editor on a ComboBox bound to Properties.DataSource.</summary>
+    public partial class LookUpEdit : ComboBox
+    {
+        public LookUpEdit() { Properties = new RepositoryItemLookUpEdit { OwnerEdit = this }; }
+        public RepositoryItemLookUpEdit Properties { get; }
+        public event EventHandler EditValueChanged;
+        internal void BindList(object source, string display, string value)
+        {
+            string text = Text;
+            DataSource = source;
+            if (display.Length > 0) DisplayMember = display;
+            if (value.Length > 0) ValueMember = value;
+            SelectedIndex = -1;
+            Text = text;
+        }
+        public object EditValue
+        {
+            get => SelectedIndex >= 0 && ValueMember.Length > 0 ? SelectedValue : (object)Text;
+            set => Text = value?.ToString() ?? "";
+        }
+        public int ItemIndex { get => SelectedIndex; set => SelectedIndex = value; }
+        /// <summary>The data row whose display text equals the editor's text, or Nothing.</summary>
+        public object GetSelectedDataRow()
+        {
+            if (SelectedIndex >= 0) return SelectedItem;
+            foreach (object item in Items)
+                if (string.Equals(GetItemText(item), Text, StringComparison.OrdinalIgnoreCase)) return item;
+            return null;
+        }
+        protected override void OnTextChanged(EventArgs e)
+        {
+            base.OnTextChanged(e);
+            EditValueChanged?.Invoke(this, e);
+        }
+    }
+
+    public partial class CheckEdit : CheckBox
+    {
+        public CheckEdit() { Properties = new RepositoryItemCheckEdit { OwnerEdit = this }; }
+        public RepositoryItemCheckEdit Properties { get; }
+        public event EventHandler EditValueChanged;
+        public object EditValue { get => Checked; set => Checked = value != null && !(value is DBNull) && Convert.ToBoolean(value); }
+        protected override void OnCheckedChanged(EventArgs e)
+        {
+            base.OnCheckedChanged(e);
+            EditValueChanged?.Invoke(this, e);
+        }
+        public object StyleController { get; set; }
+    }
+
+    /// <summary>Radio group: one RadioButton per item inside a panel; SelectedIndex is the checked one.</summary>
+    public partial class RadioGroup : Panel
+    {
+        int selectedIndex = -1;
+        public RadioGroup()
+        {
+            Properties = new RepositoryItemRadioGroup { OwnerEdit = this };
+            Properties.Items.Changed += (s, e) => BuildButtons();
+        }
+        public RepositoryItemRadioGroup Properties { get; }
+        public event EventHandler SelectedIndexChanged;
+        public event EventHandler EditValueChanged;
+        void BuildButtons()
+        {
+            Controls.Clear();
+            int n = Properties.Items.Count;
+            for (int i = 0; i < n; i++)
+            {
+                int index = i;
+                var b = new RadioButton { Text = Properties.Items[i].Description, AutoSize = true, Checked = i == selectedIndex };
+                b.Location = new Point(4 + i * Math.Max(1, Width / Math.Max(1, n)), 2);
+                b.CheckedChanged += (s, e) => { if (b.Checked) SelectedIndex = index; };
+                Controls.Add(b);
+            }
+        }
+        public int SelectedIndex
+        {
+            get => selectedIndex;
+            set
+            {
+                if (value == selectedIndex) return;
+                selectedIndex = value;
+                for (int i = 0; i < Controls.Count; i++) ((RadioButton)Controls[i]).Checked = i == value;
+                SelectedIndexChanged?.Invoke(this, EventArgs.Empty);
+                EditValueChanged?.Invoke(this, EventArgs.Empty);
+            }
+        }
+        public object EditValue
+        {
+            get => selectedIndex >= 0 && selectedIndex < Properties.Items.Count ? Properties.Items[selectedIndex].Value : null;
+            set => SelectedIndex = Properties.Items.FindIndex(i => Equals(i.Value, value));
+        }
+    }
+
+    public partial class PictureEdit : PictureBox
+    {
+        public PictureEdit()
+        {
+            Properties = new RepositoryItemPictureEdit { OwnerEdit = this };
+            SizeMode = PictureBoxSizeMode.Zoom;
+        }
+        public RepositoryItemPictureEdit Properties { get; }
+        public event EventHandler EditValueChanged;
+        public object EditValue
+        {
+            get => Image;
+            set
+            {
+                Image = value is byte[] bytes ? Image.FromStream(new System.IO.MemoryStream(bytes)) : value as Image;
+                EditValueChanged?.Invoke(this, EventArgs.Empty);
+            }
+        }
+    }
+
+    public partial class GroupControl : GroupBox, ISupportInitialize
+    {
+        public void BeginInit() { }
+        public void EndInit() { }
+        public new BorderStyles BorderStyle { get; set; }
+        public GroupControl()
+        {
+            AppearanceCaption.Changed += (s, e) => AppearanceCaption.ApplyTo(this);
+        }
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public AppearanceObject AppearanceCaption { get; } = new AppearanceObject();
+        public bool ShowCaption { get; set; } = true;
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+    }
+
+    public partial class PanelControl : Panel
+    {
+        public PanelControl()
+        {
+            Appearance.Changed += (s, e) => Appearance.ApplyTo(this);
+        }
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public new BorderStyles BorderStyle { get; set; }
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+    }
+
+    public partial class SplitGroupPanel : Panel { }
+
+    public partial class SplitContainerControl : SplitContainer, ISupportInitialize
+    {
+        public void BeginInit() { }
+        public void EndInit() { }
+        public new SplitterPanel Panel1 => base.Panel1;
+        public new SplitterPanel Panel2 => base.Panel2;
+        public bool Horizontal
+        {
+            get => Orientation == Orientation.Vertical;
+            set => Orientation = value ? Orientation.Vertical : Orientation.Horizontal;
+        }
+        public int SplitterPosition { get => SplitterDistance; set { if (value > 0) SplitterDistance = value; } }
+        public new SplitFixedPanel FixedPanel { get; set; }
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+    }
+
+    public partial class SplitterControl : Splitter { }
+
+    public partial class ProgressBarControl : ProgressBar
+    {
+        public ProgressBarControl() { Properties = new RepositoryItemProgressBar { OwnerEdit = this }; }
+        public RepositoryItemProgressBar Properties { get; }
+        public int Position { get => Value; set => Value = Math.Max(Minimum, Math.Min(Maximum, value)); }
+        public object EditValue { get => Value; set => Position = Convert.ToInt32(value); }
+    }
+
+    public partial class MarqueeProgressBarControl : ProgressBar
+    {
+        public MarqueeProgressBarControl()
+        {
+            Properties = new RepositoryItemMarqueeProgressBar { OwnerEdit = this };
+            Style = ProgressBarStyle.Marquee;
+        }
+        public RepositoryItemMarqueeProgressBar Properties { get; }
+        public object EditValue { get; set; }
+    }
+
+    public partial class ListBoxDrawItemEventArgs : EventArgs
+    {
+        public ListBoxDrawItemEventArgs(Graphics graphics, AppearanceObject appearance, Rectangle bounds, object item, int index, DrawItemState state)
+        {
+            Graphics = graphics; Appearance = appearance; Bounds = bounds; Item = item; Index = index; State = state;
+            Cache = new Utils.Drawing.GraphicsCache(graphics);
+        }
+        public Graphics Graphics { get; }
+        public Utils.Drawing.GraphicsCache Cache { get; }
+        public DrawItemState State { get; }
+        public AppearanceObject Appearance { get; }
+        public Rectangle Bounds { get; }
+        public object Item { get; }
+        public int Index { get; }
+        public bool Handled { get; set; }
+    }
+}
+
+namespace DevExpress.Utils.Drawing
+{
+    /// <summary>Draws on a Graphics.</summary>
+    public partial class GraphicsCache
+    {
+        public GraphicsCache(Graphics graphics) { Graphics = graphics; }
+        public Graphics Graphics { get; }
+        public void FillRectangle(Brush brush, Rectangle rect) => Graphics.FillRectangle(brush, rect);
+        public void DrawString(string s, Font font, Brush brush, Rectangle rect, StringFormat format) => Graphics.DrawString(s, font, brush, rect, format);
+    }
+
+    public enum ImageAlignToText { None, LeftTop, LeftCenter, LeftBottom, RightTop, RightCenter, RightBottom, TopLeft, TopCenter, TopRight, BottomLeft, BottomCenter, BottomRight }
+    public enum ImageLayoutMode { Default, TopLeft, TopCenter, TopRight, MiddleLeft, MiddleCenter, MiddleRight, BottomLeft, BottomCenter, BottomRight, Stretch, ZoomInside, ZoomOutside, StretchHorizontal, StretchVertical, Squeeze }
+}
