@@ -14,13 +14,18 @@ done
 
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 run=$(mktemp -d)
-dotnet stubs/SqlServer/bin/SqlServer.dll --port 1433 --db "$run/test.db" --user edis --password edis \
+dotnet stubs/SqlServer/bin/SqlServer.dll --port "${EDIS_SQL_PORT:-1433}" --db "$run/test.db" --user edis --password edis \
   --database eDISV3 --schema 003_eDISV3/db/schema.sql > "$run/sql.log" 2>&1 &
 sql=$!
 trap 'kill $sql 2>/dev/null; rm -rf "$run"' EXIT
 for _ in $(seq 100); do grep -q listening "$run/sql.log" && break; sleep 0.2; done
 grep -q listening "$run/sql.log" || { cat "$run/sql.log"; exit 1; }
-HOME="$run/home" MONO_IOMAP=all xvfb-run -a -s "-screen 0 1920x1080x24" mono "$runner" \
-  003_eDISV3/tests/bin/Debug/eDISV3.Tests.dll \
-  001_DevExpressDashboardCommon/tests/bin/Debug/DevExpress.DashboardCommon.Tests.dll \
-  -noappdomain -parallel none
+# Each test project runs in a process of its own, so one's windows and dialogs don't meet another's.
+status=0
+for tests in 003_eDISV3/tests/bin/Debug/eDISV3.Tests.dll \
+             001_DevExpressDashboardCommon/tests/bin/Debug/DevExpress.DashboardCommon.Tests.dll \
+             002_DevExpressDashboardWin/tests/bin/Debug/DevExpress.DashboardWin.Tests.dll; do
+  HOME="$run/home" MONO_IOMAP=all xvfb-run -a -s "-screen 0 1920x1080x24" mono "$runner" "$tests" \
+    -noappdomain -parallel none || status=1
+done
+exit $status

@@ -4,24 +4,29 @@ Imports System.Threading
 ''' <summary>
 ''' Starts eDISV3 as its users do, through the program's own Main on a UI thread of its own, and
 ''' runs each test's steps on that thread. Modal message boxes raised by a step are answered (OK, or
-''' Answer for a Yes/No box) and their text kept in Messages.
+''' Answer for a Yes/No box) and their text kept in Messages; file dialogs choose FileToChoose.
 ''' </summary>
 Public Module Program
     Private uiThread As Thread
     Private marshal As Control
     Public ReadOnly Messages As New List(Of String)
     Public Answer As DialogResult = DialogResult.Yes
+    ''' <summary>The file that the next Open or Save file dialog chooses; Nothing cancels it.</summary>
+    Public FileToChoose As String
+    Private ReadOnly dialogSteps As New List(Of Func(Of Form, Boolean))
 
     ''' <summary>Starts the program, unless it is running, and waits for its first window.</summary>
     Public Sub Start()
         If uiThread IsNot Nothing AndAlso uiThread.IsAlive Then Return
+        Dim port = Environment.GetEnvironmentVariable("EDIS_SQL_PORT")
+        If port IsNot Nothing Then Global.eDISV3.My.MySettings.Default.iConnect = Db.ConnectionString
         Dim ready As New ManualResetEvent(False)
         uiThread = New Thread(
             Sub()
                 marshal = New Control()
                 marshal.CreateControl()
                 Dim answering As New System.Windows.Forms.Timer With {.Interval = 50}
-                AddHandler answering.Tick, AddressOf AnswerMessageBoxes
+                AddHandler answering.Tick, AddressOf AnswerDialogs
                 answering.Start()
                 ready.Set()
                 Global.eDISV3.My.MyApplication.Main(New String() {})
@@ -37,8 +42,27 @@ Public Module Program
     Public Sub [Stop]()
         If uiThread Is Nothing OrElse Not uiThread.IsAlive Then Return
         Run(Sub() Application.Exit())
-        uiThread.Join(10000)
+        WaitForExit()
     End Sub
+
+    ''' <summary>
+    ''' Signs in as the sample account through frmLogOn, as a user does, unless frmMain is open, and
+    ''' waits until the main window shows the server online. Returns frmMain.
+    ''' </summary>
+    Friend Function SignIn() As Global.eDISV3.frmMain
+        Start()
+        If Not Run(Function() Application.OpenForms.OfType(Of Global.eDISV3.frmMain)().Any()) Then
+            Dim logOn = Forms.frmLogOn
+            Run(Sub()
+                    logOn.TextEdit1.Text = "operator"
+                    logOn.TextEdit2.Text = "operator123"
+                    logOn.sbLogin.PerformClick()
+                End Sub)
+        End If
+        Dim main = Forms.frmMain
+        WaitFor(Function() main.Visible AndAlso main.btConnect.Caption = "Online")
+        Return main
+    End Function
 
     ''' <summary>The program's default form instances (My.Forms) on its UI thread.</summary>
     Friend ReadOnly Property Forms As Global.eDISV3.My.MyProject.MyForms
@@ -54,12 +78,25 @@ Public Module Program
             End Function)
     End Sub
 
+    ''' <summary>Runs a step on the program's UI thread and returns its result (at most 2 min).</summary>
     Public Function Run(Of T)(f As Func(Of T)) As T
+        If Not uiThread.IsAlive Then Throw New InvalidOperationException("The program has ended.")
+        Dim result = marshal.BeginInvoke(f)
+        Dim until = Date.Now.AddMinutes(2)
+        While Not result.AsyncWaitHandle.WaitOne(100)
+            If Not uiThread.IsAlive Then Throw New InvalidOperationException("The program has ended.")
+            If Date.Now > until Then Throw New TimeoutException("the step did not end")
+        End While
         Try
-            Return CType(marshal.Invoke(f), T)
+            Return CType(marshal.EndInvoke(result), T)
         Catch ex As TargetInvocationException
             Throw ex.InnerException
         End Try
+    End Function
+
+    ''' <summary>Waits until the program has ended (at most 20 s); False when it has not.</summary>
+    Public Function WaitForExit() As Boolean
+        Return uiThread.Join(20000)
     End Function
 
     ''' <summary>Lets the program run until the condition holds (at most 20 s).</summary>
@@ -75,8 +112,7 @@ Public Module Program
     Public Sub Press(control As Control, key As Keys)
         Run(Sub()
                 Dim raise = Sub(name As String, args As EventArgs) GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {args})
-                Dim down As New KeyEventArgs(key)
-                raise("OnKeyDown", down)
+                raise("OnKeyDown", New KeyEventArgs(key))
                 If key = Keys.Enter OrElse key = Keys.Back OrElse (key >= Keys.A AndAlso key <= Keys.Z) OrElse (key >= Keys.D0 AndAlso key <= Keys.D9) Then
                     Dim c = If(key = Keys.Enter, ChrW(13), If(key = Keys.Back, ChrW(8), ChrW(key)))
                     Dim press As New KeyPressEventArgs(c)
@@ -93,12 +129,55 @@ Public Module Program
         Press(control, Keys.Enter)
     End Sub
 
-    Private Sub AnswerMessageBoxes(sender As Object, e As EventArgs)
-        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-            Dim field = Function(name As String) box.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
-            Messages.Add(CStr(field("msgbox_text")))
-            Dim buttons = CType(field("msgbox_buttons"), MessageBoxButtons)
-            box.DialogResult = If(buttons = MessageBoxButtons.YesNo OrElse buttons = MessageBoxButtons.YesNoCancel, Answer, DialogResult.OK)
+    ''' <summary>Runs a step on the next modal form of type T when it opens (e.g. the admin log-in).</summary>
+    Public Sub OnDialog(Of T As Form)(action As Action(Of T))
+        dialogSteps.Add(Function(f)
+                            If TypeOf f IsNot T Then Return False
+                            action(CType(f, T))
+                            Return True
+                        End Function)
+    End Sub
+
+    ''' <summary>Clicks a screen's "Admin Log In" button and signs in as the shipped admin user.</summary>
+    Friend Sub AdminLogIn(adminButton As Button)
+        OnDialog(Of Global.eDISV3.XtraForm13)(Sub(f)
+                                                    f.txtUser.Text = "admin"
+                                                    f.txtPass.Text = "admin123"
+                                                    f.sbLogIn.PerformClick()
+                                                End Sub)
+        Run(Sub() adminButton.PerformClick())
+    End Sub
+
+    Private Function Descendants(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(k) {k}.Concat(Descendants(k)))
+    End Function
+
+    ''' <summary>Chooses FileToChoose in an Open or Save file dialog, or cancels it.</summary>
+    Private Sub AnswerFileDialog(dialog As Form)
+        Dim all = Descendants(dialog).ToList()
+        Dim buttons = all.OfType(Of Button)()
+        If FileToChoose Is Nothing Then
+            buttons.First(Function(b) b.Text = "Cancel").PerformClick()
+            Return
+        End If
+        Dim label = all.OfType(Of Label)().First(Function(l) l.Text = "File name:")
+        all.OfType(Of ComboBox)().OrderBy(Function(c) Math.Abs(c.Top - label.Top)).First().Text = FileToChoose
+        buttons.First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+    End Sub
+
+    Private Sub AnswerDialogs(sender As Object, e As EventArgs)
+        For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Visible).ToList()
+            If dialog.GetType().Name = "MessageBoxForm" Then
+                Dim field = Function(name As String) dialog.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+                Messages.Add(CStr(field("msgbox_text")))
+                Dim buttons = CType(field("msgbox_buttons"), MessageBoxButtons)
+                dialog.DialogResult = If(buttons = MessageBoxButtons.YesNo OrElse buttons = MessageBoxButtons.YesNoCancel, Answer, DialogResult.OK)
+            ElseIf dialog.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm" Then
+                AnswerFileDialog(dialog)
+            Else
+                Dim [step] = dialogSteps.FirstOrDefault(Function(s) s(dialog))
+                If [step] IsNot Nothing Then dialogSteps.Remove([step])
+            End If
         Next
     End Sub
 End Module

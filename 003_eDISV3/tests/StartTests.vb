@@ -5,6 +5,7 @@ Public Class StartTests
     Public Sub LoginWindowOpensWithTheRememberedUser()
         Global.eDISV3.My.MySettings.Default.myUser = "operator"
         Global.eDISV3.My.MySettings.Default.Save()
+        Program.Stop()
         Program.Start()
         Dim logOn = Program.Forms.frmLogOn
         Assert.True(Program.Run(Function() logOn.Visible))

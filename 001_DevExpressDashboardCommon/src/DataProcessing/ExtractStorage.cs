@@ -34,7 +34,7 @@ namespace DevExpress.DashboardCommon.DataProcessing {
 
 namespace DevExpress.DashboardCommon.DataProcessing.ExtractStorage {
 	/// <summary>An extract file: one table with typed columns, kept as a data-set XML document with its schema.</summary>
-	public class ExtractDataFlowStorage : IDataFlowStorage, IDisposable {
+	public partial class ExtractDataFlowStorage : IDataFlowStorage, IDisposable {
 		ExtractDataFlowStorage(DataTable table) { Table = table; }
 		public DataTable Table { get; private set; }
 		/// <summary>Opens an extract file; throws if the file is missing or is not an extract.</summary>

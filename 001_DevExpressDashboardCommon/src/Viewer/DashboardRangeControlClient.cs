@@ -596,4 +596,77 @@ namespace DevExpress.DashboardCommon.Viewer {
             range.Maximum = GetNormalizedValue(max);
         }
     }
+    /// <summary>
+    /// A scale of whole numbers of type T (any integer type or Char): values are snapped to the nearest whole step.
+    /// </summary>
+    public class IntRangeClientScale<T> : IntRangeClientScaleBase<T> where T : struct, IConvertible {
+        readonly long start;
+        public IntRangeClientScale(RangeClientScaleData scaleData) : base(scaleData) {
+            start = Convert.ToInt64(StartValue);
+            Delta = Convert.ToInt64(EndValue) - start;
+        }
+        protected override T GetIndex(double normalizedValue) {
+            return (T)Convert.ChangeType(Convert.ToInt64(normalizedValue), typeof(T));
+        }
+        protected override object GetValue(T index) {
+            return Convert.ChangeType(start + Convert.ToInt64(index), typeof(T));
+        }
+        public override object GetValue(double normalizedValue) {
+            return GetValue(GetIndex(normalizedValue * Delta));
+        }
+        protected override double GetNormalizedValueInternal(object value) {
+            long val = Math.Min(Math.Max(Convert.ToInt64(value), start), start + (long)Delta);
+            return (val - start) / Delta;
+        }
+    }
+    /// <summary>
+    /// The range control's client: takes the scale that fits the data's type and answers the control through it.
+    /// Invalid data gives no scale: an empty ruler, and 0 for every value.
+    /// </summary>
+    public class DashboardRangeControlClient : IRangeControlClient {
+        readonly IRangeClientScale scale;
+        public DashboardRangeControlClient(RangeControlClientData data) {
+            if(data.IsValid)
+                scale = CreateScale(data);
+        }
+        static IRangeClientScale CreateScale(RangeControlClientData data) {
+            RangeClientScaleData scaleData = data.ScaleData;
+            if(scaleData.IsTimeSpanValues)
+                return new TimeSpanRangeClientScale(scaleData);
+            switch(data.DataType) {
+                case DescriptorValueType.DateTime:
+                    if(data.ArgumentViewModel != null && data.ArgumentViewModel.DateTimeGroupInterval == DateTimeGroupInterval.DayMonthYear)
+                        return new DayMonthYearRangeClientScale(scaleData);
+                    return new ExactDateRangeClientScale(scaleData);
+                case DescriptorValueType.Decimal:
+                    return new DecimalRangeClientScale(scaleData);
+                case DescriptorValueType.Double:
+                    return new DoubleRangeClientScale(scaleData);
+                case DescriptorValueType.Float:
+                    return new FloatRangeClientScale(scaleData);
+                case DescriptorValueType.Char:
+                case DescriptorValueType.Short:
+                case DescriptorValueType.UShort:
+                case DescriptorValueType.Integer:
+                case DescriptorValueType.UInteger:
+                case DescriptorValueType.Long:
+                case DescriptorValueType.ULong:
+                    Type scaleType = typeof(IntRangeClientScale<>).MakeGenericType(scaleData.StartValue.GetType());
+                    return (IRangeClientScale)Activator.CreateInstance(scaleType, scaleData);
+                default:
+                    throw new ArgumentException(Helper.GetUnknownEnumValueMessage(data.DataType));
+            }
+        }
+        public bool IsDiscreteScale { get { return scale != null && scale.IsDiscrete; } }
+        public bool IsValidType(Type type) { return scale != null && scale.IsValidType(type); }
+        public double GetNormalizedValue(object value) { return scale != null ? scale.GetNormalizedValue(value) : 0.0; }
+        public object GetValue(double normalizedValue) { return scale != null ? scale.GetValue(normalizedValue) : null; }
+        public string ValueToString(double normalizedValue) { return scale != null ? scale.ValueToString(normalizedValue) : string.Empty; }
+        public List<object> GetRuler(double rulerWidthInPixels) { return scale != null ? scale.GetRuler(rulerWidthInPixels) : new List<object>(); }
+        public string RulerToString(int ruleIndex) { return scale.RulerToString(ruleIndex); }
+        public void ValidateRange(NormalizedRangeInfo info) {
+            if(scale != null)
+                scale.ValidateRange(info);
+        }
+    }
 }

@@ -10,8 +10,7 @@ using DevExpress.XtraCharts;
 using DevExpress.XtraEditors;
 using DevExpress.XtraEditors.ViewInfo;
 
-// The range filter's formatters, scale interface and client, and the chart interfaces its painter implements
-// (compiled; the range control client is not complete yet).
+// The range filter's formatters, its scale interface and argument, and the chart interfaces its painter implements.
 namespace DevExpress.DashboardCommon.Viewer {
 	public interface IRangeFilterFormatter {
 		string Format(object value);
@@ -40,7 +39,11 @@ namespace DevExpress.DashboardCommon.Viewer {
 			this.culture = culture;
 			this.format = format;
 		}
-		public override string Format(object value) { return ((DateTime)value).ToString(format == YearFormat.Full ? "yyyy" : "yy", culture); }
+		/// <summary>Formats a year number, as the year ruler passes it.</summary>
+		public override string Format(object value) {
+			int year = Convert.ToInt32(value);
+			return format == YearFormat.Full ? year.ToString(culture) : (year % 100).ToString("00", culture);
+		}
 	}
 	public enum DateTimeScaleMode { None, Month, Quarter, Year }
 	/// <summary>Maps the values of one type to and from the range 0..1 and gives the ruler marks.</summary>
@@ -60,17 +63,13 @@ namespace DevExpress.DashboardCommon.Viewer {
 		object GetMinValue(double normalizedMinValue);
 		object GetMaxValue(double normalizedMaxValue);
 	}
-	/// <summary>The range control's client over one scale.</summary>
-	public class DashboardRangeControlClient : IRangeControlClient {
-		public DashboardRangeControlClient(IRangeClientScale scale) { Scale = scale; }
-		public IRangeClientScale Scale { get; }
-		public bool IsDiscreteScale { get { return Scale.IsDiscrete; } }
-		public double GetNormalizedValue(object value) { return Scale.GetNormalizedValue(value); }
-	}
 }
 
 namespace DevExpress.DashboardCommon.ViewModel {
-	public class RangeFilterArgumentViewModel { }
+	public class RangeFilterArgumentViewModel {
+		/// <summary>Dates grouped by DayMonthYear get a scale of whole days; other dates are exact.</summary>
+		public DateTimeGroupInterval DateTimeGroupInterval { get; set; } = DateTimeGroupInterval.None;
+	}
 }
 
 namespace DevExpress.DashboardCommon.Native {

@@ -36,6 +36,10 @@ namespace DevExpress.XtraEditors {
 		}
 	}
 
+	public partial class ComboBoxEdit { public object StyleController { get; set; } }
+	public partial class ProgressBarControl { public object StyleController { get; set; } }
+	public partial class MarqueeProgressBarControl { public object StyleController { get; set; } }
+
 	public partial class PanelControl : ISupportInitialize {
 		public void BeginInit() { }
 		public void EndInit() { }

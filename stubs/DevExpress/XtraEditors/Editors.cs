@@ -19,6 +19,18 @@ namespace DevExpress.XtraEditors
 
     public partial class XtraForm : Form
     {
+        bool closing;
+        /// <summary>
+        /// Raises FormClosing once at a time: a handler that calls Application.Exit would otherwise be
+        /// asked again from inside itself, since Mono's Application.Exit closes every form unguarded.
+        /// </summary>
+        protected override void OnFormClosing(FormClosingEventArgs e)
+        {
+            if (closing) return;
+            closing = true;
+            try { base.OnFormClosing(e); } finally { closing = false; }
+        }
+
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public FormBorderEffect FormBorderEffect { get; set; }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
@@ -57,7 +69,7 @@ namespace DevExpress.XtraEditors
             set => AutoSize = value == LabelAutoSizeMode.Horizontal || value == LabelAutoSizeMode.Default;
         }
         public bool AllowHtmlString { get; set; }
-        public LabelControl StyleController { get; set; }
+        public object StyleController { get; set; }
         public new BorderStyles BorderStyle { get; set; }
         public Utils.Drawing.ImageAlignToText ImageAlignToText { get; set; }
         public ContentAlignment ImageAlignment { get; set; }
