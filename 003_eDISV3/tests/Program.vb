@@ -64,6 +64,12 @@ Public Module Program
         Return main
     End Function
 
+    ''' <summary>Clicks a menu link of frmMain's nav bar, as a user does, after signing in.</summary>
+    Friend Sub OpenMenu(item As Func(Of Global.eDISV3.frmMain, DevExpress.XtraNavBar.NavBarItem))
+        Dim main = SignIn()
+        Run(Sub() item(main).Links(0).PerformClick())
+    End Sub
+
     ''' <summary>The program's default form instances (My.Forms) on its UI thread.</summary>
     Friend ReadOnly Property Forms As Global.eDISV3.My.MyProject.MyForms
         Get
