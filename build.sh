@@ -20,12 +20,18 @@ sql=$!
 trap 'kill $sql 2>/dev/null; rm -rf "$run"' EXIT
 for _ in $(seq 100); do grep -q listening "$run/sql.log" && break; sleep 0.2; done
 grep -q listening "$run/sql.log" || { cat "$run/sql.log"; exit 1; }
+# One Xvfb display for the run; it picks a free display number itself.
+Xvfb -displayfd 3 -screen 0 1920x1080x24 -nolisten tcp 3> "$run/display" 2> "$run/xvfb.log" &
+xvfb=$!
+trap 'kill $sql $xvfb 2>/dev/null; rm -rf "$run"' EXIT
+for _ in $(seq 100); do [ -s "$run/display" ] && break; sleep 0.1; done
+export DISPLAY=":$(cat "$run/display")"
 # Each test project runs in a process of its own, so one's windows and dialogs don't meet another's.
 status=0
 for tests in 003_eDISV3/tests/bin/Debug/eDISV3.Tests.dll \
              001_DevExpressDashboardCommon/tests/bin/Debug/DevExpress.DashboardCommon.Tests.dll \
              002_DevExpressDashboardWin/tests/bin/Debug/DevExpress.DashboardWin.Tests.dll; do
-  HOME="$run/home" MONO_IOMAP=all xvfb-run -a -s "-screen 0 1920x1080x24" mono "$runner" "$tests" \
+  HOME="$run/home" MONO_IOMAP=all mono "$runner" "$tests" \
     -noappdomain -parallel none || status=1
 done
 exit $status
