@@ -30,6 +30,15 @@ namespace DevExpress.XtraEditors
             closing = true;
             try { base.OnFormClosing(e); } finally { closing = false; }
         }
+        /// <summary>
+        /// A dialog that disposes itself ends its modal loop as on Windows: Mono enables the forms that
+        /// ShowDialog disabled only when the dialog closes, so it is closed first.
+        /// </summary>
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && Modal && Visible) Close();
+            base.Dispose(disposing);
+        }
 
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public FormBorderEffect FormBorderEffect { get; set; }
