@@ -9,16 +9,6 @@ Imports NPOI.XSSF.UserModel
 ''' (1.2 COCKPIT, 1.4 CONSOLE) over JIS rows dated in 2005, apart from other tests' rows.
 ''' </summary>
 Public Class JisTests
-    Implements IDisposable
-
-    ''' <summary>
-    ''' Mono leaves each answered message box owned by the (hidden) active window; were it finalized at
-    ''' exit after that window's fonts, the run would crash. So the closed message boxes are let go here.
-    ''' </summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Program.Run(Sub() Application.OpenForms.Cast(Of Form)().SelectMany(Function(f) f.OwnedForms).Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso Not f.Visible).ToList().ForEach(Sub(f) f.Dispose()))
-    End Sub
-
     Private Shared ReadOnly Header As String() = {"PLANT", "CARRIERS", "SHEETNO", "STATUS", "PULL_CODE", "RACKNO", "TOTALQTY", "STARTCSN", "ENDCSN", "REQARRIVETIME", "PARTFULLNAME"}
 
     Private Shared Function Line(sheetNo As String, pullCode As String, csn As String, part As String) As String()

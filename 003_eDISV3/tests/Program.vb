@@ -171,13 +171,22 @@ Public Module Program
         buttons.First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
     End Sub
 
+    Private ReadOnly answered As New List(Of Form)
+
     Private Sub AnswerDialogs(sender As Object, e As EventArgs)
+        ' Mono leaves an answered message box owned by the window under it; were it finalized at exit
+        ' after that window's fonts, the run would crash. So each is disposed once it has closed.
+        For Each box In answered.Where(Function(f) Not f.Visible).ToList()
+            answered.Remove(box)
+            box.Dispose()
+        Next
         For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Visible).ToList()
             If dialog.GetType().Name = "MessageBoxForm" Then
                 Dim field = Function(name As String) dialog.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
                 Messages.Add(CStr(field("msgbox_text")))
                 Dim buttons = CType(field("msgbox_buttons"), MessageBoxButtons)
                 dialog.DialogResult = If(buttons = MessageBoxButtons.YesNo OrElse buttons = MessageBoxButtons.YesNoCancel, Answer, DialogResult.OK)
+                answered.Add(dialog)
             ElseIf dialog.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm" Then
                 AnswerFileDialog(dialog)
             Else
