@@ -9,7 +9,13 @@ dotnet build stubs/SqlServer/SqlServer.csproj -nologo -v q -clp:ErrorsOnly
 for out in 003_eDISV3/src/bin/Debug 003_eDISV3/tests/bin/Debug; do
   gcc -shared -fPIC -O2 -o "$out/libadvapi32.so" stubs/advapi32/advapi32.c
   cp stubs/advapi32/accounts.txt "$out/"
+  mkdir -p "$out/C:/PRINT"
 done
+# The label printer stand-in, where Mono runs the code's C:\PRINT\PRINT.BAT (stubs/LabelPrinter).
+if ! cmp -s stubs/LabelPrinter/PRINT.BAT /PRINT/PRINT.BAT; then
+  { mkdir -p /PRINT && install -m 755 stubs/LabelPrinter/PRINT.BAT /PRINT/PRINT.BAT.$$ &&
+    mv /PRINT/PRINT.BAT.$$ /PRINT/PRINT.BAT; } || echo "build.sh: /PRINT is not writable: no label printer" >&2
+fi
 [ "${1:-}" = "--no-test" ] && exit 0
 
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"

@@ -27,7 +27,7 @@ Public Class XtraForm13
                 XtraForm19.sbDelete.Enabled = True
                 Me.Dispose()
             ElseIf Connect.FormName = "XtraForm55" Then
-                XtraForm19.sbDelete.Enabled = True
+                XtraForm55.sbDelete.Enabled = True
                 Me.Dispose()
             ElseIf Connect.FormName = "XtraForm23" Then
                 XtraForm23.sbSave.Enabled = True

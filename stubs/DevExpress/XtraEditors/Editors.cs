@@ -30,6 +30,15 @@ namespace DevExpress.XtraEditors
             closing = true;
             try { base.OnFormClosing(e); } finally { closing = false; }
         }
+        /// <summary>
+        /// A dialog disposed while shown (XtraForm13's Me.Dispose()) ends its ShowDialog as on Windows:
+        /// Mono's modal loop would otherwise leave every other window disabled.
+        /// </summary>
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && Modal && Visible) Close();
+            base.Dispose(disposing);
+        }
 
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public FormBorderEffect FormBorderEffect { get; set; }
