@@ -5,7 +5,7 @@ Public Class MainWindowTests
 
     ''' <summary>Opens 2.1 (XtraForm3) afresh and lists the JIS rows of one day in it.</summary>
     Private Shared Function JisReport(day As Date) As Global.eDISV3.XtraForm3
-        Dim main = Window.SignIn()
+        Dim main = Program.SignIn()
         Program.Run(Sub() If main.MdiChildren.Any(Function(f) f.Name = "XtraForm3") Then Global.eDISV3.My.MyProject.Forms.XtraForm3.Close())
         Program.OpenMenu(Function(m) m.NavBarItem21)
         Dim report = Program.Forms.XtraForm3
@@ -31,7 +31,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub MainWindowShowsUserServerClockAndConnection()
-        Dim main = Window.SignIn()
+        Dim main = Program.SignIn()
         Assert.Equal(Environment.UserName, Program.Run(Function() main.Bar_User.Caption))
         Assert.Equal(Settings.Default.iIP, Program.Run(Function() main.BarServer.Caption))
         Assert.Equal("Online", Program.Run(Function() main.btConnect.Caption))
@@ -53,8 +53,8 @@ Public Class MainWindowTests
     Public Sub StartScreenFollowsMyFormLoad(formLoad As String, screen As String, inside As Boolean)
         Settings.Default.myFormLoad = formLoad
         Try
-            Window.Restart()
-            Dim main = Window.SignIn()
+            Program.Restart()
+            Dim main = Program.SignIn()
             Program.WaitFor(Function() Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Name = screen AndAlso f.Visible))
             Dim form = Program.Run(Function() Application.OpenForms.Cast(Of Form)().First(Function(f) f.Name = screen))
             Assert.Equal(inside, Program.Run(Function() form.MdiParent Is main))
@@ -91,7 +91,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub PrintPreviewOpensThePreview()
-        Dim main = Window.SignIn()
+        Dim main = Program.SignIn()
         Program.Run(Sub() main.iOpen.PerformClick())
         Program.WaitFor(Function() Application.OpenForms.OfType(Of DevExpress.XtraPrinting.Preview.PrintPreviewFormEx)().Any(Function(f) f.Visible))
         Program.Run(Sub() Application.OpenForms.OfType(Of DevExpress.XtraPrinting.Preview.PrintPreviewFormEx)().First().Close())
@@ -99,7 +99,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SkinAndGridOptionsAreSavedOnClose()
-        Dim main = Window.SignIn()
+        Dim main = Program.SignIn()
         Try
             Dim skins = Program.Run(Function() main.Ribbon.Controls.OfType(Of TabPage)().SelectMany(Function(p) p.Controls.OfType(Of ToolStrip)()).SelectMany(Function(s) s.Items.OfType(Of ToolStripDropDownButton)()).First(Function(b) TypeOf CType(b.Tag, DevExpress.XtraBars.BarItemLink).Item Is DevExpress.XtraBars.RibbonGalleryBarItem))
             Program.Run(Sub()
@@ -112,7 +112,7 @@ Public Class MainWindowTests
             ' A screen opened now takes the options of the ribbon.
             Dim report = JisReport(Date.Today)
             Assert.Equal(autoFilter, Program.Run(Function() report.GridView1.OptionsView.ShowAutoFilterRow))
-            Window.Restart()
+            Program.Restart()
             Assert.Equal("Summer", Settings.Default.ApplicationSkinName)
             Assert.Equal(autoFilter, Settings.Default.sShowAutoFilterRow)
         Finally
@@ -125,7 +125,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub MixColorOpensTheColourWheel()
-        Dim main = Window.SignIn()
+        Dim main = Program.SignIn()
         Dim opened = False
         Program.OnDialog(Of DevExpress.XtraEditors.ColorWheel.ColorWheelForm)(Sub(f)
                                                                                  opened = True
@@ -137,7 +137,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub WindowLayoutButtonsHideAndShowTheBars()
-        Dim main = Window.SignIn()
+        Dim main = Program.SignIn()
         Program.Run(Sub() main.barFullWindow.PerformClick())
         Assert.False(Program.Run(Function() main.NavBarControl1.Visible))
         Assert.True(Program.Run(Function() main.Ribbon.Minimized))

@@ -38,20 +38,6 @@ Public Class PlanningTests
     End Sub
 
     ''' <summary>
-    ''' Runs steps under en-GB, the culture frmMain.New gives the program's UI thread (Program.Run
-    ''' carries the test thread's culture into each step instead); Excel dates read as its short dates.
-    ''' </summary>
-    Private Shared Sub InEnGb(steps As Action)
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
-        Try
-            steps()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
-    End Sub
-
-    ''' <summary>
     ''' Writes a workbook (.xlsx or .xls by the name) with one sheet per (name, rows); a Date is written
     ''' as a date cell, a Double as a number, anything else as text.
     ''' </summary>
@@ -91,7 +77,7 @@ Public Class PlanningTests
         Dim form = Program.Forms.XtraForm1
         Program.FileToChoose = file
         Program.Messages.Clear()
-        InEnGb(Sub() Program.Run(Sub() form.sbOpen.PerformClick()))
+        Program.Run(Sub() form.sbOpen.PerformClick())
         Return form
     End Function
 
@@ -107,7 +93,7 @@ Public Class PlanningTests
         Assert.Equal({"Dash$", "Dated$"}, Program.Run(Function() form.ComboBox1.Properties.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray()))
         Assert.Equal({"05-Mar-2024", "06-Mar-2024", "07-Apr-2024"}, {"F5", "F6", "F7"}.Select(Function(f) Column(form.GridView1, f)(0)))
         Assert.Equal("12-P86", Column(form.GridView1, "F4")(1))
-        InEnGb(Sub() Program.Run(Sub() form.ComboBox1.SelectedIndex = 1))
+        Program.Run(Sub() form.ComboBox1.SelectedIndex = 1)
         Assert.Empty(Program.Messages)
         Assert.Equal("Dated$", Program.Run(Function() form.ComboBox1.Text))
         Assert.Equal({"05-Mar-2024", "2"}, Column(form.GridView1, "F5"))
@@ -140,7 +126,7 @@ Public Class PlanningTests
         Program.Run(Sub() form.sbImport.PerformClick())
         Assert.Single(Program.Messages)
         Assert.Empty(Plans("12-P87"))
-        InEnGb(Sub() Program.Run(Sub() form.ComboBox1.SelectedIndex = 1))
+        Program.Run(Sub() form.ComboBox1.SelectedIndex = 1)
         Program.Messages.Clear()
         Program.Run(Sub() form.sbImport.PerformClick())
         Assert.Equal({"abc  ไม่ใช่ตัวเลข!!", "Import Success.."}, Program.Messages)
@@ -362,7 +348,7 @@ Public Class PlanningTests
         Program.Run(Sub() form.SimpleButton1.PerformClick())
         Assert.Contains("12-V95P", Column(form.GridView1, "vin"))
         Assert.Equal("Current Station", Program.Run(Function() form.GridView1.Columns("currentstation").Caption))
-        Dim first = Function(shop As String) CStr(Db.Scalar("SELECT TOP 1 date_created FROM TB_eDIS_VC_WORKSHOP WHERE workshop=@p0 ORDER BY id", shop))
+        Dim first = Function(shop As String) Program.Run(Function() CStr(Db.Scalar("SELECT TOP 1 date_created FROM TB_eDIS_VC_WORKSHOP WHERE workshop=@p0 ORDER BY id", shop)))
         Assert.Equal(first("BS1-Body WorkShop"), Program.Run(Function() form.lbTimeBS.Text))
         Assert.Equal(first("PS1-Paint WorkShop"), Program.Run(Function() form.lbTimePS.Text))
     End Sub

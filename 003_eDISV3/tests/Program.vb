@@ -25,6 +25,9 @@ Public Module Program
             Sub()
                 marshal = New Control()
                 marshal.CreateControl()
+                ' Mono's WindowsFormsSynchronizationContext posts (e.g. the ping replies) through one static
+                ' control made on the first UI thread; after a restart it must be this thread's.
+                GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", BindingFlags.NonPublic Or BindingFlags.Static)?.SetValue(Nothing, marshal)
                 Dim answering As New System.Windows.Forms.Timer With {.Interval = 50}
                 AddHandler answering.Tick, AddressOf AnswerDialogs
                 answering.Start()
@@ -37,6 +40,13 @@ Public Module Program
         ready.WaitOne()
         WaitFor(Function() Application.OpenForms.Count > 0)
     End Sub
+
+    ''' <summary>Ends the program and starts it again at its sign-in window, which it returns.</summary>
+    Friend Function Restart() As Global.eDISV3.frmLogOn
+        [Stop]()
+        Start()
+        Return Forms.frmLogOn
+    End Function
 
     ''' <summary>Ends the program (as its exit button does) and waits for its thread to stop.</summary>
     Public Sub [Stop]()
@@ -87,7 +97,11 @@ Public Module Program
     ''' <summary>Runs a step on the program's UI thread and returns its result (at most 2 min).</summary>
     Public Function Run(Of T)(f As Func(Of T)) As T
         If Not uiThread.IsAlive Then Throw New InvalidOperationException("The program has ended.")
-        Dim result = marshal.BeginInvoke(f)
+        ' The step runs in the program's own culture (frmMain sets en-GB), not in this thread's.
+        Dim result As IAsyncResult
+        Using ExecutionContext.SuppressFlow()
+            result = marshal.BeginInvoke(f)
+        End Using
         Dim until = Date.Now.AddMinutes(2)
         While Not result.AsyncWaitHandle.WaitOne(100)
             If Not uiThread.IsAlive Then Throw New InvalidOperationException("The program has ended.")

@@ -26,7 +26,7 @@ Public Class SignInTests
     <Fact>
     Public Sub SignInOpensTheMainWindowAndRemembersTheUser()
         Settings.Default.myUser = ""
-        Dim logOn = Window.Restart()
+        Dim logOn = Program.Restart()
         Program.Run(Sub()
                         logOn.TextEdit1.Text = "operator"
                         logOn.CheckEdit1.Checked = True
@@ -43,7 +43,7 @@ Public Class SignInTests
     <Fact>
     Public Sub SignInRefusesAWrongPasswordAndAServerThatIsDown()
         Settings.Default.myUser = "operator"
-        Dim logOn = Window.Restart()
+        Dim logOn = Program.Restart()
         Program.Run(Sub()
                         logOn.TextEdit1.Text = "operator"
                         logOn.TextEdit2.Text = "wrong"
@@ -69,7 +69,7 @@ Public Class SignInTests
     <Fact>
     Public Sub SettingTestsTheConnection()
         Dim port = If(Environment.GetEnvironmentVariable("EDIS_SQL_PORT"), "1433")
-        Dim logOn = Window.Restart()
+        Dim logOn = Program.Restart()
         Dim setting = OpenSetting(Sub() logOn.sbSetting.PerformClick())
         Try
             Assert.Equal(Settings.Default.iIP, Program.Run(Function() setting.Controls.Find("IP", True)(0).Text))
@@ -87,7 +87,7 @@ Public Class SignInTests
 
     <Fact>
     Public Sub SettingSaveIsUsedAtTheNextStart()
-        Dim main = Window.SignIn()
+        Dim main = Program.SignIn()
         Dim setting = OpenSetting(Sub() main.iLogOut.PerformClick())
         Try
             SetRow(setting, "DBName", "eDISV3")
@@ -100,8 +100,8 @@ Public Class SignInTests
             Assert.Equal("2.1", Settings.Default.myFormLoad)
             Assert.Contains("Initial Catalog=eDISV3", Settings.Default.iConnect)
             Assert.Contains("Connect Timeout=180", Settings.Default.iConnect)
-            Window.Restart()
-            main = Window.SignIn()
+            Program.Restart()
+            main = Program.SignIn()
             Program.WaitFor(Function() main.ActiveMdiChild IsNot Nothing)
             Assert.Equal("XtraForm3", Program.Run(Function() main.ActiveMdiChild.Name))
         Finally
@@ -110,34 +110,3 @@ Public Class SignInTests
         End Try
     End Sub
 End Class
-
-''' <summary>Starts, restarts and signs in to the program with Mono's UI thread context on its current UI thread.</summary>
-Friend Module Window
-    Friend Function Restart() As Global.eDISV3.frmLogOn
-        Program.Stop()
-        Program.Start()
-        OnThisThread()
-        Return Program.Forms.frmLogOn
-    End Function
-
-    Friend Function SignIn() As Global.eDISV3.frmMain
-        Program.Start()
-        OnThisThread()
-        Return Program.SignIn()
-    End Function
-
-    ''' <summary>
-    ''' Mono's WindowsFormsSynchronizationContext posts through one static control made on the first UI
-    ''' thread, so after a restart the ping replies (posted there) never arrive: it is moved to this one.
-    ''' </summary>
-    Private Sub OnThisThread()
-        Program.Run(Sub()
-                        Dim field = GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
-                        Dim current = TryCast(field?.GetValue(Nothing), Control)
-                        If current Is Nothing OrElse Not current.InvokeRequired Then Return
-                        Dim target As New Control()
-                        target.CreateControl()
-                        field.SetValue(Nothing, target)
-                    End Sub)
-    End Sub
-End Module

@@ -278,8 +278,6 @@ namespace DevExpress.XtraEditors
         public event EventHandler EditValueChanged;
         void BuildButtons()
         {
-            // The editor's value starts as Nothing, which selects the first item whose value is Nothing.
-            if (selectedIndex < 0) selectedIndex = Properties.Items.FindIndex(i => i.Value == null);
             Controls.Clear();
             int n = Properties.Items.Count;
             for (int i = 0; i < n; i++)
