@@ -113,7 +113,7 @@ Public Class DeliveryTests
         Jis(type, "I7S34C", -7300, "I7P34", minutes:=95)
         Dim f = Open(type)
         Dim view = Grid(f)
-        Dim row = Function(sheet As String) Enumerable.Range(0, view.RowCount).Where(Function(i) CStr(view.GetRowCellValue(i, "sheetno")) = sheet).DefaultIfEmpty(-1).First()
+        Dim row = Function(sheet As String) Enumerable.Range(0, view.RowCount).Where(Function(i) Convert.ToString(view.GetRowCellValue(i, "sheetno")) = sheet).DefaultIfEmpty(-1).First()
         Program.WaitFor(Function() row("I7S34A") >= 0)
         Dim shown As Object = Nothing, heads As Boolean
         Program.Run(Sub()
@@ -283,11 +283,6 @@ Public Class DeliveryTests
         Program.Run(Sub()
                         For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) {"XtraForm4", "XtraForm43", "XtraForm9", "XtraForm44"}.Contains(x.Name)).ToList()
                             f.Close()
-                        Next
-                        ' Mono never disposes a finished message box; its finalizer at exit would lay out
-                        ' its owner, whose fonts may be finalized already, and crash the run.
-                        For Each shown In Application.OpenForms.Cast(Of Form)().SelectMany(Function(o) o.OwnedForms).Where(Function(o) o.GetType().Name = "MessageBoxForm").ToList()
-                            shown.Dispose()
                         Next
                     End Sub)
     End Sub
