@@ -39,6 +39,14 @@ namespace DevExpress.XtraEditors
             if (disposing && Modal && Visible) Close();
             base.Dispose(disposing);
         }
+        /// <summary>
+        /// No layout once the process ends: Mono then finalizes the message boxes left undisposed, and
+        /// each lays out the form that owns it, whose fonts may already be finalized.
+        /// </summary>
+        protected override void OnLayout(LayoutEventArgs e)
+        {
+            if (!Environment.HasShutdownStarted) base.OnLayout(e);
+        }
 
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public FormBorderEffect FormBorderEffect { get; set; }
@@ -220,21 +228,27 @@ namespace DevExpress.XtraEditors
         public LookUpEdit() { Properties = new RepositoryItemLookUpEdit { OwnerEdit = this }; }
         public RepositoryItemLookUpEdit Properties { get; }
         public event EventHandler EditValueChanged;
-        internal void BindList(object source, string display, string value)
+        bool binding;
+        internal void BindList(object source, string display, string value) => Rebind(() =>
         {
-            string text = Text;
             DataSource = source;
             if (display.Length > 0) DisplayMember = display;
             if (value.Length > 0) ValueMember = value;
-            SelectedIndex = -1;
-            Text = text;
+        });
+        /// <summary>Changes the list or its members; the editor keeps its value and raises no EditValueChanged.</summary>
+        internal void Rebind(Action change)
+        {
+            string text = Text;
+            binding = true;
+            try { change(); SelectedIndex = -1; Text = text; }
+            finally { binding = false; }
         }
         public object EditValue
         {
             get => SelectedIndex >= 0 && ValueMember.Length > 0 ? SelectedValue : (object)Text;
             set => Text = value?.ToString() ?? "";
         }
-        public int ItemIndex { get => SelectedIndex; set => SelectedIndex = value; }
+        public int ItemIndex { get => SelectedIndex; set => SelectedIndex = value < Items.Count ? value : -1; }
         /// <summary>The data row whose display text equals the editor's text, or Nothing.</summary>
         public object GetSelectedDataRow()
         {
@@ -243,10 +257,24 @@ namespace DevExpress.XtraEditors
                 if (string.Equals(GetItemText(item), Text, StringComparison.OrdinalIgnoreCase)) return item;
             return null;
         }
+        string raisedText = "";
+        /// <summary>Raises EditValueChanged once for each new value, whether typed or chosen from the list.</summary>
+        void OnEditValueChanged(EventArgs e)
+        {
+            if (binding || Text == raisedText) return;
+            raisedText = Text;
+            EditValueChanged?.Invoke(this, e);
+        }
         protected override void OnTextChanged(EventArgs e)
         {
             base.OnTextChanged(e);
-            EditValueChanged?.Invoke(this, e);
+            OnEditValueChanged(e);
+        }
+        // Mono changes the text of a bound list's choice without TextChanged when the list's position stays.
+        protected override void OnSelectedIndexChanged(EventArgs e)
+        {
+            base.OnSelectedIndexChanged(e);
+            OnEditValueChanged(e);
         }
     }
 

@@ -174,12 +174,12 @@ namespace DevExpress.XtraEditors.Repository
         public string DisplayMember
         {
             get => displayMember;
-            set { displayMember = value; if (OwnerEdit is LookUpEdit l) l.DisplayMember = value; }
+            set { displayMember = value; if (OwnerEdit is LookUpEdit l) l.Rebind(() => l.DisplayMember = value); }
         }
         public string ValueMember
         {
             get => valueMember;
-            set { valueMember = value; if (OwnerEdit is LookUpEdit l) l.ValueMember = value; }
+            set { valueMember = value; if (OwnerEdit is LookUpEdit l) l.Rebind(() => l.ValueMember = value); }
         }
         public BestFitMode BestFitMode { get; set; }
     }
