@@ -5,22 +5,6 @@ Imports DevExpress.XtraGrid.Views.Grid
 
 ''' <summary>The assembly, E-Test and component label screens: menus 5.9-5.13 and Key E-Test, jobs J67-J72.</summary>
 Public Class AssemblyTests
-    Implements IDisposable
-
-    Private ReadOnly testCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-
-    ''' <summary>
-    ''' Program.Run carries this thread's culture into its steps; they get the culture frmMain gives
-    ''' the program's thread (en-GB), in which the screens read their dates back.
-    ''' </summary>
-    Public Sub New()
-        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture("en-GB")
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Threading.Thread.CurrentThread.CurrentCulture = testCulture
-    End Sub
-
     Private Shared Function Column(view As GridView, field As String) As List(Of String)
         Return Program.Run(Function() Enumerable.Range(0, view.RowCount).Select(Function(i) view.GetRowCellValue(i, field).ToString()).ToList())
     End Function
