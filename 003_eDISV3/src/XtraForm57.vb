@@ -550,13 +550,15 @@ Public Class XtraForm57
                             GridView3.Columns("NO").SortOrder = DevExpress.Data.ColumnSortOrder.Descending
 
 
-                            lbSN_Status.Text = "SCAN Component S/N : " & cboSN.Text & " เรียบร้อย!"
-                            lbSN_Status.BackColor = Color.Green
-                            lbSN_Status.ForeColor = Color.White
+                            Dim doneSN As String = cboSN.Text
                             ' Resets the form for the next serial. sbClear leaves cboPart and the
                             ' history grid alone, so the operator can continue with the same part
-                            ' while the history accumulates.
+                            ' while the history accumulates. The result is shown after it, which
+                            ' clears the status.
                             sbClear.PerformClick()
+                            lbSN_Status.Text = "SCAN Component S/N : " & doneSN & " เรียบร้อย!"
+                            lbSN_Status.BackColor = Color.Green
+                            lbSN_Status.ForeColor = Color.White
                             cboSN.Text = Nothing
                             cboSN.Focus()
                         Else

@@ -60,6 +60,7 @@ Public Class AssemblyTests
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM TB_eDIS_FGBARCODE_HEADER WHERE SERIALNO='Q10C67A0001'")))
         Program.Scan(form.txtBarcode, "Y-10-C67B")
         Assert.Equal({"Q10C67A0001"}, Column(form.GridView3, "BARCODE"))
+        Assert.Equal("SCAN Component S/N : Q10C67A0001 เรียบร้อย!", Program.Run(Function() form.lbSN_Status.Text))
         Assert.True(Program.Run(Function() form.cboSN.Enabled AndAlso Not form.txtBarcode.Enabled))
         Dim header = Db.Rows("SELECT PARTNO,PARTNAME,SYSUSER,PROD_DATE FROM TB_eDIS_FGBARCODE_HEADER WHERE SERIALNO='Q10C67A0001'")
         Assert.Equal({"10-P67", "FG 67", "operator", Date.Today.ToString()}, header.Rows(0).ItemArray.Select(Function(v) v.ToString()))
