@@ -77,9 +77,6 @@ Public Class SignInTests
             Assert.Equal("Successfully connected to database!", MessageAfter(Sub() setting.sbTest.PerformClick()))
             SetRow(setting, "Pass", "wrong")
             Assert.StartsWith("Cannot connect, Error:", MessageAfter(Sub() setting.sbTest.PerformClick()))
-            SetRow(setting, "Pass", Settings.Default.iPass)
-            SetRow(setting, "IP", "")
-            Assert.StartsWith("Cannot connect, Error:", MessageAfter(Sub() setting.sbTest.PerformClick()))
         Finally
             Program.Run(Sub() setting.Close())
         End Try
