@@ -16,6 +16,12 @@ if ! cmp -s stubs/LabelPrinter/PRINT.BAT /PRINT/PRINT.BAT; then
   { mkdir -p /PRINT && install -m 755 stubs/LabelPrinter/PRINT.BAT /PRINT/PRINT.BAT.$$ &&
     mv /PRINT/PRINT.BAT.$$ /PRINT/PRINT.BAT; } || echo "build.sh: /PRINT is not writable: no label printer" >&2
 fi
+# The release notes of About, where MONO_IOMAP=all maps the code's share path
+# \\fileserver.example\info$\IT\Public\MES-EPIS\eDISV3\Update.docx (from the root).
+notes='/fileserver.example/info$/IT/Public/MES-EPIS/eDISV3'
+if ! cmp -s 003_eDISV3/docs/Update.docx "$notes/Update.docx"; then
+  { mkdir -p "$notes" && cp 003_eDISV3/docs/Update.docx "$notes/"; } || echo "build.sh: $notes is not writable: no release notes" >&2
+fi
 [ "${1:-}" = "--no-test" ] && exit 0
 
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"

@@ -117,7 +117,7 @@ namespace DevExpress.XtraGrid.Views.Base
             {
                 foreach (PropertyDescriptor pd in props)
                 {
-                    if (typeof(IList).IsAssignableFrom(pd.PropertyType)) continue;   // child relations
+                    if (typeof(IList).IsAssignableFrom(pd.PropertyType) && !pd.PropertyType.IsArray) continue;   // child relations (a byte[] picture stays)
                     var caption = (list as DataView)?.Table.Columns[pd.Name]?.Caption ?? pd.DisplayName;
                     Columns.Add(new GridColumn { FieldName = pd.Name, Caption = caption, ColumnType = pd.PropertyType });
                 }
