@@ -5,10 +5,6 @@ Imports DevExpress.XtraGrid.Views.Grid
 
 ''' <summary>The assembly, E-Test and component label screens: menus 5.9-5.13 and Key E-Test, jobs J67-J72.</summary>
 Public Class AssemblyTests
-    Private Shared Function Column(view As GridView, field As String) As List(Of String)
-        Return Program.Run(Function() Enumerable.Range(0, view.RowCount).Select(Function(i) view.GetRowCellValue(i, field).ToString()).ToList())
-    End Function
-
     ''' <summary>Clicks a row of a grid, as a user does.</summary>
     Private Shared Sub ClickRow(grid As GridControl, row As Integer)
         Program.Run(Sub()

@@ -217,15 +217,6 @@ Public Class DeliveryTests
                            End Function)
     End Function
 
-    ''' <summary>The back colour the grid paints a cell in; call inside Program.Run.</summary>
-    Private Shared Function CellColor(view As GridView, row As Integer, field As String) As Color
-        Dim host = view.GridControl.Controls.OfType(Of DataGridView)().First()
-        Dim col = host.Columns.Cast(Of DataGridViewColumn)().First(Function(c) TryCast(c.Tag, DevExpress.XtraGrid.Columns.GridColumn)?.FieldName = field)
-        Dim e As New DataGridViewCellFormattingEventArgs(col.Index, row, Nothing, GetType(String), New DataGridViewCellStyle())
-        GetType(DataGridView).GetMethod("OnCellFormatting", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(host, {e})
-        Return e.CellStyle.BackColor
-    End Function
-
     ''' <summary>The main view of a screen's GridControl1.</summary>
     Private Shared Function Grid(f As Form) As GridView
         Return Program.Run(Function() CType(CType(Find(f, "GridControl1"), DevExpress.XtraGrid.GridControl).MainView, GridView))

@@ -65,7 +65,7 @@ Public Class JisTests
         Program.Messages.Clear()
         Dim form = OpenWorkbook(type, file)
         Assert.Equal("Jis$", Program.Run(Function() Find(Of ComboBox)(form, "ComboBox1").Text))
-        Assert.Equal({"PULL_CODE", pull, pull, pull}, Column(form, "F5"))
+        Assert.Equal({"PULL_CODE", pull, pull, pull}, Column(View(form), "F5"))
 
         Program.Run(Sub() Find(Of Button)(form, "sbImport").PerformClick())
         Assert.Equal({"Line : 4" & vbNewLine & p & "-NONE" & vbNewLine & "ไม่มีใน Master Part", "Import Success.."}, Program.Messages)
@@ -103,22 +103,6 @@ Public Class JisTests
                     End Sub)
     End Sub
 
-    Private Shared Function Column(form As Form, field As String) As String()
-        Dim grid = View(form)
-        Return Program.Run(Function() Enumerable.Range(0, grid.RowCount).Select(Function(r) grid.GetRowCellValue(r, field).ToString()).ToArray())
-    End Function
-
-    ''' <summary>The back colour the grid paints a cell with, as the view's style events give it.</summary>
-    Private Shared Function CellColor(form As Form, row As Integer, field As String) As Color
-        Return Program.Run(Function()
-                               Dim host = Find(Of GridControl)(form, "GridControl1").Controls.OfType(Of DataGridView)().First()
-                               Dim col = host.Columns.Cast(Of DataGridViewColumn)().First(Function(c) TryCast(c.Tag, DevExpress.XtraGrid.Columns.GridColumn)?.FieldName = field)
-                               Dim e As New DataGridViewCellFormattingEventArgs(col.Index, row, Nothing, GetType(String), New DataGridViewCellStyle())
-                               GetType(DataGridView).GetMethod("OnCellFormatting", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(host, {e})
-                               Return e.CellStyle.BackColor
-                           End Function)
-    End Function
-
     ''' <summary>JIS rows of one day; the first is delivered.</summary>
     Private Shared Sub AddJis(type As String, day As Date, ParamArray csns As Integer())
         For Each csn In csns
@@ -139,13 +123,13 @@ Public Class JisTests
         Program.WaitFor(Function() Find(Of Label)(form, "lbConnect").Text = "Online")
         SetDates(form, day, day)
         Program.Run(Sub() Find(Of Button)(form, "sbSearch").PerformClick())
-        Assert.Equal({"AB0501", "AB0502", "AB0505"}, Column(form, "startcsn"))
+        Assert.Equal({"AB0501", "AB0502", "AB0505"}, Column(View(form), "startcsn"))
         Assert.Equal({"1", "2"}, Program.Run(Function() {Find(Of Label)(form, "lbCountDelivery").Text, Find(Of Label)(form, "lbCountStock").Text}))
-        Assert.Equal(Color.Green, CellColor(form, 0, "sheetno"))
-        Assert.Equal(Color.Yellow, CellColor(form, 0, "bgcolor"))
-        Assert.Equal(Color.Red, CellColor(form, 1, "timediff"))
-        Assert.True(CellColor(form, 1, "startcsn").IsEmpty)
-        Assert.Equal(If(type = "COCKPIT", Color.Red, Color.Empty), CellColor(form, 2, "startcsn"))
+        Assert.Equal(Color.Green, CellColor(View(form), 0, "sheetno"))
+        Assert.Equal(Color.Yellow, CellColor(View(form), 0, "bgcolor"))
+        Assert.Equal(Color.Red, CellColor(View(form), 1, "timediff"))
+        Assert.True(CellColor(View(form), 1, "startcsn").IsEmpty)
+        Assert.Equal(If(type = "COCKPIT", Color.Red, Color.Empty), CellColor(View(form), 2, "startcsn"))
         Program.Run(Sub() form.Close())
     End Sub
 
@@ -160,7 +144,7 @@ Public Class JisTests
         Dim form = OpenStation(type)
         SetDates(form, day, day)
         Program.Run(Sub() Find(Of DevExpress.XtraEditors.RadioGroup)(form, "RadioGroup1").SelectedIndex = 1)
-        Assert.Equal({"AB0512", "AB0511"}, Column(form, "startcsn"))
+        Assert.Equal({"AB0512", "AB0511"}, Column(View(form), "startcsn"))
         Program.Run(Sub() Find(Of CheckBox)(form, "CheckEdit1").Checked = True)
         AddJis(type, day, 513)
         Program.Run(Sub() Find(Of Label)(form, "lbCount").Text = "28")

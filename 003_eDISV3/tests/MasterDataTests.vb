@@ -33,16 +33,13 @@ Public Class MasterDataTests
     End Function
 
     ''' <summary>The values of one field down the rows shown, as text.</summary>
-    Private Shared Function Column(grid As GridControl, field As String) As String()
-        Return Program.Run(Function()
-                               Dim v = CType(grid.MainView, GridView)
-                               Return Enumerable.Range(0, v.RowCount).Select(Function(i) v.GetRowCellValue(i, field).ToString()).ToArray()
-                           End Function)
+    Private Shared Function Column(grid As GridControl, field As String) As List(Of String)
+        Return Program.Column(Program.Run(Function() CType(grid.MainView, GridView)), field)
     End Function
 
     ''' <summary>The handle of the shown row whose field holds the value.</summary>
     Private Shared Function RowOf(grid As GridControl, field As String, value As String) As Integer
-        Return Array.IndexOf(Column(grid, field), value)
+        Return Column(grid, field).IndexOf(value)
     End Function
 
     ''' <summary>Clicks a row of the grid as the mouse does: the row takes the focus, then RowClick.</summary>

@@ -5,25 +5,10 @@ Imports NPOI.SS.UserModel
 ''' <summary>The planning screens (menus 8.1-8.5) and the workshop screens (menus 9.1-9.3), jobs J86-J97.</summary>
 Public Class PlanningTests
 
-    ''' <summary>The values of one field down a grid view's rows, in the order shown.</summary>
-    Private Shared Function Column(view As GridView, field As String) As List(Of String)
-        Return Program.Run(Function() Enumerable.Range(0, view.RowCount).Select(Function(i) view.GetRowCellValue(i, field).ToString()).ToList())
-    End Function
-
     ''' <summary>The grid control's own grid, and its column that shows a field.</summary>
     Private Shared Function HostCell(grid As DevExpress.XtraGrid.GridControl, row As Integer, field As String) As DataGridViewCell
         Dim host = grid.Controls.OfType(Of DataGridView)().First(Function(g) g.Dock = DockStyle.Fill)
         Return host.Rows(row).Cells.Cast(Of DataGridViewCell)().First(Function(c) TryCast(host.Columns(c.ColumnIndex).Tag, DevExpress.XtraGrid.Columns.GridColumn)?.FieldName = field)
-    End Function
-
-    ''' <summary>The back colour the grid paints a cell with, as its cell formatting (the RowCellStyle handlers) gives it.</summary>
-    Private Shared Function BackColor(grid As DevExpress.XtraGrid.GridControl, row As Integer, field As String) As Color
-        Return Program.Run(Function()
-                               Dim cell = HostCell(grid, row, field)
-                               Dim e As New DataGridViewCellFormattingEventArgs(cell.ColumnIndex, row, Nothing, GetType(String), New DataGridViewCellStyle())
-                               GetType(DataGridView).GetMethod("OnCellFormatting", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {GetType(DataGridViewCellFormattingEventArgs)}, Nothing).Invoke(cell.DataGridView, {e})
-                               Return e.CellStyle.BackColor
-                           End Function)
     End Function
 
     ''' <summary>Ticks or clears a check box of the grid as a click does: the cell is edited, then the edit ends.</summary>
@@ -130,7 +115,7 @@ Public Class PlanningTests
         Program.Messages.Clear()
         Program.Run(Sub() form.sbImport.PerformClick())
         Assert.Equal({"abc  ไม่ใช่ตัวเลข!!", "Import Success.."}, Program.Messages)
-        Assert.Equal(Color.Red, BackColor(form.GridControl1, 1, "F5"))
+        Assert.Equal(Color.Red, CellColor(form.GridView1, 1, "F5"))
         Assert.Equal({"12-P87D 06-Mar-2024 2024-03-06 4"}, Plans("12-P87"))
         Program.Messages.Clear()
         Program.Run(Sub()

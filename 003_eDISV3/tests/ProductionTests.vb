@@ -36,22 +36,6 @@ Public Class ProductionTests
         Return OnUi(control, Function() CType(control.MainView, GridView))
     End Function
 
-    ''' <summary>The cell texts of one column, in the order the grid shows its rows.</summary>
-    Private Shared Function Cells(view As GridView, field As String) As List(Of String)
-        Return OnUi(view.GridControl, Function() Enumerable.Range(0, view.RowCount).Select(Function(i) view.GetRowCellValue(i, field).ToString()).ToList())
-    End Function
-
-    ''' <summary>The back colour a grid gives a cell through its cell formatting (the RowStyle / RowCellStyle handlers).</summary>
-    Private Shared Function BackColor(view As GridView, row As Integer, field As String) As Color
-        Return OnUi(view.GridControl, Function()
-                                          Dim host = view.GridControl.Controls.OfType(Of DataGridView)().First(Function(g) g.Dock = DockStyle.Fill)
-                                          Dim col = host.Columns.Cast(Of DataGridViewColumn)().First(Function(c) CType(c.Tag, Columns.GridColumn)?.FieldName = field)
-                                          Dim e As New DataGridViewCellFormattingEventArgs(col.Index, row, Nothing, GetType(String), New DataGridViewCellStyle())
-                                          GetType(DataGridView).GetMethod("OnCellFormatting", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(host, {e})
-                                          Return e.CellStyle.BackColor
-                                      End Function)
-    End Function
-
     ''' <summary>A finished part with a 4-character part code and two BOM lines.</summary>
     Private Shared Sub AddPart(partno As String, partcode As String, type As String, Optional model As String = "P9M")
         Db.Execute("INSERT INTO TB_eDIS_MASTER (partno, model, partcode, parttype, detail, bgcolor, fontcolor) VALUES (@p0, @p1, @p2, @p3, 'x', 'Red', 'White')", partno, model, partcode, type)
@@ -82,7 +66,7 @@ Public Class ProductionTests
         Program.Scan(sn, code & "X0001")
         Assert.Equal("บันทึกเรียบร้อย", Program.Run(Function() status.Text))
         Assert.Equal("", Program.Run(Function() sn.Text))
-        Assert.Contains(code & "X0001", Cells(View(form, "GridControl1"), "serialno"))
+        Assert.Contains(code & "X0001", Column(View(form, "GridControl1"), "serialno"))
         Dim order = Db.Rows("SELECT partno, model, parttype FROM TB_eDIS_PRODUCTION_ORDER_PLAN WHERE serialno=@p0", code & "X0001").Rows(0)
         Assert.Equal({code & "-FG", "P9M", type}, order.ItemArray.Select(Function(v) CStr(v)))
         Dim week = Db.Scalar("SELECT weekno FROM TB_eQC_WEEK_MASTER WHERE startdate<=@p0 AND enddate>=@p0", Date.Today)
@@ -128,21 +112,21 @@ Public Class ProductionTests
         SetRange(form, day, day)
         Click(form, "sbSearch")
 
-        Assert.Contains(code & "X1", Cells(View(form, "GridControl1"), "serialno"))
-        Assert.DoesNotContain(code & "X2", Cells(View(form, "GridControl1"), "serialno"))
+        Assert.Contains(code & "X1", Column(View(form, "GridControl1"), "serialno"))
+        Assert.DoesNotContain(code & "X2", Column(View(form, "GridControl1"), "serialno"))
         Dim jis = View(form, "GridControl3")
-        Assert.Equal({code & "-900100", code & "-900101", code & "-900103"}, Cells(jis, "startcsn"))
-        Assert.Equal("", Cells(jis, "timediff")(0))
-        Assert.NotEqual("", Cells(jis, "timediff")(1))
-        Assert.Equal(Color.Green, BackColor(jis, 0, "model"))
-        Assert.NotEqual(Color.Red, BackColor(jis, 1, "startcsn"))
-        Assert.Equal(Color.Red, BackColor(jis, 2, "startcsn"))
+        Assert.Equal({code & "-900100", code & "-900101", code & "-900103"}, Column(jis, "startcsn"))
+        Assert.Equal("", Column(jis, "timediff")(0))
+        Assert.NotEqual("", Column(jis, "timediff")(1))
+        Assert.Equal(Color.Green, CellColor(jis, 0, "model"))
+        Assert.NotEqual(Color.Red, CellColor(jis, 1, "startcsn"))
+        Assert.Equal(Color.Red, CellColor(jis, 2, "startcsn"))
         Assert.Equal("1", Program.Run(Function() Find(Of LabelControl)(form, "lbCountDelivery").Text))
         Assert.Equal("2", Program.Run(Function() Find(Of LabelControl)(form, "lbCountStock").Text))
         Dim stock = View(form, "GridControl2")
-        Dim at = Cells(stock, "partno").IndexOf(code & "-FG")
-        Assert.Equal("2", Cells(stock, "qty")(at))
-        Assert.Equal(type = "COCKPIT", Cells(stock, "partno").Contains(code & "-ET"))
+        Dim at = Column(stock, "partno").IndexOf(code & "-FG")
+        Assert.Equal("2", Column(stock, "qty")(at))
+        Assert.Equal(type = "COCKPIT", Column(stock, "partno").Contains(code & "-ET"))
     End Sub
 
     <Fact>
@@ -170,7 +154,7 @@ Public Class ProductionTests
         Program.WaitFor(Function() Find(Of LabelControl)(form, "lbCount").Text <> "0")
         Program.Run(Sub() sort.SelectedIndex = 1)
         Assert.Equal("1", Global.eDISV3.My.MySettings.Default.mySort_7)
-        Assert.Equal({"P9AR900201", "P9AR900200"}, Cells(View(form, "GridControl3"), "startcsn"))
+        Assert.Equal({"P9AR900201", "P9AR900200"}, Column(View(form, "GridControl3"), "startcsn"))
 
         SetRange(form, day.AddDays(-10), day)
         Click(form, "sbSearch")
@@ -224,12 +208,12 @@ Public Class ProductionTests
         Db.Execute("INSERT INTO TB_eDIS_VC_WORKSHOP (partno, currentstation, nocal) VALUES (@p0, '101', 1)", code & "4")
 
         Dim guide = View(form, "GridControl4")
-        Program.WaitFor(Function() Cells(guide, "partno").Contains(code & "2"))
-        Dim parts = Cells(guide, "partno")
-        Assert.Equal({"1", "8"}, {Cells(guide, "type")(parts.IndexOf(code & "1")), Cells(guide, "Qty")(parts.IndexOf(code & "1"))})
-        Assert.Equal({"2", "2"}, {Cells(guide, "type")(parts.IndexOf(code & "2")), Cells(guide, "Qty")(parts.IndexOf(code & "2"))})
-        Assert.Equal(Color.Red, BackColor(guide, parts.IndexOf(code & "1"), "partno"))
-        Assert.NotEqual(Color.Red, BackColor(guide, parts.IndexOf(code & "2"), "partno"))
+        Program.WaitFor(Function() Column(guide, "partno").Contains(code & "2"))
+        Dim parts = Column(guide, "partno")
+        Assert.Equal({"1", "8"}, {Column(guide, "type")(parts.IndexOf(code & "1")), Column(guide, "Qty")(parts.IndexOf(code & "1"))})
+        Assert.Equal({"2", "2"}, {Column(guide, "type")(parts.IndexOf(code & "2")), Column(guide, "Qty")(parts.IndexOf(code & "2"))})
+        Assert.Equal(Color.Red, CellColor(guide, parts.IndexOf(code & "1"), "partno"))
+        Assert.NotEqual(Color.Red, CellColor(guide, parts.IndexOf(code & "2"), "partno"))
         Assert.DoesNotContain(code & "3", parts)
         Assert.DoesNotContain(code & "4", parts)
     End Sub
@@ -284,12 +268,12 @@ Public Class ProductionTests
                         auto.Checked = True
                     End Sub)
         Assert.Equal("1", Global.eDISV3.My.MySettings.Default.myRefresh_16)
-        Assert.Contains(code & "X1", Cells(list, "serialno"))
-        Assert.DoesNotContain(code & "X2", Cells(list, "serialno"))
+        Assert.Contains(code & "X1", Column(list, "serialno"))
+        Assert.DoesNotContain(code & "X2", Column(list, "serialno"))
         Assert.Equal("Component 1", Program.Run(Function() list.Columns("column1").Caption))
-        Assert.Equal(Color.Red, BackColor(list, Cells(list, "serialno").IndexOf(code & "X1"), "partno1"))
+        Assert.Equal(Color.Red, CellColor(list, Column(list, "serialno").IndexOf(code & "X1"), "partno1"))
         AddOrder(code & "X3", code & "-FG", type, Date.Now)
-        Program.WaitFor(Function() Cells(list, "serialno").Contains(code & "X3"))
+        Program.WaitFor(Function() Column(list, "serialno").Contains(code & "X3"))
         Program.Run(Sub() auto.Checked = False)
         Assert.Equal("0", Global.eDISV3.My.MySettings.Default.myRefresh_16)
     End Sub
@@ -332,8 +316,8 @@ Public Class ProductionTests
         Program.Run(Sub() Find(Of RadioGroup)(form, "RadioGroup1").SelectedIndex = 1)
         Click(form, "sbSearch")
         Dim list = View(form, "GridControl1")
-        Assert.Equal({code & "X2", code & "X1"}, Cells(list, "serialno"))
-        Assert.Equal({"x", "x"}, Cells(list, "detail"))
+        Assert.Equal({code & "X2", code & "X1"}, Column(list, "serialno"))
+        Assert.Equal({"x", "x"}, Column(list, "detail"))
     End Sub
 
     Private Shared Sub DeleteOrder(form As Form, code As String, type As String, day As Date)
@@ -354,7 +338,7 @@ Public Class ProductionTests
         Click(form, "sbDelete")
         Assert.Equal("คุณต้องการลบ ID :" & CStr(target) & "  ?", Program.Messages.Last())
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM TB_eDIS_PRODUCTION_ORDER_PLAN WHERE serialno=@p0", code & "X1")))
-        Assert.Equal({code & "X2"}, Cells(View(form, "GridControl1"), "serialno"))
+        Assert.Equal({code & "X2"}, Column(View(form, "GridControl1"), "serialno"))
     End Sub
 
     <Fact>
@@ -394,7 +378,7 @@ Public Class ProductionTests
         Program.Run(Sub() Find(Of RadioGroup)(form, "RadioGroup1").SelectedIndex = 1)
         Click(form, "sbSearch")
         Dim list = View(form, "GridControl1")
-        Assert.Equal({code & "-C2", code & "-C1"}, Cells(list, "partcomponent"))
+        Assert.Equal({code & "-C2", code & "-C1"}, Column(list, "partcomponent"))
         Assert.Equal("Component Part", Program.Run(Function() list.Columns("partcomponent").Caption))
     End Sub
 

@@ -97,6 +97,7 @@ Public Module Program
     ''' <summary>Runs a step on the program's UI thread and returns its result (at most 2 min).</summary>
     Public Function Run(Of T)(f As Func(Of T)) As T
         If Not uiThread.IsAlive Then Throw New InvalidOperationException("The program has ended.")
+        If Not marshal.InvokeRequired Then Return f()
         ' The step runs in the program's own culture (frmMain sets en-GB), not in this thread's.
         Dim result As IAsyncResult
         Using ExecutionContext.SuppressFlow()
@@ -117,6 +118,22 @@ Public Module Program
     ''' <summary>Waits until the program has ended (at most 20 s); False when it has not.</summary>
     Public Function WaitForExit() As Boolean
         Return uiThread.Join(20000)
+    End Function
+
+    ''' <summary>The values of a grid view's column, row by row, as text.</summary>
+    Friend Function Column(view As DevExpress.XtraGrid.Views.Grid.GridView, field As String) As List(Of String)
+        Return Run(Function() Enumerable.Range(0, view.RowCount).Select(Function(i) Convert.ToString(view.GetRowCellValue(i, field))).ToList())
+    End Function
+
+    ''' <summary>The back colour the grid paints a cell with, as its cell formatting (the RowCellStyle handlers) gives it.</summary>
+    Friend Function CellColor(view As DevExpress.XtraGrid.Views.Grid.GridView, row As Integer, field As String) As Color
+        Return Run(Function()
+                       Dim host = view.GridControl.Controls.OfType(Of DataGridView)().First(Function(g) g.Dock = DockStyle.Fill)
+                       Dim col = host.Columns.Cast(Of DataGridViewColumn)().First(Function(c) TryCast(c.Tag, DevExpress.XtraGrid.Columns.GridColumn)?.FieldName = field)
+                       Dim e As New DataGridViewCellFormattingEventArgs(col.Index, row, Nothing, GetType(String), New DataGridViewCellStyle())
+                       GetType(DataGridView).GetMethod("OnCellFormatting", BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(host, {e})
+                       Return e.CellStyle.BackColor
+                   End Function)
     End Function
 
     ''' <summary>Lets the program run until the condition holds (at most 20 s).</summary>

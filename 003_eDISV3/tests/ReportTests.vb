@@ -7,21 +7,6 @@ Imports DevExpress.XtraPivotGrid
 ''' <summary>The report screens (menus 2.1-2.3): all JIS, summary report and delivery pivots, jobs J23-J30.</summary>
 Public Class ReportTests
 
-    Private Shared Function Column(view As GridView, field As String) As List(Of String)
-        Return Program.Run(Function() Enumerable.Range(0, view.RowCount).Select(Function(i) view.GetRowCellValue(i, field).ToString()).ToList())
-    End Function
-
-    ''' <summary>The back colour a grid shows in a cell, as its cell formatting (the RowCellStyle handlers) gives it.</summary>
-    Private Shared Function BackColor(grid As GridControl, row As Integer, field As String) As Color
-        Return Program.Run(Function()
-                               Dim host = grid.Controls.OfType(Of DataGridView)().First(Function(g) g.Dock = DockStyle.Fill)
-                               Dim col = host.Columns.Cast(Of DataGridViewColumn)().First(Function(c) TypeOf c.Tag Is Columns.GridColumn AndAlso CType(c.Tag, Columns.GridColumn).FieldName = field)
-                               Dim e As New DataGridViewCellFormattingEventArgs(col.Index, row, Nothing, GetType(String), New DataGridViewCellStyle())
-                               GetType(DataGridView).GetMethod("OnCellFormatting", BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {GetType(DataGridViewCellFormattingEventArgs)}, Nothing).Invoke(host, {e})
-                               Return e.CellStyle.BackColor
-                           End Function)
-    End Function
-
     ''' <summary>The shown cells of a pivot grid: the header row, then each row.</summary>
     Private Shared Function Cells(pivot As PivotGridControl) As List(Of String())
         Return Program.Run(Function() {pivot.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText).ToArray()}.
@@ -58,10 +43,10 @@ Public Class ReportTests
         Dim form = SearchJis(New Date(2006, 6, 23), False, 0, False)
         Assert.Equal({"41", "42", "44"}, Column(form.GridView1, "csn_no"))
         Assert.Equal({"", "scratched", ""}, Column(form.GridView1, "remark"))
-        Assert.Equal(Color.Red, BackColor(form.GridControl1, 2, "startcsn"))
-        Assert.NotEqual(Color.Red, BackColor(form.GridControl1, 1, "startcsn"))
-        Assert.Equal(Color.Salmon, BackColor(form.GridControl1, 1, "remark"))
-        Assert.NotEqual(Color.Salmon, BackColor(form.GridControl1, 0, "remark"))
+        Assert.Equal(Color.Red, CellColor(form.GridView1, 2, "startcsn"))
+        Assert.NotEqual(Color.Red, CellColor(form.GridView1, 1, "startcsn"))
+        Assert.Equal(Color.Salmon, CellColor(form.GridView1, 1, "remark"))
+        Assert.NotEqual(Color.Salmon, CellColor(form.GridView1, 0, "remark"))
         Assert.Equal("Start CSN", Program.Run(Function() form.GridView1.Columns("startcsn").Caption))
     End Sub
 
@@ -73,8 +58,8 @@ Public Class ReportTests
         AddJis("6-P23E", 52, "2006-05-01", "COCKPIT", "2006-06-24 10:00")
         Dim form = SearchJis(New Date(2006, 6, 24), True, 2, True)
         Assert.Equal({"54", "53", "51"}, Column(form.GridView1, "csn_no"))
-        Assert.NotEqual(Color.Red, BackColor(form.GridControl1, 1, "startcsn"))
-        Assert.Equal(Color.Red, BackColor(form.GridControl1, 2, "startcsn"))
+        Assert.NotEqual(Color.Red, CellColor(form.GridView1, 1, "startcsn"))
+        Assert.Equal(Color.Red, CellColor(form.GridView1, 2, "startcsn"))
     End Sub
 
     <Fact>
@@ -155,8 +140,8 @@ Public Class ReportTests
         Assert.Equal({"COCKPIT", "M625", "6-P25A", "15", "3", "2", "2", "1", "12", "-11"}, SummaryRow(form, "6-P25A"))
         Assert.Equal({"CONSOLE", "", "6-P25B", "0", "1", "1", "1", "0", "-1", "2"}, SummaryRow(form, "6-P25B"))
         Dim row = Column(form.GridView1, "part").IndexOf("6-P25A")
-        Assert.Equal(Color.Red, BackColor(form.GridControl1, row, "CDA"))
-        Assert.Equal(Color.Green, BackColor(form.GridControl1, Column(form.GridView1, "part").IndexOf("6-P25B"), "CDA"))
+        Assert.Equal(Color.Red, CellColor(form.GridView1, row, "CDA"))
+        Assert.Equal(Color.Green, CellColor(form.GridView1, Column(form.GridView1, "part").IndexOf("6-P25B"), "CDA"))
         Assert.Equal("2006-06-25", Program.Run(Function() form.GridView1.ViewCaption))
         ' The type filters the JIS half only: the planned part stays, the other type's JIS part goes.
         Program.Run(Sub()

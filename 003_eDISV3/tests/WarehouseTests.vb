@@ -4,11 +4,6 @@ Imports DevExpress.XtraGrid.Views.Grid
 ''' <summary>The warehouse screens: FG stock (menus 6.1-6.4) and RM stock (menus 7.1-7.4), jobs J73-J85.</summary>
 Public Class WarehouseTests
 
-    ''' <summary>The values of one field down a grid view's rows, in the order shown.</summary>
-    Private Shared Function Column(view As GridView, field As String) As List(Of String)
-        Return Program.Run(Function() Enumerable.Range(0, view.RowCount).Select(Function(i) view.GetRowCellValue(i, field).ToString()).ToList())
-    End Function
-
     Private Shared Sub AddFgStock(serial As String, partno As String, parttype As String)
         Db.Execute("INSERT INTO TB_eDIS_FGSTOCK (model,partno,partname,partcode,serialno,parttype,date_created) VALUES ('M11',@p0,'FG 11',@p0,@p1,@p2,GETDATE())", partno, serial, parttype)
     End Sub
