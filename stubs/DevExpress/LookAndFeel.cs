@@ -8,7 +8,6 @@ namespace DevExpress.LookAndFeel
         public static UserLookAndFeel Default { get; } = new UserLookAndFeel();
         public string SkinName { get; set; } = "DevExpress Style";
         public LookAndFeelStyle Style { get; set; } = LookAndFeelStyle.Skin;
-        public bool UseDefaultLookAndFeel { get; set; } = true;
         public UserLookAndFeel ParentLookAndFeel { get; set; }
         public void SetSkinStyle(string skinName) { SkinName = skinName; }
     }

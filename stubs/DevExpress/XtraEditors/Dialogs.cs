@@ -63,14 +63,10 @@ namespace DevExpress.XtraSplashScreen
             current = null;
         }
 
-        public static bool IsSplashFormVisible => current != null;
-
         public void SetWaitFormDescription(string description)
         {
             if (current is XtraWaitForm.WaitForm w) { w.SetDescription(description); w.Update(); }
         }
-
-        public void SetWaitFormCaption(string caption) => (current as XtraWaitForm.WaitForm)?.SetCaption(caption);
 
         public void SendCommand(Enum cmd, object arg) => (current as XtraWaitForm.WaitForm)?.ProcessCommand(cmd, arg);
     }

@@ -51,8 +51,6 @@ namespace DevExpress.XtraEditors
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public FormBorderEffect FormBorderEffect { get; set; }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
-        public bool AllowFormSkin { get; set; } = true;
-        public string IconOptionsImage { get; set; }
     }
 
     public partial class XtraUserControl : UserControl
@@ -85,11 +83,8 @@ namespace DevExpress.XtraEditors
             get => AutoSize ? LabelAutoSizeMode.Horizontal : LabelAutoSizeMode.None;
             set => AutoSize = value == LabelAutoSizeMode.Horizontal || value == LabelAutoSizeMode.Default;
         }
-        public bool AllowHtmlString { get; set; }
         public object StyleController { get; set; }
         public new BorderStyles BorderStyle { get; set; }
-        public Utils.Drawing.ImageAlignToText ImageAlignToText { get; set; }
-        public ContentAlignment ImageAlignment { get; set; }
         public new ContentAlignment TextAlign { get; set; }
     }
 
@@ -102,19 +97,8 @@ namespace DevExpress.XtraEditors
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public BorderStyles ButtonStyle { get; set; }
-        public bool AllowFocus { get; set; } = true;
-        public ImageOptions ImageOptions { get; } = new ImageOptions();
         public object StyleController { get; set; }
     }
-
-    public partial class ImageOptions
-    {
-        public Image Image { get; set; }
-        public ContentAlignment ImageAlignment { get; set; }
-        public ImageLocation Location { get; set; }
-    }
-
-    public enum ImageLocation { Default, TopCenter, MiddleCenter, MiddleLeft, MiddleRight, BottomCenter }
 
     /// <summary>Text editor on a TextBox: EditValue is the text, EditValueChanged follows TextChanged.</summary>
     public partial class TextEdit : TextBox
@@ -133,18 +117,14 @@ namespace DevExpress.XtraEditors
             }
         }
         public event EventHandler EditValueChanged;
-        public event EventHandler EditValueChanging;
         public virtual object EditValue { get => Text; set => Text = value == null || value is DBNull ? "" : value.ToString(); }
         protected override void OnTextChanged(EventArgs e)
         {
-            EditValueChanging?.Invoke(this, e);
             base.OnTextChanged(e);
             EditValueChanged?.Invoke(this, e);
         }
-        public bool IsModified { get; set; }
         public object StyleController { get; set; }
         public new BorderStyles BorderStyle { get; set; }
-        public bool EnterMoveNextControl { get; set; }
     }
 
     public partial class ButtonEdit : TextEdit { }
@@ -382,8 +362,6 @@ namespace DevExpress.XtraEditors
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
     }
 
-    public partial class SplitGroupPanel : Panel { }
-
     public partial class SplitContainerControl : SplitContainer, ISupportInitialize
     {
         public void BeginInit() { }
@@ -450,6 +428,5 @@ namespace DevExpress.Utils.Drawing
         public void DrawString(string s, Font font, Brush brush, Rectangle rect, StringFormat format) => Graphics.DrawString(s, font, brush, rect, format);
     }
 
-    public enum ImageAlignToText { None, LeftTop, LeftCenter, LeftBottom, RightTop, RightCenter, RightBottom, TopLeft, TopCenter, TopRight, BottomLeft, BottomCenter, BottomRight }
     public enum ImageLayoutMode { Default, TopLeft, TopCenter, TopRight, MiddleLeft, MiddleCenter, MiddleRight, BottomLeft, BottomCenter, BottomRight, Stretch, ZoomInside, ZoomOutside, StretchHorizontal, StretchVertical, Squeeze }
 }

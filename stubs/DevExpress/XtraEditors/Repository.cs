@@ -76,12 +76,10 @@ namespace DevExpress.XtraEditors.Repository
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public AppearanceObject AppearanceFocused { get; } = new AppearanceObject();
         public AppearanceObject AppearanceDisabled { get; } = new AppearanceObject();
-        public AppearanceObject AppearanceReadOnly { get; } = new AppearanceObject();
         public BorderStyles BorderStyle { get; set; }
         public bool AutoHeight { get; set; } = true;
         public bool AllowFocused { get; set; } = true;
         public FormatInfo DisplayFormat { get; } = new FormatInfo();
-        public FormatInfo EditFormat { get; } = new FormatInfo();
         public bool ReadOnly
         {
             get => readOnly;
@@ -130,7 +128,6 @@ namespace DevExpress.XtraEditors.Repository
     {
         public decimal MinValue { get; set; }
         public decimal MaxValue { get; set; }
-        public bool IsFloatValue { get; set; } = true;
     }
 
     public partial class RepositoryItemDateEdit : RepositoryItemButtonEdit
@@ -138,7 +135,6 @@ namespace DevExpress.XtraEditors.Repository
         public RepositoryItemDateEdit CalendarTimeProperties => this;
         public CalendarView CalendarView { get; set; }
         public DefaultBoolean VistaDisplayMode { get; set; }
-        public DefaultBoolean VistaEditTime { get; set; }
     }
 
     /// <summary>The items of a combo box; changes go straight to the owning WinForms combo.</summary>
@@ -157,7 +153,6 @@ namespace DevExpress.XtraEditors.Repository
     public partial class RepositoryItemComboBox : RepositoryItemButtonEdit
     {
         public ComboBoxItemCollection Items { get; } = new ComboBoxItemCollection();
-        public bool ImmediatePopup { get; set; }
         public bool PopupSizeable { get; set; }
         /// <summary>Raised to draw an item of the drop-down list.</summary>
         public event EventHandler<ListBoxDrawItemEventArgs> DrawItem;
@@ -193,8 +188,6 @@ namespace DevExpress.XtraEditors.Repository
             set { caption = value; if (OwnerEdit != null) OwnerEdit.Text = value; }
         }
         public HorzAlignment GlyphAlignment { get; set; }
-        public object ValueChecked { get; set; } = true;
-        public object ValueUnchecked { get; set; } = false;
     }
 
     public partial class RepositoryItemRadioGroup : RepositoryItem
@@ -226,7 +219,6 @@ namespace DevExpress.XtraEditors.Repository
 
     public partial class RepositoryItemMarqueeProgressBar : RepositoryItem
     {
-        public int MarqueeAnimationSpeed { get; set; } = 100;
         public bool ShowTitle { get; set; }
     }
 }

@@ -38,7 +38,6 @@ namespace DevExpress.XtraPrinting
 {
     public partial class XlsxExportOptions
     {
-        public string SheetName { get; set; } = "Sheet1";
     }
 
     public partial class XlsxExportOptionsEx : XlsxExportOptions
