@@ -144,6 +144,7 @@ Public Class DeliveryTests
         f = Open(type)
         Dim view = Grid(f)
         Assert.Equal(size, Program.Run(Function() CInt(view.Appearance.Row.Font.Size)))
+        Assert.True(Program.Run(Function() view.GridControl.Controls.OfType(Of DataGridView)().First().ColumnHeadersHeight > view.Appearance.HeaderPanel.Font.Height))
         Assert.Equal(CStr(size), Text(f, "txtFont"))
         Assert.Equal(CStr(size), Global.eDISV3.My.MySettings.Default.myFontSize_4)
     End Sub

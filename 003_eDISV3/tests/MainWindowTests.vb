@@ -72,7 +72,7 @@ Public Class MainWindowTests
     Public Sub ExportWritesTheActiveScreensRows(extension As String)
         Dim day As New Date(2004, 4, 4)
         Db.Execute("DELETE FROM TB_eDIS_JIS WHERE sheetno LIKE 'I4EXP%'")
-        Db.Execute("INSERT INTO TB_eDIS_JIS (sheetno, partno, startcsn, date_sys, parttype) VALUES ('I4EXP1', 'I4PART1', '1', @p0, 'COCKPIT'), ('I4EXP2', 'I4PART2', '2', @p0, 'COCKPIT')", day)
+        Db.Execute("INSERT INTO TB_eDIS_JIS (sheetno, partno, startcsn, date_sys, parttype) VALUES ('I4EXP1-MWX-1000001', 'I4PART1', '1', @p0, 'COCKPIT'), ('I4EXP2-MWX-1000002', 'I4PART2', '2', @p0, 'COCKPIT')", day)
         Dim report = JisReport(day)
         Assert.Equal(2, Program.Run(Function() report.GridView1.RowCount))
         Dim main = Program.Forms.frmMain
@@ -84,8 +84,8 @@ Public Class MainWindowTests
         Dim bytes = IO.File.ReadAllBytes(file)
         IO.File.Delete(file)
         Dim text = If(extension = ".pdf", PageText(bytes), Latin1.GetString(bytes))
-        Assert.Contains("I4EXP1", text)
-        Assert.Contains("I4EXP2", text)
+        Assert.Contains("I4EXP1-MWX-1000001", text)
+        Assert.Contains("I4EXP2-MWX-1000002", text)
         If extension = ".csv" Then Assert.Equal(3, text.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries).Length)
     End Sub
 
@@ -101,7 +101,8 @@ Public Class MainWindowTests
     Public Sub SkinAndGridOptionsAreSavedOnClose()
         Dim main = Program.SignIn()
         Try
-            Dim skins = Program.Run(Function() main.Ribbon.Controls.OfType(Of TabPage)().SelectMany(Function(p) p.Controls.OfType(Of ToolStrip)()).SelectMany(Function(s) s.Items.OfType(Of ToolStripDropDownButton)()).First(Function(b) TypeOf CType(b.Tag, DevExpress.XtraBars.BarItemLink).Item Is DevExpress.XtraBars.RibbonGalleryBarItem))
+            Dim skinsOf = Function(m As Global.eDISV3.frmMain) Program.Run(Function() m.Ribbon.Controls.OfType(Of TabPage)().SelectMany(Function(p) p.Controls.OfType(Of ToolStrip)()).SelectMany(Function(s) s.Items.OfType(Of ToolStripDropDownButton)()).First(Function(b) TypeOf CType(b.Tag, DevExpress.XtraBars.BarItemLink).Item Is DevExpress.XtraBars.RibbonGalleryBarItem))
+            Dim skins = skinsOf(main)
             Program.Run(Sub()
                             skins.ShowDropDown()
                             skins.DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text = "Summer").PerformClick()
@@ -115,6 +116,10 @@ Public Class MainWindowTests
             Program.Restart()
             Assert.Equal("Summer", Settings.Default.ApplicationSkinName)
             Assert.Equal(autoFilter, Settings.Default.sShowAutoFilterRow)
+            ' Started with the saved skin, the gallery still offers the default one.
+            skins = skinsOf(Program.SignIn())
+            Program.Run(Sub() skins.ShowDropDown())
+            Assert.Contains("DevExpress Style", Program.Run(Function() skins.DropDownItems.Cast(Of ToolStripItem)().Select(Function(i) i.Text).ToList()))
         Finally
             DevExpress.LookAndFeel.UserLookAndFeel.Default.SkinName = "DevExpress Style"
             Settings.Default.ApplicationSkinName = "DevExpress Style"

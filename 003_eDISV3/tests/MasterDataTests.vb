@@ -329,9 +329,10 @@ Public Class MasterDataTests
 
     <Fact>
     Public Sub J108ListsTheComponentMaster()
-        Db.Execute("INSERT INTO TB_eDIS_MASTER_COMPONENT (partno,partname,location,created_date) VALUES ('13-C108','Clip','L13','2013-01-19')")
+        Db.Execute("INSERT INTO TB_eDIS_MASTER_COMPONENT (partno,partname,location,created_date,partimage) VALUES ('13-C108','Clip','L13','2013-01-19',@p0)", Bmp(8, 6))
         Dim form = Open(Of Global.eDISV3.XtraForm26)(Function(m) m.BarButtonItem11)
         Dim row = RowOf(form.GridControl1, "partno", "13-C108")
+        Assert.Equal(New Size(8, 6), Program.Run(Function() CType(Cell(form.GridControl1, row, "partimage").Value, Image).Size))
         Assert.Equal({"Clip", "L13"}, {Column(form.GridControl1, "partname")(row), Column(form.GridControl1, "location")(row)})
         Assert.Equal("Part No", Program.Run(Function() form.GridView1.Columns("partno").Caption))
         Assert.Empty(Program.Messages)

@@ -58,6 +58,8 @@ Public Class ReportTests
         AddJis("6-P23E", 52, "2006-05-01", "COCKPIT", "2006-06-24 10:00")
         Dim form = SearchJis(New Date(2006, 6, 24), True, 2, True)
         Assert.Equal({"54", "53", "51"}, Column(form.GridView1, "csn_no"))
+        Dim sort = Program.Run(Function() form.RadioGroup1.Controls.Cast(Of Control)().Select(Function(c) c.Bounds).ToArray())
+        Assert.True(sort(1).Left >= sort(0).Right AndAlso sort(1).Right <= Program.Run(Function() form.RadioGroup1.Width))
         Assert.NotEqual(Color.Red, CellColor(form.GridView1, 1, "startcsn"))
         Assert.Equal(Color.Red, CellColor(form.GridView1, 2, "startcsn"))
     End Sub

@@ -38,6 +38,8 @@ Public Class SerialNumberTests
         Assert.Equal(2, Program.Run(Function() form.GridView1.RowCount))
         Dim plan = Db.Rows("SELECT serialno, model, parttype FROM TB_eDIS_PRODUCTION_ORDER_PLAN WHERE partno='I8-C43' ORDER BY id")
         Assert.Equal({code & "008", "Model I8-C43", "CONSOLE", code & "009", "Model I8-C43", "CONSOLE"}, plan.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray).ToArray())
+        Program.Run(Sub() form.cboPart.Text = "I8-NOPE")
+        Assert.Equal("", Program.Run(Function() form.txtPartCode.Text))
     End Sub
 
     <Fact>

@@ -68,7 +68,7 @@ namespace DevExpress.Skins
     /// <summary>Skins are looks: the manager only keeps the names that a skin gallery lists.</summary>
     public static partial class SkinManager
     {
-        internal static readonly List<string> SkinNames = new List<string> { "Light", "Dark", "Blue", "Black", "Silver" };
+        internal static readonly List<string> SkinNames = new List<string> { "DevExpress Style", "Light", "Dark", "Blue", "Black", "Silver" };
         public static void EnableFormSkins() { }
     }
 }

@@ -48,6 +48,13 @@ namespace DevExpress.XtraEditors
             if (!Environment.HasShutdownStarted) base.OnLayout(e);
         }
 
+        /// <summary>Focusing an MDI child activates it, as Windows' MDI does: its tab comes to the front.</summary>
+        public new bool Focus()
+        {
+            if (IsMdiChild) Activate();
+            return base.Focus();
+        }
+
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public FormBorderEffect FormBorderEffect { get; set; }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
@@ -71,10 +78,12 @@ namespace DevExpress.XtraEditors
         public static DialogResult Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon) => MessageBox.Show(owner, text, caption, buttons, icon);
     }
 
+    /// <summary>Label; by default it widens to fit its text.</summary>
     public partial class LabelControl : Label
     {
         public LabelControl()
         {
+            AutoSize = true;
             Appearance.Changed += (s, e) => Appearance.ApplyTo(this);
         }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
@@ -232,7 +241,7 @@ namespace DevExpress.XtraEditors
         /// <summary>The data row whose display text equals the editor's text, or Nothing.</summary>
         public object GetSelectedDataRow()
         {
-            if (SelectedIndex >= 0) return SelectedItem;
+            if (SelectedIndex >= 0 && string.Equals(GetItemText(SelectedItem), Text, StringComparison.OrdinalIgnoreCase)) return SelectedItem;
             foreach (object item in Items)
                 if (string.Equals(GetItemText(item), Text, StringComparison.OrdinalIgnoreCase)) return item;
             return null;
@@ -272,7 +281,7 @@ namespace DevExpress.XtraEditors
         public object StyleController { get; set; }
     }
 
-    /// <summary>Radio group: one RadioButton per item inside a panel; SelectedIndex is the checked one.</summary>
+    /// <summary>Radio group: one RadioButton per item, each in its share of the panel's width; SelectedIndex is the checked one.</summary>
     public partial class RadioGroup : Panel
     {
         int selectedIndex = -1;
@@ -291,11 +300,20 @@ namespace DevExpress.XtraEditors
             for (int i = 0; i < n; i++)
             {
                 int index = i;
-                var b = new RadioButton { Text = Properties.Items[i].Description, AutoSize = true, Checked = i == selectedIndex };
-                b.Location = new Point(4 + i * Math.Max(1, Width / Math.Max(1, n)), 2);
+                var b = new RadioButton { Text = Properties.Items[i].Description, Checked = i == selectedIndex };
                 b.CheckedChanged += (s, e) => { if (b.Checked) SelectedIndex = index; };
                 Controls.Add(b);
             }
+        }
+        void PlaceButtons()
+        {
+            int n = Controls.Count;
+            for (int i = 0; i < n; i++) Controls[i].SetBounds(4 + i * (Width - 4) / n, 0, (Width - 4) / n, Height);
+        }
+        protected override void OnLayout(LayoutEventArgs e)
+        {
+            base.OnLayout(e);
+            PlaceButtons();
         }
         public int SelectedIndex
         {

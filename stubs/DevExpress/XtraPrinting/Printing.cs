@@ -148,12 +148,16 @@ namespace DevExpress.XtraPrinting
             PdfFonts.Install();
             const double margin = 30, lineHeight = 12;
             var doc = new PdfDocument();
-            var font = new XFont("Sans", 7);
-            var boldFont = new XFont("Sans", 7, XFontStyleEx.Bold);
             var all = new[] { Headers.Cast<object>().ToArray() }.Concat(Rows).Select(r => r.Select(Text).ToArray()).ToList();
             int columns = Headers.Length;
-            var weights = Enumerable.Range(0, columns).Select(c => (double)Math.Max(3, all.Take(200).Max(r => c < r.Length ? Math.Min(r[c].Length, 40) : 0))).ToArray();
-            double pageWidth = 842, pageHeight = 595, usable = pageWidth - 2 * margin, total = Math.Max(1, weights.Sum());
+            double pageWidth = 842, pageHeight = 595, usable = pageWidth - 2 * margin;
+            // Each column as wide as its widest text; where they don't fit, a smaller font keeps every value whole.
+            var measure = XGraphics.CreateMeasureContext(new XSize(pageWidth, pageHeight), XGraphicsUnit.Point, XPageDirection.Downwards);
+            var bold7 = new XFont("Sans", 7, XFontStyleEx.Bold);
+            var weights = Enumerable.Range(0, columns).Select(c => all.Max(r => c < r.Length ? measure.MeasureString(r[c], bold7).Width : 0) + 3).ToArray();
+            double total = Math.Max(1, weights.Sum()), size = 7 * Math.Min(1, usable / total);
+            var font = new XFont("Sans", size);
+            var boldFont = new XFont("Sans", size, XFontStyleEx.Bold);
             var widths = weights.Select(w => usable * w / total).ToArray();
             XGraphics g = null;
             double y = pageHeight;
@@ -185,9 +189,7 @@ namespace DevExpress.XtraPrinting
         {
             for (int c = 0; c < widths.Length && c < cells.Length; c++)
             {
-                var text = cells[c];
-                while (text.Length > 1 && g.MeasureString(text, font).Width > widths[c] - 2) text = text.Substring(0, text.Length - 1);
-                g.DrawString(text, font, XBrushes.Black, x + 1, y + 9);
+                g.DrawString(cells[c], font, XBrushes.Black, x + 1, y + 9);
                 x += widths[c];
             }
         }
