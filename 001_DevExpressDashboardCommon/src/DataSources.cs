@@ -56,14 +56,15 @@ namespace DevExpress.DashboardCommon {
 			return table;
 		}
 		public DataRow[] GetData(string dataMember) {
-			return GetTable(dataMember).Select(Filter);
+			DataTable table = GetTable(dataMember);
+			return table.Select(Filter).OrderBy(table.Rows.IndexOf).ToArray();
 		}
 		public void CreateFileStorage(string dataMember, string fileName, CreateFileStorageContext context) {
 			if(context.Parameters != null)
 				Fill(context.Parameters);
 			string filter = string.Join(" And ", new[] { Filter, context.FilterString }.Where(f => !string.IsNullOrEmpty(f)).Select(f => "(" + f + ")"));
 			DataTable table = GetTable(dataMember);
-			ExtractDataFlowStorage.Write(fileName, table, table.Select(filter), context);
+			ExtractDataFlowStorage.Write(fileName, table, table.Select(filter).OrderBy(table.Rows.IndexOf), context);
 		}
 		public XElement SaveToXml() {
 			var element = new XElement(XmlElementName);

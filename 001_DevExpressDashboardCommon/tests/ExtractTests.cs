@@ -1,5 +1,6 @@
 using System;
 using System.ComponentModel;
+using System.Data;
 using System.IO;
 using System.Linq;
 using System.Threading;
@@ -48,6 +49,19 @@ namespace DevExpress.DashboardCommon.Tests {
 				Assert.Equal(new[] { "Region", "Amount" }, storage.Select(c => c.Name));
 				Assert.Equal(new[] { new object[] { "South", 20m }, new object[] { "North", 30m } }, storage.GetRows());
 			}
+			var table = new DataTable("Sales");
+			table.Columns.Add("Region", typeof(string));
+			table.Columns.Add("Amount", typeof(decimal));
+			table.Rows.Add("North", 120.5m);
+			table.Rows.Add("South", 80m);
+			table.Rows.Add("East", 200m);
+			table.Rows.Add("North", 45m);
+			var source = new DashboardExtractDataSource(Data.TempFile()) { Filter = "[Region]='North' Or [Amount]>150" };
+			ExtractDataFlowStorage.Write(source.FileName, table);
+			Assert.Equal(new[] { new object[] { "North", 120.5m }, new object[] { "East", 200m }, new object[] { "North", 45m } }, source.GetData("Sales").Select(r => r.ItemArray));
+			Assert.True(ExtractDataSourceHelper.CreateExtractFile(file, source, "Sales", Context(waitForm)));
+			using(ExtractDataFlowStorage storage = ExtractDataFlowStorage.Create(file))
+				Assert.Equal(new[] { new object[] { "North", 120.5m }, new object[] { "East", 200m } }, storage.GetRows());
 		}
 
 		[Fact]
