@@ -314,7 +314,8 @@ Public Class XtraForm1
                                 ' any rows already inserted stay.
                                 orderdate1 = Convert.ToDateTime(orderdate)
                             Catch ex As Exception
-                                XtraMessageBox.Show(ex.Message.ToString() & " " & orderdate1)
+                                XtraMessageBox.Show(ex.Message.ToString() & " " & orderdate)
+                                SplashScreenManager.CloseForm(False)
                                 Exit Sub
                             End Try
                             qty = GridView1.GetRowCellValue(rows, GridView1.Columns(col)).ToString()

@@ -64,7 +64,7 @@ Public Class XtraForm10
         ' This replaces the field's initial value. sbAdd_Click adds rows to this table and the
         ' grid displays them.
         table = New DataTable
-        table.Columns.Add("id", GetType(String))
+        table.Columns.Add("id", GetType(Integer))
         table.Columns.Add("model", GetType(String))
         table.Columns.Add("partno", GetType(String))
         table.Columns.Add("partname", GetType(String))

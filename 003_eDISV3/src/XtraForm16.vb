@@ -58,6 +58,7 @@ Public Class XtraForm16
         GridView1.Appearance.GroupFooter.Font = New Font("宋体", Convert.ToSingle(txtFont.Text))
 
         GridView1.BestFitColumns()
+        Timer1.Enabled = False
         ' The saved value "1" maps to Checked. The change raises CheckedChanged, which does the
         ' first load when online. With "0", the box stays unchecked, so no event fires and the
         ' grid starts empty.

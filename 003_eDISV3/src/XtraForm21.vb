@@ -75,6 +75,7 @@ Public Class XtraForm21
         '************************************************************************
         'AUTO REFRESH ทุกๆ 5 วินาที
         ComboBoxEdit2.SelectedIndex = 0
+        Timer1.Enabled = False
 
         ' Setting Checked to True raises CheckedChanged, which starts the timer, saves the setting
         ' and runs the first search.

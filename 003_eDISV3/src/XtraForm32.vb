@@ -180,7 +180,7 @@ Public Class XtraForm32
         Try
             ' Row 0 is the header row. The upload runs only when its first cell reads DATE and its
             ' tenth reads DETAILS, compared case-insensitively.
-            If (GridView1.DataRowCount > 0 And GridView1.GetRowCellValue(0, "F1").ToString.ToUpper = "DATE" And GridView1.GetRowCellValue(0, "F10").ToString.ToUpper = "DETAILS") = True Then
+            If (GridView1.DataRowCount > 0 AndAlso GridView1.GetRowCellValue(0, "F1").ToString.ToUpper = "DATE" AndAlso GridView1.GetRowCellValue(0, "F10").ToString.ToUpper = "DETAILS") = True Then
 
                 Dim columnCount As Integer = GridView1.Columns.Count
 

@@ -816,7 +816,7 @@ Public Class XtraForm39
             lbConnect.BackColor = System.Drawing.Color.Green
         End If
     End Sub
-    Private Sub txtFont_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtFont_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtFont.KeyPress
         With e
             If .KeyChar = Chr(13) Then
                 sbFont.PerformClick()

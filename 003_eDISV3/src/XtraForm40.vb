@@ -66,6 +66,7 @@ Public Class XtraForm40
         GridView1.Appearance.GroupFooter.Font = New Font("宋体", Convert.ToSingle(Me.txtFont.Text))
 
         GridView1.BestFitColumns()
+        Timer1.Enabled = False
 
         ' Runs after the fonts are set, because a stored value of 1 raises CheckedChanged and
         ' loads and best-fits the grid straight away; 0 matches the default state and raises

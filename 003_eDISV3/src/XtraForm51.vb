@@ -254,7 +254,7 @@ Public Class XtraForm51
 
         Try
             ' Row 0 must be the header, with 'PLANT' in F1. Otherwise nothing is written.
-            If Me.GridView1.DataRowCount > 0 And Me.GridView1.GetRowCellValue(0, "F1").ToString.ToUpper = "PLANT" Then
+            If Me.GridView1.DataRowCount > 0 AndAlso Me.GridView1.GetRowCellValue(0, "F1").ToString.ToUpper = "PLANT" Then
 
                 Dim FindSpaceError As Int16 = 0
                 ' Checks every data row before any write. One F5 value that is not exactly

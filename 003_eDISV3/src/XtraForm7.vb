@@ -554,7 +554,7 @@ Public Class XtraForm7
         GridView1.GroupSummary.Clear()
         GridView1.BestFitColumns()
         ' Sorting the running number descending puts the newest plan at the top.
-        GridView1.Columns("id").SortOrder = SortOrder.Descending
+        GridView1.Columns("id").SortOrder = DevExpress.Data.ColumnSortOrder.Descending
         For i As Integer = 0 To GridView1.Columns.Count - 1
             GridView1.Columns(i).OptionsFilter.FilterPopupMode = DevExpress.XtraGrid.Columns.FilterPopupMode.CheckedList
         Next
@@ -739,7 +739,7 @@ Public Class XtraForm7
             lbConnect.BackColor = Color.Green
         End If
     End Sub
-    Private Sub txtFont_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtFont_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtFont.KeyPress
         Dim key As KeyPressEventArgs = e
         If key.KeyChar = ChrW(Keys.Enter) Then
             sbFont.PerformClick()
@@ -801,7 +801,7 @@ R1:
                     check1 = ttrim
                     GridControl1.DataSource = GetTable1()
                     SettingGridview1()
-                    GridView1.Columns(0).SortOrder = SortOrder.Descending
+                    GridView1.Columns(0).SortOrder = DevExpress.Data.ColumnSortOrder.Descending
                     GridView1.BestFitColumns()
                     Try
                         ' Component usage is written only after the order row is committed and the

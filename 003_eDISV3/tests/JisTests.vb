@@ -85,7 +85,11 @@ Public Class JisTests
         Program.Run(Sub() Find(Of Button)(form, "sbImport").PerformClick())
         form = OpenWorkbook("COCKPIT", Workbook(".xlsx", Header, Line("E5-S2", "jis-ep", "AB0002", "E5-A1")))
         Program.Run(Sub() Find(Of Button)(form, "sbImport").PerformClick())
-        Assert.Equal({"Format Error!", "มี PullCode ไม่ตรงกับ 'JIS-EP' " & vbNewLine & "กรุณาตรวจสอบ"}, Program.Messages)
+        Program.Run(Sub()
+                        Find(Of Button)(form, "sbClear").PerformClick()
+                        Find(Of Button)(form, "sbImport").PerformClick()
+                    End Sub)
+        Assert.Equal({"Format Error!", "มี PullCode ไม่ตรงกับ 'JIS-EP' " & vbNewLine & "กรุณาตรวจสอบ", "Format Error!"}, Program.Messages)
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM TB_eDIS_JIS WHERE sheetno LIKE 'E5-%'")))
         Program.Run(Sub() form.Close())
     End Sub

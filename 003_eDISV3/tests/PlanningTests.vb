@@ -109,7 +109,8 @@ Public Class PlanningTests
             ("Bad", {New Object() {"No", "Model", "Name", "Part", "05-XX-2024"}, New Object() {1.0, "M87", "FG 87", "12-P87C", 3.0}}),
             ("Text", {New Object() {"No", "Model", "Name", "Part", "05-03-2024", "06-03-2024"}, New Object() {1.0, "M87", "FG 87", "12-P87D", "abc", 4.0}})))
         Program.Run(Sub() form.sbImport.PerformClick())
-        Assert.Single(Program.Messages)
+        Assert.EndsWith(" " & Column(form.GridView1, "F5")(0), Program.Messages.Single())
+        Assert.False(Program.Run(Function() Application.OpenForms.OfType(Of Global.eDISV3.WaitForm1)().Any()))
         Assert.Empty(Plans("12-P87"))
         Program.Run(Sub() form.ComboBox1.SelectedIndex = 1)
         Program.Messages.Clear()

@@ -66,7 +66,7 @@ Public Class ProductionTests
         Program.Scan(sn, code & "X0001")
         Assert.Equal("บันทึกเรียบร้อย", Program.Run(Function() status.Text))
         Assert.Equal("", Program.Run(Function() sn.Text))
-        Assert.Contains(code & "X0001", Column(View(form, "GridControl1"), "serialno"))
+        Assert.Equal(code & "X0001", Column(View(form, "GridControl1"), "serialno")(0))
         Dim order = Db.Rows("SELECT partno, model, parttype FROM TB_eDIS_PRODUCTION_ORDER_PLAN WHERE serialno=@p0", code & "X0001").Rows(0)
         Assert.Equal({code & "-FG", "P9M", type}, order.ItemArray.Select(Function(v) CStr(v)))
         Dim week = Db.Scalar("SELECT weekno FROM TB_eQC_WEEK_MASTER WHERE startdate<=@p0 AND enddate>=@p0", Date.Today)
@@ -233,11 +233,11 @@ Public Class ProductionTests
     ' ---- J51/J56/J58/J60: font size ----
 
     ''' <summary>Sets a font size once the grids are filled (before that the screens fail on the missing columns).</summary>
-    Private Shared Function FontSize(form As Form, size As String) As Single
+    Private Shared Function FontSize(form As Form, size As String, Optional enter As Boolean = False) As Single
         Dim auto = Find(Of CheckEdit)(form, "CheckEdit1"), search = OnUi(form, Function() form.Controls.Find("sbSearch", True).FirstOrDefault())
         If search Is Nothing Then Program.Run(Sub() auto.Checked = True) Else Click(form, "sbSearch")
         Program.Run(Sub() Find(Of Control)(form, "txtFont").Text = size)
-        Click(form, "sbFont")
+        If enter Then Program.Press(Find(Of Control)(form, "txtFont"), Keys.Enter) Else Click(form, "sbFont")
         If search Is Nothing Then Program.Run(Sub() auto.Checked = False)
         Return Program.Run(Function() View(form, "GridControl1").Appearance.Row.Font.Size)
     End Function
@@ -247,6 +247,7 @@ Public Class ProductionTests
         Program.OpenMenu(Function(m) m.NavBarItem41)
         Assert.Equal(14, FontSize(Program.Forms.XtraForm7, "14"))
         Assert.Equal("14", Global.eDISV3.My.MySettings.Default.myFontSize_7)
+        Assert.Equal(15, FontSize(Program.Forms.XtraForm7, "15", enter:=True))
     End Sub
 
     <Fact>
@@ -254,6 +255,7 @@ Public Class ProductionTests
         Program.OpenMenu(Function(m) m.NavBarItem7)
         Assert.Equal(12, FontSize(Program.Forms.XtraForm39, "12"))
         Assert.Equal("12", Global.eDISV3.My.MySettings.Default.myFontSize_7)
+        Assert.Equal(13, FontSize(Program.Forms.XtraForm39, "13", enter:=True))
     End Sub
 
     ' ---- J57/J59: the live open-order list ----
@@ -280,13 +282,17 @@ Public Class ProductionTests
 
     <Fact>
     Public Sub J57_CockpitLiveOrderList()
+        Global.eDISV3.My.MySettings.Default.myRefresh_16 = "0"
         Program.OpenMenu(Function(m) m.NavBarItem42)
+        Assert.False(Program.Run(Function() Program.Forms.XtraForm16.Timer1.Enabled))
         LiveOrders(Program.Forms.XtraForm16, "P9CL", "COCKPIT")
     End Sub
 
     <Fact>
     Public Sub J59_ConsoleLiveOrderList()
+        Global.eDISV3.My.MySettings.Default.myRefresh_16 = "0"
         Program.OpenMenu(Function(m) m.NavBarItem8)
+        Assert.False(Program.Run(Function() Program.Forms.XtraForm40.Timer1.Enabled))
         LiveOrders(Program.Forms.XtraForm40, "P9KL", "CONSOLE")
     End Sub
 

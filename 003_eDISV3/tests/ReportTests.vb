@@ -164,6 +164,9 @@ Public Class ReportTests
         Program.Run(Sub() form.CheckEdit1.Checked = False)
         Assert.Equal("0", Global.eDISV3.My.MySettings.Default.myRefresh_21)
         Assert.False(Program.Run(Function() form.Timer1.Enabled))
+        Program.Run(Sub() form.Close())
+        form = Summary(New Date(2006, 6, 26), 0)
+        Assert.False(Program.Run(Function() form.Timer1.Enabled))
     End Sub
 
     <Fact>

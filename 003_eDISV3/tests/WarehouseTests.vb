@@ -27,6 +27,12 @@ Public Class WarehouseTests
         Dim stock = Db.Rows("SELECT partno,partname,partcode,model,parttype,status_delivery FROM TB_eDIS_FGSTOCK WHERE serialno='Q11C73A0001'")
         Assert.Equal({"11-P73", "FG 73", "Q11C73", "M73", "COCKPIT", "False"}, stock.Rows(0).ItemArray.Select(Function(v) v.ToString()))
         Assert.True(CBool(Db.Scalar("SELECT status_fgstock FROM TB_eDIS_PRODUCTION_ORDER_PLAN WHERE serialno='Q11C73A0001'")))
+        For n = 2 To 11
+            Db.Execute("INSERT INTO TB_eDIS_PRODUCTION_ORDER_PLAN (serialno,partno) VALUES (@p0,'11-P73')", "Q11C73A" & n.ToString("0000"))
+            Program.Scan(form.txtSN, "Q11C73A" & n.ToString("0000"))
+        Next
+        Dim ids = Column(form.GridView1, "id").Select(Function(i) CInt(i)).ToList()
+        Assert.Equal(ids.OrderByDescending(Function(i) i), ids)
     End Sub
 
     <Fact>
@@ -261,7 +267,11 @@ Public Class WarehouseTests
         Dim form = LoadCsv("L_11-P83F_B_3_11-B83F_K,,,,L_11-P83F_B_3_11-B83F_K,,,,,")
         Program.Messages.Clear()
         Program.Run(Sub() form.sbImport.PerformClick())
-        Assert.Equal({"Format Error!"}, Program.Messages)
+        Program.Run(Sub()
+                        form.sbClear.PerformClick()
+                        form.sbImport.PerformClick()
+                    End Sub)
+        Assert.Equal({"Format Error!", "Format Error!"}, Program.Messages)
         Assert.Null(Rm("id", "L_11-P83F_B_3_11-B83F_K"))
     End Sub
 
