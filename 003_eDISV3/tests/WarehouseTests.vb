@@ -226,6 +226,11 @@ Public Class WarehouseTests
         Program.Scan(form.txtQty, "5")
         Assert.Equal("Box No.ซ้ำในระบบ!", Program.Run(Function() form.lbStatus.Text))
         Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM TB_eDIS_RMSTOCK WHERE boxno='11-B81D'")))
+        Program.Messages.Clear()
+        Program.Run(Sub() form.txtBoxNo.Text = "11-B81Q")
+        Program.Scan(form.txtQty, "abc")
+        Assert.StartsWith("Error converting data type nvarchar to float.", Program.Messages.Single())
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM TB_eDIS_RMSTOCK WHERE boxno='11-B81Q'")))
     End Sub
 
     ' ---- 7.3 stock CSV

@@ -88,10 +88,11 @@ sealed class Engine : IDisposable
     {
         var map = new Dictionary<string, Kind>(StringComparer.OrdinalIgnoreCase);
         using var c = cn.CreateCommand();
-        c.CommandText = "SELECT p.name, p.type FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type = 'table'";
+        c.CommandText = "SELECT p.name, p.type, m.name FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type = 'table'";
         using var r = c.ExecuteReader();
         while (r.Read())
         {
+            map[r.GetString(2) + "." + r.GetString(0)] = KindOf(r.GetString(1));
             // Parameters are converted alike for every numeric type, so those kinds do not conflict.
             var k = KindOf(r.GetString(1)) is Kind.BigInt or Kind.Float or Kind.Decimal ? Kind.Int : KindOf(r.GetString(1));
             map[r.GetString(0)] = map.TryGetValue(r.GetString(0), out var had) && had != k ? Kind.Unknown : k;
@@ -114,6 +115,29 @@ sealed class Engine : IDisposable
     }
 
     static Kind KindOfColumn(string name) => name != null && columnKinds.TryGetValue(name, out var k) ? k : Kind.Unknown;
+
+    /// <summary>
+    /// Text stored into the numeric column table.column as SQL Server converts it (from varchar or nvarchar),
+    /// raising its conversion error where it does not convert; null for a column that is not numeric.
+    /// </summary>
+    public static object Numeric(string s, string column, string from)
+    {
+        const NumberStyles Plain = NumberStyles.AllowLeadingWhite | NumberStyles.AllowTrailingWhite | NumberStyles.AllowLeadingSign;
+        var kind = KindOfColumn(column);
+        switch (kind)
+        {
+            case Kind.Int or Kind.BigInt:
+                return s.Trim() == "" ? 0L : long.TryParse(s, Plain, Inv, out var l) ? l
+                    : throw new FormatException($"Conversion failed when converting the {from} value '{s}' to data type {(kind == Kind.Int ? "int" : "bigint")}.");
+            case Kind.Float:
+                return s.Trim() == "" ? 0d : double.TryParse(s, NumberStyles.Float, Inv, out var d) ? d
+                    : throw new FormatException($"Error converting data type {from} to float.");
+            case Kind.Decimal:
+                return decimal.TryParse(s, Plain | NumberStyles.AllowDecimalPoint, Inv, out var m) ? (double)m
+                    : throw new FormatException($"Error converting data type {from} to numeric.");
+            default: return null;
+        }
+    }
 
     public static DateTime? ParseDate(string s) =>
         DateTime.TryParseExact(s.Trim(), DateFormats, Inv, DateTimeStyles.None, out var d)
@@ -167,7 +191,12 @@ sealed class Engine : IDisposable
         using var c = cn.CreateCommand();
         c.CommandText = sql;
         foreach (var (name, v) in args)
-            c.Parameters.AddWithValue(name, Bind(v, KindOfColumn(targets.GetValueOrDefault(name))));
+        {
+            // A stored value's target is table.column: its text must convert to a numeric column's type.
+            var col = targets.GetValueOrDefault(name);
+            var value = col != null && col.Contains('.') && v is string s ? Numeric(s, col, "nvarchar") ?? v : v;
+            c.Parameters.AddWithValue(name, Bind(value, KindOfColumn(col)));
+        }
         var res = new Result();
         using (var r = c.ExecuteReader())
         {

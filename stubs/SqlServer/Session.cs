@@ -191,6 +191,8 @@ sealed class Session(TcpClient client, Login login)
         (new(@"UNIQUE constraint failed: (\w+)"), 2627, "Violation of UNIQUE KEY constraint. Cannot insert duplicate key in object 'dbo.$1'."),
         (new(@"duplicate column name: (.+)"), 2705, "Column names in each table must be unique. Column name '$1' is specified more than once."),
         (new(@"parameters: (@\w+)"), 137, "Must declare the scalar variable \"$1\"."),
+        (new(@"(?s)^Conversion failed when converting .*"), 245, "$0"),
+        (new(@"^Error converting data type .*"), 8114, "$0"),
     ];
 
     /// <summary>SQL Server's error number and text for an SQLite failure where one is known.</summary>

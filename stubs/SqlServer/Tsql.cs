@@ -178,7 +178,11 @@ static class Tsql
 
     static readonly HashSet<string> Comparisons = ["=", "<>", "!=", "<", ">", "<=", ">="];
 
-    /// <summary>Parameter → column for "col op @p", "@p op col", "col BETWEEN @a AND @b" and INSERT (cols) VALUES (@p...).</summary>
+    /// <summary>
+    /// Parameter → column for "col op @p", "@p op col", "col BETWEEN @a AND @b"; → table.column for a value that
+    /// INSERT (cols) VALUES (...) or UPDATE ... SET col = ... stores, where a text literal into a numeric
+    /// column becomes the number SQL Server converts it to (or raises its conversion error).
+    /// </summary>
     static Dictionary<string, string> Targets(List<Tok> t)
     {
         var map = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
@@ -193,14 +197,24 @@ static class Tsql
             else if (i >= 4 && t[i - 1].Is("AND") && t[i - 3].Is("BETWEEN") && t[i - 4].IsIdent) col = t[i - 4];
             if (col != null) map[t[i].Text] = col.Value.Bare;
         }
-        int values = t.FindIndex(x => x.Is("VALUES")), open = t.FindIndex(x => x.Is("("));
+        int values = t.FindIndex(x => x.Is("VALUES")), open = t.FindIndex(x => x.Is("(")), set = t.FindIndex(x => x.Is("SET"));
+        var stored = new List<(int At, string Column)>();
         if (Is(t, 0, "INSERT") && open >= 0 && open < values && Is(t, values + 1, "("))
         {
             var cols = Items(t, open + 1, Close(t, open));
-            var vals = Items(t, values + 2, Close(t, values + 1));
-            for (int i = 0; i < Math.Min(cols.Count, vals.Count); i++)
-                if (vals[i] is [{ Kind: T.Param } p] && cols[i] is [var c]) map[p.Text] = c.Bare;
+            for (int i = values + 2, n = 0; i < Close(t, values + 1); i = t[i].Is("(") ? Close(t, i) + 1 : i + 1)
+                if (t[i].Is(",")) n++;
+                else if ((t[i - 1].Is("(") || t[i - 1].Is(",")) && (t[i + 1].Is(",") || t[i + 1].Is(")")) && n < cols.Count && cols[n] is [var c])
+                    stored.Add((i, t[open - 1].Bare + "." + c.Bare));
         }
+        if (Is(t, 0, "UPDATE") && set > 0)
+            for (int i = set + 1; i + 2 < t.Count && !t[i].Is("WHERE"); i = t[i].Is("(") ? Close(t, i) + 1 : i + 1)
+                if ((t[i - 1].Is("SET") || t[i - 1].Is(",")) && t[i].IsIdent && t[i + 1].Is("=") && (i + 3 == t.Count || t[i + 3].Is(",") || t[i + 3].Is("WHERE")))
+                    stored.Add((i + 2, t[set - 1].Bare + "." + t[i].Bare));
+        foreach (var (at, column) in stored)
+            if (t[at].Kind == T.Param) map[t[at].Text] = column;
+            else if (t[at].Kind == T.Str && Engine.Numeric(t[at].Text[1..^1].Replace("''", "'"), column, "varchar") is { } n)
+                t[at] = new(T.Num, Convert.ToString(n, System.Globalization.CultureInfo.InvariantCulture));
         return map;
     }
 
