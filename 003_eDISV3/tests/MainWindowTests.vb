@@ -118,8 +118,14 @@ Public Class MainWindowTests
             Assert.Equal(autoFilter, Settings.Default.sShowAutoFilterRow)
             ' Started with the saved skin, the gallery still offers the default one.
             skins = skinsOf(Program.SignIn())
-            Program.Run(Sub() skins.ShowDropDown())
-            Assert.Contains("DevExpress Style", Program.Run(Function() skins.DropDownItems.Cast(Of ToolStripItem)().Select(Function(i) i.Text).ToList()))
+            ' The gallery fills its list as it opens; it is closed again, so no later window command reaches it.
+            Dim offered = Program.Run(Function()
+                                          skins.ShowDropDown()
+                                          Dim texts = skins.DropDownItems.Cast(Of ToolStripItem)().Select(Function(i) i.Text).ToList()
+                                          skins.HideDropDown()
+                                          Return texts
+                                      End Function)
+            Assert.Contains("DevExpress Style", offered)
         Finally
             DevExpress.LookAndFeel.UserLookAndFeel.Default.SkinName = "DevExpress Style"
             Settings.Default.ApplicationSkinName = "DevExpress Style"
