@@ -5,6 +5,7 @@ using System;
 using System.ComponentModel;
 using System.Data;
 using System.Drawing;
+using System.Reflection;
 using System.Windows.Forms;
 using DevExpress.LookAndFeel;
 using DevExpress.Utils;
@@ -97,10 +98,56 @@ namespace DevExpress.XtraEditors
         public new ContentAlignment TextAlign { get; set; }
     }
 
+    /// <summary>
+    /// Mono lays a control's text out by the font's height, but a line that holds Thai letters takes them
+    /// from the fallback font and is taller. A button then shows no caption where the whole line does not
+    /// fit inside its border (its TextBoxControl flag), a combo box draws an item only where the whole line
+    /// fits its row (LineLimit), and the text box of a combo's field, pinned to the font's height, cuts the
+    /// line at its foot. Mono offers no setting for these, so its own fields are set here.
+    /// </summary>
+    internal static class ThaiText
+    {
+        const string ThaiLetter = "ก";
+        static readonly FieldInfo buttonTextFlags = typeof(ButtonBase).GetField("text_format_flags", BindingFlags.NonPublic | BindingFlags.Instance);
+        static readonly FieldInfo comboTextBox = typeof(ComboBox).GetField("textbox_ctrl", BindingFlags.NonPublic | BindingFlags.Instance);
+        static readonly PropertyInfo textTopMargin = typeof(TextBoxBase).GetProperty("TopMargin", BindingFlags.NonPublic | BindingFlags.Instance);
+
+        /// <summary>The button draws its caption whole and unclipped, placed as before.</summary>
+        internal static void ShowWhole(ButtonBase button) =>
+            buttonTextFlags?.SetValue(button, ((TextFormatFlags)buttonTextFlags.GetValue(button) & ~TextFormatFlags.TextBoxControl) | TextFormatFlags.NoClipping);
+
+        /// <summary>The combo box draws its items in rows as high as a Thai line, and its field's line is raised into its text box.</summary>
+        internal static void ShowWhole(ComboBox combo)
+        {
+            combo.DrawMode = DrawMode.OwnerDrawFixed;
+            combo.DrawItem += (s, e) =>
+            {
+                e.DrawBackground();
+                if (e.Index >= 0)
+                    TextRenderer.DrawText(e.Graphics, combo.GetItemText(combo.Items[e.Index]), e.Font, e.Bounds,
+                        combo.Enabled ? e.ForeColor : SystemColors.GrayText, TextFormatFlags.VerticalCenter | TextFormatFlags.NoPrefix | TextFormatFlags.NoClipping);
+                e.DrawFocusRectangle();
+            };
+            combo.FontChanged += (s, e) => Fit(combo);
+            combo.DropDownStyleChanged += (s, e) => Fit(combo);
+            Fit(combo);
+        }
+
+        static void Fit(ComboBox combo)
+        {
+            int line = TextRenderer.MeasureText(ThaiLetter, combo.Font).Height;
+            combo.ItemHeight = line;
+            if (comboTextBox?.GetValue(combo) is TextBox box)
+                textTopMargin?.SetValue(box, (int)Math.Floor((combo.Font.Height - line) / 2.0));
+        }
+    }
+
+    /// <summary>Button; shows its caption whole, Thai included (<see cref="ThaiText"/>).</summary>
     public partial class SimpleButton : Button
     {
         public SimpleButton()
         {
+            ThaiText.ShowWhole(this);
             Appearance.Changed += (s, e) => Appearance.ApplyTo(this);
         }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
@@ -193,6 +240,7 @@ namespace DevExpress.XtraEditors
     {
         public ComboBoxEdit()
         {
+            ThaiText.ShowWhole(this);
             Properties = new RepositoryItemComboBox { OwnerEdit = this };
             Properties.Items.Owner = this;
         }
@@ -214,7 +262,7 @@ namespace DevExpress.XtraEditors
     /// <summary>Look-up editor on a ComboBox bound to Properties.DataSource.</summary>
     public partial class LookUpEdit : ComboBox
     {
-        public LookUpEdit() { Properties = new RepositoryItemLookUpEdit { OwnerEdit = this }; }
+        public LookUpEdit() { ThaiText.ShowWhole(this); Properties = new RepositoryItemLookUpEdit { OwnerEdit = this }; }
         public RepositoryItemLookUpEdit Properties { get; }
         public event EventHandler EditValueChanged;
         bool binding;
