@@ -21,6 +21,9 @@ Public Module Program
         Dim port = Environment.GetEnvironmentVariable("EDIS_SQL_PORT")
         If port IsNot Nothing Then Global.eDISV3.My.MySettings.Default.iConnect = Db.ConnectionString
         Dim ready As New ManualResetEvent(False)
+        ' The test run ends the program before its process exits, as Stop does, so Mono does not abort its
+        ' thread at exit, mid-paint.
+        If uiThread Is Nothing Then AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() [Stop]()
         uiThread = New Thread(
             Sub()
                 marshal = New Control()
