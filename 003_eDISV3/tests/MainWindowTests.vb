@@ -118,11 +118,12 @@ Public Class MainWindowTests
             Assert.Equal(autoFilter, Settings.Default.sShowAutoFilterRow)
             ' Started with the saved skin, the gallery still offers the default one.
             skins = skinsOf(Program.SignIn())
-            ' The gallery fills its list as it opens; it is closed again, so no later window command reaches it.
+            ' The gallery fills its list as it opens. Choosing the default skin closes it as a user's click does; closed by
+            ' HideDropDown, Mono kept it as the keyboard capture, and the next program's clicks reached it from another thread.
             Dim offered = Program.Run(Function()
                                           skins.ShowDropDown()
                                           Dim texts = skins.DropDownItems.Cast(Of ToolStripItem)().Select(Function(i) i.Text).ToList()
-                                          skins.HideDropDown()
+                                          skins.DropDownItems.Cast(Of ToolStripItem)().FirstOrDefault(Function(i) i.Text = "DevExpress Style")?.PerformClick()
                                           Return texts
                                       End Function)
             Assert.Contains("DevExpress Style", offered)
