@@ -32,8 +32,9 @@ sql=$!
 trap 'kill $sql 2>/dev/null; rm -rf "$run"' EXIT
 for _ in $(seq 100); do grep -q listening "$run/sql.log" && break; sleep 0.2; done
 grep -q listening "$run/sql.log" || { cat "$run/sql.log"; exit 1; }
-# One Xvfb display for the run; it picks a free display number itself.
-Xvfb -displayfd 3 -screen 0 1920x1080x24 -nolisten tcp 3> "$run/display" 2> "$run/xvfb.log" &
+# One Xvfb display for the run; it picks a free display number itself. -noreset: a server that resets when its
+# last client leaves refused the program's first connection, made just after such a client had left.
+Xvfb -displayfd 3 -screen 0 1920x1080x24 -nolisten tcp -noreset 3> "$run/display" 2> "$run/xvfb.log" &
 xvfb=$!
 trap 'kill $sql $xvfb 2>/dev/null; rm -rf "$run"' EXIT
 for _ in $(seq 100); do [ -s "$run/display" ] && break; sleep 0.1; done
