@@ -40,11 +40,13 @@ trap 'kill $sql $xvfb 2>/dev/null; rm -rf "$run"' EXIT
 for _ in $(seq 100); do [ -s "$run/display" ] && break; sleep 0.1; done
 export DISPLAY=":$(cat "$run/display")"
 # Each test project runs in a process of its own, so one's windows and dialogs don't meet another's.
+# Home and temp folders are the run's own: the tests' temp files have fixed names, and a parallel run
+# (EDIS_SQL_PORT) would otherwise overwrite or delete them.
 status=0
 for tests in 003_eDISV3/tests/bin/Debug/eDISV3.Tests.dll \
              001_DevExpressDashboardCommon/tests/bin/Debug/DevExpress.DashboardCommon.Tests.dll \
              002_DevExpressDashboardWin/tests/bin/Debug/DevExpress.DashboardWin.Tests.dll; do
-  HOME="$run/home" MONO_IOMAP=all mono "$runner" "$tests" \
+  HOME="$run/home" TMPDIR="$run" MONO_IOMAP=all mono "$runner" "$tests" \
     -noappdomain -parallel none || status=1
 done
 exit $status
