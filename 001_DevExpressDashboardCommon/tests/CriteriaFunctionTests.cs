@@ -89,14 +89,14 @@ namespace DevExpress.DashboardCommon.Tests {
 		}
 
 		[Fact]
-		public void DiscreteScaleStepsDatesByIntervalAndIntsByOne() {
+		public void DiscreteScaleStepsDatesByIntervalAndNumbersByOne() {
 			var dimension = new Dimension("Date") { DateTimeGroupInterval = DateTimeGroupInterval.Quarter };
 			Assert.Equal(new DateTime(2016, 2, 29), DiscreteScaleEmulator.NextValue(new DateTime(2015, 11, 30), dimension));
 			dimension.DateTimeGroupInterval = DateTimeGroupInterval.WeekOfYear;
 			Assert.Equal(new DateTime(2015, 12, 7), DiscreteScaleEmulator.NextValue(new DateTime(2015, 11, 30), dimension));
 			Assert.Equal(6, DiscreteScaleEmulator.NextValue(5, dimension));
 			Assert.Equal(1.5, DiscreteScaleEmulator.NextValue(1.5, null));
-			Assert.Throws<InvalidCastException>(() => DiscreteScaleEmulator.NextValue(1.5, dimension));
+			Assert.Equal(2.5, DiscreteScaleEmulator.NextValue(1.5, dimension));
 		}
 
 		[Fact]

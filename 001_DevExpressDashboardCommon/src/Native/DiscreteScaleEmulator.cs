@@ -18,6 +18,12 @@ namespace DevExpress.DashboardCommon.Native {
 			DateTimeGroupInterval groupInterval = dimension.DateTimeGroupInterval;
 			if(maxArgumentValue is DateTime)
 				return NextDateByGroupInterval((DateTime)maxArgumentValue, groupInterval);
+			if(maxArgumentValue is double)
+				return (double)maxArgumentValue + 1;
+			if(maxArgumentValue is long)
+				return (long)maxArgumentValue + 1;
+			if(maxArgumentValue is decimal)
+				return (decimal)maxArgumentValue + 1;
 			return (int)maxArgumentValue + 1;
 		}
 		internal static void PatchData(CalculatedSliceData hData, Dimension dimension) {
