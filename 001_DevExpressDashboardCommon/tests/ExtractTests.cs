@@ -122,7 +122,6 @@ namespace DevExpress.DashboardCommon.Tests {
 			CalculatedField field = Assert.Single(extract.CalculatedFields);
 			Assert.Equal(("Double", null, "[Amount] * 2"), (field.Name, field.DataMember, field.Expression));
 			IDashboardDataSource firstCopy = options.DataSource;
-			model.DataSource = firstCopy.ComponentName;
 			ExtractDataSourceHelper.ApplyExtractSourceSettings(extract, model, dataSources);
 			Assert.Same(firstCopy, options.DataSource);
 		}

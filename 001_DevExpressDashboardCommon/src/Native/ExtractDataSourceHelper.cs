@@ -87,7 +87,7 @@ namespace DevExpress.DashboardCommon.Native {
 		public static void ApplyExtractSourceSettings(DashboardExtractDataSource dataSource, IExtractDataSourceModel extractModel, IDataSourceInfoService dataSourceInfoService) {
 			if (!string.IsNullOrEmpty(extractModel.DataSource)) {
 				if (dataSource.ExtractSourceOptions.DataSource == null || 
-					extractModel.DataSource != dataSource.ExtractSourceOptions.DataSource.ComponentName ||
+					extractModel.DataSource + "(modified)" != dataSource.ExtractSourceOptions.DataSource.ComponentName ||
 					extractModel.DataMember != dataSource.ExtractSourceOptions.DataMember) {
 					dataSource.ExtractSourceOptions.DataMember = extractModel.DataMember;
 					dataSource.ExtractSourceOptions.DataSource = CreateCopy(dataSourceInfoService.GetDataSource(extractModel.DataSource), extractModel.DataMember);
