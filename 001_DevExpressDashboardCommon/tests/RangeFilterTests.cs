@@ -192,10 +192,10 @@ namespace DevExpress.DashboardCommon.Tests {
 		}
 
 		[Fact]
-		public void MapAdapterStoresItemsInReverseOrder() {
+		public void MapAdapterStoresItemsInListOrder() {
 			MapItem[] items = { new MapItem(), new MapItem(), new MapItem() };
 			var adapter = new MapFileDataAdapter(items);
-			Assert.Equal(Enumerable.Reverse(items), adapter.ViewerMapItems);
+			Assert.Equal(items, adapter.ViewerMapItems);
 			Assert.Equal(0, adapter.Items.UpdateLevel);
 		}
 

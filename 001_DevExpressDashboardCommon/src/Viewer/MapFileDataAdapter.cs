@@ -9,9 +9,9 @@ namespace DevExpress.DashboardCommon.Viewer {
 		}
 		public MapFileDataAdapter(IList<MapItem> items) : base() {
 			Items.BeginUpdate();
-			// Each item is inserted at index 0, so storage order reverses the list.
+			// Each item is appended, so storage order matches the list.
 			foreach(MapItem i in items)
-				Items.Insert(0, i);
+				Items.Add(i);
 			Items.EndUpdate();
 		}
 	}
