@@ -125,6 +125,7 @@ namespace DevExpress.DashboardWin.Tests {
 				}))
 					Ui.Find<Button>(file, b => b.Text == "...").PerformClick();
 				Assert.Equal(picked, page.FileName);
+				Assert.Equal(new[] { "source", "member", "changed", "changed", "changed" }, events);
 
 				page.ExtractCreationMode = ExtractCreationMode.DataSource;
 				page.DataSourceNames = new string[0];

@@ -131,9 +131,9 @@ namespace DevExpress.DashboardWin.DataSourceWizard {
 		protected virtual void OnTextEditFileNameButtonClick() {
 			openDialog.Filter = ExtractFileMask;
 			if(openDialog.ShowDialog() == DialogResult.OK) {
-				// A cancelled dialog leaves the file name as it was; the text is set directly, so
-				// this path does not go through FileName or raise Changed.
-				textEditFileName.Text = openDialog.FileName;
+				// A cancelled dialog leaves the file name as it was; a picked file is assigned
+				// through FileName, which raises Changed.
+				FileName = openDialog.FileName;
 			}
 		}
 		private void comboBoxChooseDataSource_SelectedIndexChanged(object sender, EventArgs e) {
