@@ -81,6 +81,7 @@ namespace DevExpress.DashboardWin.Tests {
 				control.Initialize(new DateTimePeriod { Start = new DateTime(2020, 3, 15, 10, 30, 0), End = null }, "Spring");
 				control.ApplyInterval(DateTimeInterval.Month);
 				Assert.Equal(0, changes);
+				Assert.Equal(("Spring", new DateTime(2020, 3, 1)), (control.Period.Name, control.Period.Start));
 
 				CheckBox end = Ui.Find<CheckBox>(control, c => c.Text == "End");
 				end.Checked = true;

@@ -20,7 +20,7 @@ namespace DevExpress.DashboardWin.Native {
 		public DevExpress.DashboardCommon.DateTimePeriod Period {
 			get {
 				if(period == null) { 
-					// Built lazily from the current limits when no change has been reported yet,
+					// Built lazily from the current limits when no change has been reported since they were loaded,
 					// so a freshly opened control still returns the default range.
 					period = new DashboardCommon.DateTimePeriod() { Start = startLimitControl.Limit, End = endLimitControl.Limit };
 					if(!string.IsNullOrEmpty(name))
@@ -56,12 +56,14 @@ namespace DevExpress.DashboardWin.Native {
 			// never raises PeriodChanged for a half-updated range.
 			startLimitControl.Initialize(period.Start);
 			endLimitControl.Initialize(period.End);
+			this.period = null;
 			SubscribeEvents();
 		}
 		public void ApplyInterval(DateTimeInterval interval) {
 			UnsubscribeEvents();
 			startLimitControl.ApplyDateTimeInterval(interval);
 			endLimitControl.ApplyDateTimeInterval(interval);
+			period = null;
 			SubscribeEvents();
 		}
 		void SubscribeEvents() {
