@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports DevExpress.XtraGrid
 Imports DevExpress.XtraGrid.Views.Grid
 
-''' <summary>The assembly, E-Test and component label screens: menus 5.9-5.13 and Key E-Test, jobs J67-J72.</summary>
+''' <summary>The assembly, E-Test and component label screens: menus 5.9-5.13 and Key E-Test.</summary>
 Public Class AssemblyTests
     ''' <summary>Clicks a row of a grid, as a user does.</summary>
     Private Shared Sub ClickRow(grid As GridControl, row As Integer)
@@ -41,7 +41,7 @@ Public Class AssemblyTests
     End Function
 
     <Fact>
-    Public Sub J67_ChecksEveryComponentOfAUnitAndSavesItsLabel()
+    Public Sub ChecksEveryComponentOfAUnitAndSavesItsLabel()
         AddConsolePart("67")
         Program.Messages.Clear()
         Dim form = StartUnit("67")
@@ -66,7 +66,7 @@ Public Class AssemblyTests
     End Sub
 
     <Fact>
-    Public Sub J67_RefusesUnplannedStockedAndUnknownSerials()
+    Public Sub RefusesUnplannedStockedAndUnknownSerials()
         Db.Execute("INSERT INTO TB_eDIS_PRODUCTION_ORDER_PLAN (serialno,partno,date_created,parttype,status_fgstock) VALUES ('Q10S6700001','10-S67',GETDATE(),'CONSOLE',1),('Q10Z6700001','10-Z67',GETDATE(),'CONSOLE',0)")
         Program.OpenMenu(Function(m) m.NavBarItem18)
         Dim form = Program.Forms.XtraForm57
@@ -79,7 +79,7 @@ Public Class AssemblyTests
     End Sub
 
     <Fact>
-    Public Sub J67_RefusesWrongDuplicateAndSurplusComponents()
+    Public Sub RefusesWrongDuplicateAndSurplusComponents()
         AddConsolePart("77")
         Db.Execute("INSERT INTO TB_eDIS_FGBARCODE_ITEM (SERIALNO,COMPONENT,COMPONENT_BARCODE) VALUES ('Q10C77Z0001','10-C77A','X-PC77A-USED')")
         Dim form = StartUnit("77")
@@ -95,9 +95,9 @@ Public Class AssemblyTests
     End Sub
 
     <Fact>
-    Public Sub J68_ShowsThePartImagesAndOpensOne()
+    Public Sub ShowsThePartImagesAndOpensOne()
         AddConsolePart("68")
-        Dim folder = Path.Combine(Path.GetTempPath(), "issue10-images-" & Guid.NewGuid().ToString("N"))
+        Dim folder = Path.Combine(Path.GetTempPath(), "part-images-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         For Each name In {"10-P68", "10-C68A"}
             Using picture As New Bitmap(8, 6)
@@ -159,7 +159,7 @@ Public Class AssemblyTests
     End Sub
 
     <Fact>
-    Public Sub J69_TrialLooksAUnitUpAndAcceptsOnlyTheKeyAndRecordsNothing()
+    Public Sub TrialLooksAUnitUpAndAcceptsOnlyTheKeyAndRecordsNothing()
         AddLabel("69", "2026-01-06")
         Dim form = ScanForTest(Of Global.eDISV3.XtraForm60)(Function(m) m.NavBarItem25, "Q10C69A0001")
         Assert.Equal({"Q10C69A0001", "10-P69", "FG 69", "2026-01-05", "M10", "Q10C69", "CONSOLE"},
@@ -202,7 +202,7 @@ Public Class AssemblyTests
     ' ---- 5.12 assembly report
 
     <Fact>
-    Public Sub J70_ReportsLabelsWithTheirComponentsByPrintDateOrSerial()
+    Public Sub ReportsLabelsWithTheirComponentsByPrintDateOrSerial()
         AddLabel("70", "2001-07-10 08:00")
         AddLabel("71", "2001-07-10 09:00")
         Program.OpenMenu(Function(m) m.NavBarItem14)
@@ -242,7 +242,7 @@ Public Class AssemblyTests
     End Function
 
     <Fact>
-    Public Sub J71_BrowsesLabelsAndTheirComponents()
+    Public Sub BrowsesLabelsAndTheirComponents()
         AddLabel("72", "2001-07-12 08:00")
         Dim form = OpenLabels(New Date(2001, 7, 12))
         Assert.Equal({"Q10C72A0001"}, Column(form.GridView1, "SERIALNO"))
@@ -254,7 +254,7 @@ Public Class AssemblyTests
     End Sub
 
     <Fact>
-    Public Sub J72_ReplacesAComponentBarcodeAfterTheAdminLogIn()
+    Public Sub ReplacesAComponentBarcodeAfterTheAdminLogIn()
         AddLabel("73", "2001-07-13 08:00")
         Dim form = OpenLabels(New Date(2001, 7, 13))
         ClickRow(form.GridControl1, 0)

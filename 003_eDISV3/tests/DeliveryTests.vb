@@ -1,7 +1,7 @@
 Imports DevExpress.XtraGrid.Views.Grid
 
 ''' <summary>
-''' Jobs J31-J42, the delivery screens: scan delivery (XtraForm4 COCKPIT, XtraForm43 CONSOLE) and
+''' The delivery screens: scan delivery (XtraForm4 COCKPIT, XtraForm43 CONSOLE) and
 ''' cancel delivery (XtraForm9 COCKPIT, XtraForm44 CONSOLE). Each test's rows carry the prefix I7 and
 ''' negative CSNs, below any other test's, and are removed before and after the test.
 ''' </summary>
@@ -17,7 +17,7 @@ Public Class DeliveryTests
         Clean()
     End Sub
 
-    ''' <summary>J31/J35: each outcome of a sheet scan.</summary>
+    ''' <summary>Each outcome of a sheet scan.</summary>
     <Theory>
     <InlineData("COCKPIT")>
     <InlineData("CONSOLE")>
@@ -47,7 +47,7 @@ Public Class DeliveryTests
     End Sub
 
     ''' <summary>
-    ''' J32/J36: a serial scanned for a sheet with an earlier sheet undelivered prepares it; the earlier
+    ''' A serial scanned for a sheet with an earlier sheet undelivered prepares it; the earlier
     ''' one, delivered, takes the consecutive prepared sheets after it along. Stock is delivered each time.
     ''' </summary>
     <Theory>
@@ -74,7 +74,7 @@ Public Class DeliveryTests
         Assert.False(IsDBNull(d("prepare_date")) OrElse Not IsDBNull(d("delivery_date")))
     End Sub
 
-    ''' <summary>J32/J36 checks: each rejected serial keeps the sheet and changes nothing; CLEAR resets.</summary>
+    ''' <summary>Each rejected serial keeps the sheet and changes nothing; CLEAR resets.</summary>
     <Theory>
     <InlineData("COCKPIT")>
     <InlineData("CONSOLE")>
@@ -100,7 +100,7 @@ Public Class DeliveryTests
     End Sub
 
     ''' <summary>
-    ''' J33/J37: the board lists the undelivered sheets with their waiting time, prepared state and
+    ''' The board lists the undelivered sheets with their waiting time, prepared state and
     ''' serial, counts them, and delivers the run of consecutive prepared sheets when one heads it
     ''' (another test's sheet with no start CSN may head it instead).
     ''' </summary>
@@ -131,7 +131,7 @@ Public Class DeliveryTests
         Assert.Equal(pending, Program.Run(Function() Find(f, "lbCountStock").Text))
     End Sub
 
-    ''' <summary>J34/J38: the grid font size entered is applied and kept in myFontSize_4 for the next opening.</summary>
+    ''' <summary>The grid font size entered is applied and kept in myFontSize_4 for the next opening.</summary>
     <Theory>
     <InlineData("COCKPIT", 15)>
     <InlineData("CONSOLE", 16)>
@@ -149,7 +149,7 @@ Public Class DeliveryTests
         Assert.Equal(CStr(size), Global.eDISV3.My.MySettings.Default.myFontSize_4)
     End Sub
 
-    ''' <summary>J39/J41: a scanned sheet number lists the sheet's delivered rows of the type.</summary>
+    ''' <summary>A scanned sheet number lists the sheet's delivered rows of the type.</summary>
     <Theory>
     <InlineData("COCKPIT")>
     <InlineData("CONSOLE")>
@@ -164,7 +164,7 @@ Public Class DeliveryTests
         Assert.Equal("I7C39A", Program.Run(Function() view.GetRowCellValue(0, "barcode")))
     End Sub
 
-    ''' <summary>J40/J42: confirming the cancel resets the sheet and its stock serial.</summary>
+    ''' <summary>Confirming the cancel resets the sheet and its stock serial.</summary>
     <Theory>
     <InlineData("COCKPIT")>
     <InlineData("CONSOLE")>
@@ -184,7 +184,7 @@ Public Class DeliveryTests
         Assert.Equal({"", "0"}, {Text(f, "txtJIS"), CStr(Program.Run(Function() view.RowCount))})
     End Sub
 
-    ''' <summary>J40/J42 rules: a No answer changes nothing; a sheet not delivered asks nothing.</summary>
+    ''' <summary>Cancel rules: a No answer changes nothing; a sheet not delivered asks nothing.</summary>
     <Theory>
     <InlineData("COCKPIT")>
     <InlineData("CONSOLE")>

@@ -1,6 +1,6 @@
 Imports Settings = eDISV3.My.MySettings
 
-''' <summary>frmMain: the status bar, clock and connection at start, the start screen, and jobs J4-J12.</summary>
+''' <summary>frmMain: the status bar, clock and connection at start, the start screen, and the ribbon commands.</summary>
 Public Class MainWindowTests
 
     ''' <summary>Opens 2.1 (XtraForm3) afresh and lists the JIS rows of one day in it.</summary>
@@ -76,7 +76,7 @@ Public Class MainWindowTests
         Dim report = JisReport(day)
         Assert.Equal(2, Program.Run(Function() report.GridView1.RowCount))
         Dim main = Program.Forms.frmMain
-        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "issue4-export" & extension)
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "jis-export" & extension)
         IO.File.Delete(file)
         Program.FileToChoose = file
         Dim item = New Dictionary(Of String, DevExpress.XtraBars.BarItem) From {{".xls", main.iExport1}, {".pdf", main.iExport3}, {".csv", main.iExport4}, {".txt", main.iExport5}}(extension)

@@ -7,7 +7,7 @@ Imports Main = eDISV3.frmMain
 
 ''' <summary>
 ''' Reprint (10.1, 10.2), the master data screens of the ribbon (part master, column component,
-''' component master, BOM list, VC master), the admin log-in and About: jobs J98-J120, on rows whose
+''' component master, BOM list, VC master), the admin log-in and About, on rows whose
 ''' part numbers start with "13-" and dates in January 2013.
 ''' </summary>
 Public Class MasterDataTests
@@ -91,7 +91,7 @@ Public Class MasterDataTests
     End Function
 
     <Fact>
-    Public Sub J98ListsTheLabelsPrintedInTheDateRange()
+    Public Sub ListsTheLabelsPrintedInTheDateRange()
         Label("13-S98A", "13-p98", "2013-01-13 08:00")
         Label("13-S98B", "13-p98", "2013-01-13 23:59")
         Label("13-S98C", "13-p98", "2013-01-14 00:00")
@@ -102,7 +102,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J99ReprintsTheTickedLabelsWithTheRemark()
+    Public Sub ReprintsTheTickedLabelsWithTheRemark()
         Label("13-s99a", "13-p99", "2013-01-15 08:00")
         Label("13-s99b", "13-p99", "2013-01-15 09:00")
         Dim spool = "C:/PRINT/LABELS.TXT"
@@ -143,7 +143,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J100ListsTheReprintHistoryInEitherOrder()
+    Public Sub ListsTheReprintHistoryInEitherOrder()
         For Each row In {("13-S100A", "2013-01-17 10:00"), ("13-S100B", "2013-01-17 23:00"), ("13-S100C", "2013-01-18 08:00")}
             Db.Execute("INSERT INTO TB_eDIS_FG_SERIAL_REPRINT (PARTNO,SERIALNO,REMARK,DATESYS) VALUES ('13-P100',@p0,'r',@p1)", row.Item1, row.Item2)
         Next
@@ -174,7 +174,7 @@ Public Class MasterDataTests
     End Function
 
     <Fact>
-    Public Sub J101LoadsThePartMasterWithComponentCaptionsAndRefusesADuplicatePartNo()
+    Public Sub LoadsThePartMasterWithComponentCaptionsAndRefusesADuplicatePartNo()
         Dim form = OpenParts("13-P101A", "13-P101B")
         Dim grid = form.GridControl1
         Assert.Equal({"Part No.", "Component 1", "Component 21"}, Program.Run(Function() {"partno", "column1", "column21"}.Select(Function(f) form.GridView1.Columns(f).Caption).ToArray()))
@@ -185,7 +185,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J102SavesTheShownRowsUpdatingByPartNoAndInsertingNewOnes()
+    Public Sub SavesTheShownRowsUpdatingByPartNoAndInsertingNewOnes()
         Dim form = OpenParts("13-P102A")
         Dim grid = form.GridControl1
         Program.AdminLogIn(form.sbAdmin)
@@ -223,7 +223,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J103DeletesAPartById()
+    Public Sub DeletesAPartById()
         Dim form = OpenParts("13-P103")
         Dim id = CStr(Db.Scalar("SELECT id FROM TB_eDIS_MASTER WHERE partno='13-P103'"))
         Program.AdminLogIn(form.sbAdmin)
@@ -250,7 +250,7 @@ Public Class MasterDataTests
     End Function
 
     <Fact>
-    Public Sub J104ListsTheComponentColumns()
+    Public Sub ListsTheComponentColumns()
         Dim form = OpenColumns("c13_104", "13 list")
         Dim row = RowOf(form.GridControl1, "columnid", "c13_104")
         Assert.Equal("13 list", Column(form.GridControl1, "columnname")(row))
@@ -259,7 +259,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J105AddsAComponentAndItsMasterColumn()
+    Public Sub AddsAComponentAndItsMasterColumn()
         Dim form = OpenColumns(Nothing, Nothing)
         Dim name = "column" & (CInt(Db.Scalar("SELECT MAX(id) FROM TB_eDIS_COMPONENT")) + 1)
         Try
@@ -278,7 +278,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J106RenamesTheClickedComponent()
+    Public Sub RenamesTheClickedComponent()
         Dim form = OpenColumns("c13_106", "13 old")
         Dim id = CStr(Db.Scalar("SELECT id FROM TB_eDIS_COMPONENT WHERE columnid='c13_106'"))
         ClickRow(form.GridControl1, RowOf(form.GridControl1, "columnid", "c13_106"))
@@ -292,7 +292,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J107DeletesTheClickedComponentAndDropsItsMasterColumn()
+    Public Sub DeletesTheClickedComponentAndDropsItsMasterColumn()
         Db.Execute("ALTER TABLE TB_eDIS_MASTER ADD c13_107 nvarchar(100)")
         Dim form = OpenColumns("c13_107", "13 drop")
         ClickRow(form.GridControl1, RowOf(form.GridControl1, "columnid", "c13_107"))
@@ -328,7 +328,7 @@ Public Class MasterDataTests
     End Function
 
     <Fact>
-    Public Sub J108ListsTheComponentMaster()
+    Public Sub ListsTheComponentMaster()
         Db.Execute("INSERT INTO TB_eDIS_MASTER_COMPONENT (partno,partname,location,created_date,partimage) VALUES ('13-C108','Clip','L13','2013-01-19',@p0)", Bmp(8, 6))
         Dim form = Open(Of Global.eDISV3.XtraForm26)(Function(m) m.BarButtonItem11)
         Dim row = RowOf(form.GridControl1, "partno", "13-C108")
@@ -340,7 +340,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J109AddsAComponentWithAPictureFromAJpg()
+    Public Sub AddsAComponentWithAPictureFromAJpg()
         Dim jpg = Path.Combine(Path.GetTempPath(), "13-c109.jpg")
         Using picture As New Bitmap(40, 30)
             picture.Save(jpg, Imaging.ImageFormat.Jpeg)
@@ -365,7 +365,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J110EditsTheClickedComponentKeepingItsPicture()
+    Public Sub EditsTheClickedComponentKeepingItsPicture()
         Db.Execute("INSERT INTO TB_eDIS_MASTER_COMPONENT (partno,partname,partimage) VALUES ('13-C110','Old',@p0)", Bmp(20, 10))
         Dim form = OpenComponents()
         ClickRow(form.GridControl1, RowOf(form.GridControl1, "partno", "13-C110"))
@@ -382,7 +382,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J111DeletesTheClickedComponent()
+    Public Sub DeletesTheClickedComponent()
         Db.Execute("INSERT INTO TB_eDIS_MASTER_COMPONENT (partno,partname) VALUES ('13-C111','Gone')")
         Dim form = OpenComponents()
         ClickRow(form.GridControl1, RowOf(form.GridControl1, "partno", "13-C111"))
@@ -424,7 +424,7 @@ Public Class MasterDataTests
     End Function
 
     <Fact>
-    Public Sub J112ShowsTheFgPartsAndTheBomOfTheClickedOne()
+    Public Sub ShowsTheFgPartsAndTheBomOfTheClickedOne()
         Dim form = OpenBom("13-F112", "13-C112A", "13-C112B")
         Dim fg = RowOf(form.GridControl2, "partno", "13-F112")
         Assert.Equal({"True", "1", "FG 13"}, {"component", "qty", "partname"}.Select(Function(f) Column(form.GridControl2, f)(fg)))
@@ -434,7 +434,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J113SavesTheTickedComponentsOfTheBom()
+    Public Sub SavesTheTickedComponentsOfTheBom()
         Dim form = OpenBom("13-F113", "13-C113A", "13-C113B")
         Program.AdminLogIn(form.sbAdmin)
         Edit(form.GridControl1, RowOf(form.GridControl1, "partno", "13-C113A"), "check", False)
@@ -479,7 +479,7 @@ Public Class MasterDataTests
     Private Shared ReadOnly VcHeader As String() = {"Model", "Detail", "VC Code", "Part No"}
 
     <Fact>
-    Public Sub J114OpensAVcWorkbookAndLoadsASheet()
+    Public Sub OpensAVcWorkbookAndLoadsASheet()
         Dim form = LoadVc(VcHeader, {"M13", "Door", "13-V114", "13-P114"})
         Assert.Equal({"VC13$"}, Program.Run(Function() form.ComboBox1.Properties.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray()))
         Assert.Equal({"VC Code", "13-V114"}, Column(form.GridControl1, "F3"))
@@ -487,7 +487,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J115ImportsTheVcSheetUpdatingByVcCode()
+    Public Sub ImportsTheVcSheetUpdatingByVcCode()
         Db.Execute("INSERT INTO TB_eDIS_VC_MASTER (model,detail,vc_code,partno) VALUES ('old','old','13-V115A','old')")
         Dim form = LoadVc(VcHeader, {"M13", "Door", "13-V115A", "13-P115A"}, {"M13", "Seat", "13-V115B", "13-P115B"})
         Program.Run(Sub() form.sbImport.PerformClick())
@@ -514,7 +514,7 @@ Public Class MasterDataTests
     End Function
 
     <Fact>
-    Public Sub J116LoadsTheVcListAndRefusesADuplicateVcCode()
+    Public Sub LoadsTheVcListAndRefusesADuplicateVcCode()
         Dim form = OpenVcList("13-V116A", "13-V116B")
         Dim grid = form.GridControl1
         Dim b = RowOf(grid, "vc_code", "13-V116B")
@@ -525,7 +525,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J117SavesTheShownVcRows()
+    Public Sub SavesTheShownVcRows()
         Dim form = OpenVcList("13-V117A")
         Dim grid = form.GridControl1
         Program.AdminLogIn(form.sbAdmin)
@@ -545,7 +545,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J118DeletesAVcRowById()
+    Public Sub DeletesAVcRowById()
         Dim form = OpenVcList("13-V118")
         Dim id = CStr(Db.Scalar("SELECT id FROM TB_eDIS_VC_MASTER WHERE vc_code='13-V118'"))
         Program.AdminLogIn(form.sbAdmin)
@@ -561,7 +561,7 @@ Public Class MasterDataTests
     ' ---- Admin log-in (XtraForm13) and About (XtraForm29)
 
     <Fact>
-    Public Sub J119AdminLogInRefusesAWrongUserOrPasswordAndUnlocksTheOpeningForm()
+    Public Sub AdminLogInRefusesAWrongUserOrPasswordAndUnlocksTheOpeningForm()
         Dim form = Open(Of Global.eDISV3.XtraForm15)(Function(m) m.BarButtonItem10)
         Assert.False(Program.Run(Function() form.sbDelete.Enabled))
         ' The clicks run after the dialog step, so that each refusal's message box is answered.
@@ -578,7 +578,7 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub J120AboutShowsTheReleaseNotes()
+    Public Sub AboutShowsTheReleaseNotes()
         Dim form = Open(Of Global.eDISV3.XtraForm29)(Function(m) m.iAbout)
         Assert.StartsWith("eDISV3", Program.Run(Function() form.RichEditControl1.Text))
     End Sub

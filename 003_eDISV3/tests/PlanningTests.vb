@@ -2,7 +2,7 @@ Imports System.IO
 Imports DevExpress.XtraGrid.Views.Grid
 Imports NPOI.SS.UserModel
 
-''' <summary>The planning screens (menus 8.1-8.5) and the workshop screens (menus 9.1-9.3), jobs J86-J97.</summary>
+''' <summary>The planning screens (menus 8.1-8.5) and the workshop screens (menus 9.1-9.3).</summary>
 Public Class PlanningTests
 
     ''' <summary>The grid control's own grid, and its column that shows a field.</summary>
@@ -67,7 +67,7 @@ Public Class PlanningTests
     End Function
 
     <Fact>
-    Public Sub J86_OpensAPlanWorkbookAndReadsItsDateRow()
+    Public Sub OpensAPlanWorkbookAndReadsItsDateRow()
         Dim file = Workbook("plan12.xlsx",
             ("Dash", {New Object() {"No", "Model", "Name", "Part", "05-03-2024", "06-มี.ค.-2024", "07-เมษายน-2024"},
                       New Object() {1.0, "M86", "FG 86", "12-P86", 2.0, "", 4.0}}),
@@ -90,7 +90,7 @@ Public Class PlanningTests
     End Function
 
     <Fact>
-    Public Sub J87_ImportsThePlanInPlaceOfAllPlans()
+    Public Sub ImportsThePlanInPlaceOfAllPlans()
         Db.Execute("INSERT INTO TB_eDIS_ORDER_PLAN (partno,orderdate,orderdate1,qty) VALUES ('12-P87OLD','01-Mar-2024','2024-03-01',1)")
         Dim form = OpenPlan(Workbook("plan12.xlsx", ("Plan", {
             New Object() {"No", "Model", "Name", "Part", "05-03-2024", "06-03-2024"},
@@ -103,7 +103,7 @@ Public Class PlanningTests
     End Sub
 
     <Fact>
-    Public Sub J87_StopsAtAnUnreadableDateSkipsANonNumericQtyAndNeedsRows()
+    Public Sub StopsAtAnUnreadableDateSkipsANonNumericQtyAndNeedsRows()
         Db.Execute("INSERT INTO TB_eDIS_ORDER_PLAN (partno,orderdate,orderdate1,qty) VALUES ('12-P87X','01-Mar-2024','2024-03-01',1)")
         Dim form = OpenPlan(Workbook("plan12.xls",
             ("Bad", {New Object() {"No", "Model", "Name", "Part", "05-XX-2024"}, New Object() {1.0, "M87", "FG 87", "12-P87C", 3.0}}),
@@ -146,7 +146,7 @@ Public Class PlanningTests
     End Function
 
     <Fact>
-    Public Sub J88_PivotsThePlanByPartAndDate()
+    Public Sub PivotsThePlanByPartAndDate()
         Db.Execute("INSERT INTO TB_eDIS_MASTER (partno,model,detail) VALUES ('12-P88','M88','FG 88')")
         AddPlan("12-P88", Day(0), 5)
         AddPlan("12-P88", Day(0), 4)
@@ -161,7 +161,7 @@ Public Class PlanningTests
     End Sub
 
     <Fact>
-    Public Sub J89_ListsPlanRowsByPlanOrUploadDateInEitherOrder()
+    Public Sub ListsPlanRowsByPlanOrUploadDateInEitherOrder()
         AddPlan("12-P89A", Day(0), 1, Day(-10))
         AddPlan("12-P89B", Day(1), 2, Day(-10))
         Program.OpenMenu(Function(m) m.NavBarItem73)
@@ -182,7 +182,7 @@ Public Class PlanningTests
     End Sub
 
     <Fact>
-    Public Sub J90_DeletesAPlanRowByIdAfterTheAdminLogIn()
+    Public Sub DeletesAPlanRowByIdAfterTheAdminLogIn()
         AddPlan("12-P90", Day(0), 1, Day(0))
         Dim id = Db.Scalar("SELECT id FROM TB_eDIS_ORDER_PLAN WHERE partno='12-P90'").ToString()
         Program.OpenMenu(Function(m) m.NavBarItem73)
@@ -225,7 +225,7 @@ Public Class PlanningTests
     End Sub
 
     <Fact>
-    Public Sub J91_PivotsComponentNeedsOfThePlanInSummaryAndDetail()
+    Public Sub PivotsComponentNeedsOfThePlanInSummaryAndDetail()
         Db.Execute("INSERT INTO TB_eDIS_MASTER (partno,model) VALUES ('12-P91','M91')")
         AddBom("12-P91", "12-C91", 2, "L91")
         AddPlan("12-P91", Day(0), 3)
@@ -243,7 +243,7 @@ Public Class PlanningTests
     End Sub
 
     <Fact>
-    Public Sub J92_PivotsMaterialUsedByFgReceiptsInSummaryAndDetail()
+    Public Sub PivotsMaterialUsedByFgReceiptsInSummaryAndDetail()
         Db.Execute("INSERT INTO TB_eDIS_MASTER (partno,model) VALUES ('12-P92','M92')")
         AddBom("12-P92", "12-C92", 3, "L92")
         For Each serial In {"12-S92A", "12-S92B"}
@@ -284,7 +284,7 @@ Public Class PlanningTests
     End Function
 
     <Fact>
-    Public Sub J93_LoadsAWorkshopCsv()
+    Public Sub LoadsAWorkshopCsv()
         Dim form = LoadWorkshop("12-V93,T93,P93,BS1-Body WorkShop,101-BS_ON,VC93,OK,S93,2024-01-02 08:00,15")
         Assert.Empty(Program.Messages)
         Assert.EndsWith("workshop12.csv", Program.Run(Function() form.Textbox1.Text))
@@ -293,7 +293,7 @@ Public Class PlanningTests
     End Sub
 
     <Fact>
-    Public Sub J94_ReplacesTheSnapshotOfItsWorkshop()
+    Public Sub ReplacesTheSnapshotOfItsWorkshop()
         Db.Execute("INSERT INTO TB_eDIS_VC_MASTER (vc_code,partno,model,detail) VALUES ('12-VC94','12-P94','M94','FG 94')")
         Db.Execute("INSERT INTO TB_eDIS_VC_PARTCHK (partno,datesys) VALUES ('12-P94',GETDATE())")
         AddWorkshop("12-V94OLD", "BS1-Body WorkShop", "101-BS_ON", "12-P94")
@@ -309,7 +309,7 @@ Public Class PlanningTests
     End Sub
 
     <Fact>
-    Public Sub J94_RefusesAnotherWorkshopOrAFileWithoutItsHeader()
+    Public Sub RefusesAnotherWorkshopOrAFileWithoutItsHeader()
         Dim form = LoadWorkshop("12-V94W,T,P,XX1-Other WorkShop,101-BS_ON,VC,OK,S1,2024-01-02 08:00,15")
         Program.Run(Sub() form.sbImport.PerformClick())
         Assert.Equal({"WorkShop ต้องเท่ากับ 'PS1-Paint WorkShop' หรือ 'BS1-Body WorkShop' เท่านั้น"}, Program.Messages)
@@ -326,7 +326,7 @@ Public Class PlanningTests
     End Sub
 
     <Fact>
-    Public Sub J95_ShowsWorkshopDataWithTheShopsUploadTimes()
+    Public Sub ShowsWorkshopDataWithTheShopsUploadTimes()
         AddWorkshop("12-V95P", "PS1-Paint WorkShop", "207-Top coat in", "12-P95", "2024-01-02 03:04:05")
         AddWorkshop("12-V95B", "BS1-Body WorkShop", "101-BS_ON", "12-P95", "2024-01-02 03:04:05")
         Program.OpenMenu(Function(m) m.NavBarItem82)
@@ -349,7 +349,7 @@ Public Class PlanningTests
     End Function
 
     <Fact>
-    Public Sub J96_ReportsWipPerPartInTheBandedGrid()
+    Public Sub ReportsWipPerPartInTheBandedGrid()
         Db.Execute("INSERT INTO TB_eDIS_MASTER (partno,model) VALUES ('12-P96','M96')")
         AddWorkshop("12-V96A", "BS1-Body WorkShop", "101-BS_ON", "12-P96")
         AddWorkshop("12-V96B", "BS1-Body WorkShop", "101-BS_ON", "12-P96")
@@ -370,7 +370,7 @@ Public Class PlanningTests
     End Sub
 
     <Fact>
-    Public Sub J97_SavesThePartsTickedInTheXColumn()
+    Public Sub SavesThePartsTickedInTheXColumn()
         Db.Execute("INSERT INTO TB_eDIS_MASTER (partno,model) VALUES ('12-P97A','M97')")
         Db.Execute("INSERT INTO TB_eDIS_MASTER (partno,model) VALUES ('12-P97B','M97')")
         AddWorkshop("12-V97A", "BS1-Body WorkShop", "101-BS_ON", "12-P97A")

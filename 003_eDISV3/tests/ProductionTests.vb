@@ -3,7 +3,7 @@ Imports DevExpress.XtraGrid
 Imports DevExpress.XtraGrid.Views.Grid
 
 ''' <summary>
-''' Menu 5, production (jobs J47-J66): the production points (XtraForm7 COCKPIT, XtraForm39 CONSOLE),
+''' Menu 5, production: the production points (XtraForm7 COCKPIT, XtraForm39 CONSOLE),
 ''' the live order lists (XtraForm16, XtraForm40), the order reports (XtraForm17, XtraForm41) and the
 ''' component usage lists (XtraForm30, XtraForm42). Twin screens share a helper; their rows differ by
 ''' part type. Part numbers and serials start with "P9"; dated rows use days in 2009; JIS rows
@@ -58,7 +58,7 @@ Public Class ProductionTests
         Program.Run(Sub() Find(Of SimpleButton)(form, button).PerformClick())
     End Sub
 
-    ' ---- J47/J52: register a production order by scanning its S/N ----
+    ' ---- Register a production order by scanning its S/N ----
 
     Private Shared Sub RegisterOrder(form As Form, code As String, type As String)
         AddPart(code & "-FG", code, type)
@@ -83,18 +83,18 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
-    Public Sub J47_ScanRegistersCockpitOrder()
+    Public Sub ScanRegistersCockpitOrder()
         Program.OpenMenu(Function(m) m.NavBarItem41)
         RegisterOrder(Program.Forms.XtraForm7, "P9CA", "COCKPIT")
     End Sub
 
     <Fact>
-    Public Sub J52_ScanRegistersConsoleOrder()
+    Public Sub ScanRegistersConsoleOrder()
         Program.OpenMenu(Function(m) m.NavBarItem7)
         RegisterOrder(Program.Forms.XtraForm39, "P9KA01", "CONSOLE")
     End Sub
 
-    ' ---- J48/J53: the production boards ----
+    ' ---- The production boards ----
 
     Private Shared Sub Boards(form As Form, code As String, type As String, day As Date)
         AddPart(code & "-FG", code, type)
@@ -130,18 +130,18 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
-    Public Sub J48_BoardsShowCockpitPlanJisAndStock()
+    Public Sub BoardsShowCockpitPlanJisAndStock()
         Program.OpenMenu(Function(m) m.NavBarItem41)
         Boards(Program.Forms.XtraForm7, "P9CB", "COCKPIT", #1/5/2009#)
     End Sub
 
     <Fact>
-    Public Sub J53_BoardsShowConsolePlanJisAndStock()
+    Public Sub BoardsShowConsolePlanJisAndStock()
         Program.OpenMenu(Function(m) m.NavBarItem7)
         Boards(Program.Forms.XtraForm39, "P9KB", "CONSOLE", #2/5/2009#)
     End Sub
 
-    ' ---- J49/J54: auto refresh, the 7-day limit and the sort, saved in myRefresh_7 / mySort_7 ----
+    ' ---- Auto refresh, the 7-day limit and the sort, saved in myRefresh_7 / mySort_7 ----
 
     Private Shared Sub AutoRefreshAndSort(form As Form, type As String, day As Date)
         For Each csn In {900200, 900201}
@@ -170,18 +170,18 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
-    Public Sub J49_CockpitAutoRefreshAndSort()
+    Public Sub CockpitAutoRefreshAndSort()
         Program.OpenMenu(Function(m) m.NavBarItem41)
         AutoRefreshAndSort(Program.Forms.XtraForm7, "COCKPIT", #1/15/2009#)
     End Sub
 
     <Fact>
-    Public Sub J54_ConsoleAutoRefreshAndSort()
+    Public Sub ConsoleAutoRefreshAndSort()
         Program.OpenMenu(Function(m) m.NavBarItem7)
         AutoRefreshAndSort(Program.Forms.XtraForm39, "CONSOLE", #2/15/2009#)
     End Sub
 
-    ' ---- J50/J55: the production guideline from VIEW_PRODUCTION_GUILD ----
+    ' ---- The production guideline from VIEW_PRODUCTION_GUILD ----
 
     ''' <summary>An undelivered JIS row of no screen's part type (the view counts it by part number alone).</summary>
     Private Shared Sub AddPendingJis(partno As String)
@@ -219,18 +219,18 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
-    Public Sub J50_CockpitProductionGuideline()
+    Public Sub CockpitProductionGuideline()
         Program.OpenMenu(Function(m) m.NavBarItem41)
         Guideline(Program.Forms.XtraForm7, "P9CG", "COCKPIT")
     End Sub
 
     <Fact>
-    Public Sub J55_ConsoleProductionGuideline()
+    Public Sub ConsoleProductionGuideline()
         Program.OpenMenu(Function(m) m.NavBarItem7)
         Guideline(Program.Forms.XtraForm39, "P9KG", "CONSOLE")
     End Sub
 
-    ' ---- J51/J56/J58/J60: font size ----
+    ' ---- Font size ----
 
     ''' <summary>Sets a font size once the grids are filled (before that the screens fail on the missing columns).</summary>
     Private Shared Function FontSize(form As Form, size As String, Optional enter As Boolean = False) As Single
@@ -243,7 +243,7 @@ Public Class ProductionTests
     End Function
 
     <Fact>
-    Public Sub J51_CockpitFontSize()
+    Public Sub CockpitFontSize()
         Program.OpenMenu(Function(m) m.NavBarItem41)
         Assert.Equal(14, FontSize(Program.Forms.XtraForm7, "14"))
         Assert.Equal("14", Global.eDISV3.My.MySettings.Default.myFontSize_7)
@@ -251,14 +251,14 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
-    Public Sub J56_ConsoleFontSize()
+    Public Sub ConsoleFontSize()
         Program.OpenMenu(Function(m) m.NavBarItem7)
         Assert.Equal(12, FontSize(Program.Forms.XtraForm39, "12"))
         Assert.Equal("12", Global.eDISV3.My.MySettings.Default.myFontSize_7)
         Assert.Equal(13, FontSize(Program.Forms.XtraForm39, "13", enter:=True))
     End Sub
 
-    ' ---- J57/J59: the live open-order list ----
+    ' ---- The live open-order list ----
 
     Private Shared Sub LiveOrders(form As Form, code As String, type As String)
         AddPart(code & "-FG", code, type)
@@ -281,7 +281,7 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
-    Public Sub J57_CockpitLiveOrderList()
+    Public Sub CockpitLiveOrderList()
         Global.eDISV3.My.MySettings.Default.myRefresh_16 = "0"
         Program.OpenMenu(Function(m) m.NavBarItem42)
         Assert.False(Program.Run(Function() Program.Forms.XtraForm16.Timer1.Enabled))
@@ -289,7 +289,7 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
-    Public Sub J59_ConsoleLiveOrderList()
+    Public Sub ConsoleLiveOrderList()
         Global.eDISV3.My.MySettings.Default.myRefresh_16 = "0"
         Program.OpenMenu(Function(m) m.NavBarItem8)
         Assert.False(Program.Run(Function() Program.Forms.XtraForm40.Timer1.Enabled))
@@ -297,20 +297,20 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
-    Public Sub J58_CockpitOrderListFontSize()
+    Public Sub CockpitOrderListFontSize()
         Program.OpenMenu(Function(m) m.NavBarItem42)
         Assert.Equal(16, FontSize(Program.Forms.XtraForm16, "16"))
         Assert.Equal("16", Global.eDISV3.My.MySettings.Default.myFontSize_16)
     End Sub
 
     <Fact>
-    Public Sub J60_ConsoleOrderListFontSize()
+    Public Sub ConsoleOrderListFontSize()
         Program.OpenMenu(Function(m) m.NavBarItem8)
         Assert.Equal(18, FontSize(Program.Forms.XtraForm40, "18"))
         Assert.Equal("18", Global.eDISV3.My.MySettings.Default.myFontSize_16)
     End Sub
 
-    ' ---- J61/J63 list orders by date; J62/J64 delete one after the admin log-in ----
+    ' ---- List orders by date; delete one after the admin log-in ----
 
     Private Shared Sub ListOrders(form As Form, code As String, type As String, day As Date)
         AddPart(code & "-FG", code, type)
@@ -348,30 +348,30 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
-    Public Sub J61_ListCockpitOrdersByDate()
+    Public Sub ListCockpitOrdersByDate()
         Program.OpenMenu(Function(m) m.NavBarItem43)
         ListOrders(Program.Forms.XtraForm17, "P9CR", "COCKPIT", #3/2/2009#)
     End Sub
 
     <Fact>
-    Public Sub J63_ListConsoleOrdersByDate()
+    Public Sub ListConsoleOrdersByDate()
         Program.OpenMenu(Function(m) m.NavBarItem9)
         ListOrders(Program.Forms.XtraForm41, "P9KR", "CONSOLE", #4/2/2009#)
     End Sub
 
     <Fact>
-    Public Sub J62_DeleteCockpitOrderAfterAdminLogIn()
+    Public Sub DeleteCockpitOrderAfterAdminLogIn()
         Program.OpenMenu(Function(m) m.NavBarItem43)
         DeleteOrder(Program.Forms.XtraForm17, "P9CD", "COCKPIT", #3/20/2009#)
     End Sub
 
     <Fact>
-    Public Sub J64_DeleteConsoleOrderAfterAdminLogIn()
+    Public Sub DeleteConsoleOrderAfterAdminLogIn()
         Program.OpenMenu(Function(m) m.NavBarItem9)
         DeleteOrder(Program.Forms.XtraForm41, "P9KD", "CONSOLE", #4/20/2009#)
     End Sub
 
-    ' ---- J65/J66: component usage by date range and sort ----
+    ' ---- Component usage by date range and sort ----
 
     Private Shared Sub ComponentUsage(form As Form, code As String, type As String, day As Date)
         For Each c In {"1", "2"}
@@ -389,13 +389,13 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
-    Public Sub J65_ListCockpitComponentUsage()
+    Public Sub ListCockpitComponentUsage()
         Program.OpenMenu(Function(m) m.NavBarItem44)
         ComponentUsage(Program.Forms.XtraForm30, "P9CU", "COCKPIT", #5/2/2009#)
     End Sub
 
     <Fact>
-    Public Sub J66_ListConsoleComponentUsage()
+    Public Sub ListConsoleComponentUsage()
         Program.OpenMenu(Function(m) m.NavBarItem10)
         ComponentUsage(Program.Forms.XtraForm42, "P9KU", "CONSOLE", #6/2/2009#)
     End Sub

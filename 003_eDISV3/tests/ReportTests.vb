@@ -4,7 +4,7 @@ Imports DevExpress.XtraGrid
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraPivotGrid
 
-''' <summary>The report screens (menus 2.1-2.3): all JIS, summary report and delivery pivots, jobs J23-J30.</summary>
+''' <summary>The report screens (menus 2.1-2.3): all JIS, summary report and delivery pivots.</summary>
 Public Class ReportTests
 
     ''' <summary>The shown cells of a pivot grid: the header row, then each row.</summary>
@@ -35,7 +35,7 @@ Public Class ReportTests
     End Function
 
     <Fact>
-    Public Sub J23_ListsTheDaysJisInCsnOrderWithGapAndRemarkColours()
+    Public Sub ListsTheDaysJisInCsnOrderWithGapAndRemarkColours()
         AddJis("6-P23", 42, "2006-06-23 08:00", barcode:="6-B23B")
         AddJis("6-P23", 41, "2006-06-23 09:00")
         AddJis("6-P23", 44, "2006-06-23 10:00")
@@ -51,7 +51,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub J23_FiltersByDeliveryDayAndTypeInDescendingOrder()
+    Public Sub FiltersByDeliveryDayAndTypeInDescendingOrder()
         AddJis("6-P23D", 51, "2006-05-01", "CONSOLE", "2006-06-24 08:00")
         AddJis("6-P23D", 53, "2006-05-01", "CONSOLE", "2006-06-24 09:00")
         AddJis("6-P23D", 54, "2006-05-01", "CONSOLE", "2006-06-24 10:00")
@@ -65,7 +65,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub J24_DeletesAJisRowByIdAfterTheAdminLogIn()
+    Public Sub DeletesAJisRowByIdAfterTheAdminLogIn()
         AddJis("6-P24", 1, "2006-06-24 12:00")
         Dim id = Db.Scalar("SELECT id FROM TB_eDIS_JIS WHERE partno='6-P24'").ToString()
         Dim form = SearchJis(New Date(2006, 6, 24), False, 0, False)
@@ -83,7 +83,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub J24_AsksForAnIdAndKeepsTheRowWhenNotConfirmed()
+    Public Sub AsksForAnIdAndKeepsTheRowWhenNotConfirmed()
         AddJis("6-P24N", 1, "2006-06-24 13:00")
         Dim id = Db.Scalar("SELECT id FROM TB_eDIS_JIS WHERE partno='6-P24N'").ToString()
         Dim form = SearchJis(New Date(2006, 6, 24), False, 0, False)
@@ -136,7 +136,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub J25_ComparesPlanJisDeliveryAndStockOfTheDay()
+    Public Sub ComparesPlanJisDeliveryAndStockOfTheDay()
         AddSummaryRows()
         Dim form = Summary(New Date(2006, 6, 25), 0)
         Assert.Equal({"COCKPIT", "M625", "6-P25A", "15", "3", "2", "2", "1", "12", "-11"}, SummaryRow(form, "6-P25A"))
@@ -156,7 +156,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub J26_AutoRefreshIsSavedAndReloadsTheReport()
+    Public Sub AutoRefreshIsSavedAndReloadsTheReport()
         Dim form = Summary(New Date(2006, 6, 26), 0)
         Program.Run(Sub() form.CheckEdit1.Checked = True)
         Assert.Equal("1", Global.eDISV3.My.MySettings.Default.myRefresh_21)
@@ -172,7 +172,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub J27_FontSizeIsAppliedAndSaved()
+    Public Sub FontSizeIsAppliedAndSaved()
         Dim form = Summary(New Date(2006, 6, 27), 0)
         Program.Run(Sub()
                         form.txtFont.Text = "14"
@@ -202,7 +202,7 @@ Public Class ReportTests
     End Function
 
     <Fact>
-    Public Sub J28_PivotsDeliveredJisByPartAndDeliveryDay()
+    Public Sub PivotsDeliveredJisByPartAndDeliveryDay()
         AddJis("6-P28", 1, "2006-06-20", deliveryDate:="2006-06-28 08:00")
         AddJis("6-P28", 2, "2006-06-20", deliveryDate:="2006-06-28 09:00")
         AddJis("6-P28", 3, "2006-06-20", deliveryDate:="2006-06-29 09:00")
@@ -215,7 +215,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub J29_PivotsLateAndUndeliveredJisByReceiptDay()
+    Public Sub PivotsLateAndUndeliveredJisByReceiptDay()
         AddJis("6-P29", 1, "2006-06-21 08:00")
         AddJis("6-P29", 2, "2006-06-21 08:00", deliveryDate:="2006-06-22 08:00")
         AddJis("6-P29", 3, "2006-06-21 08:00", deliveryDate:="2006-06-21 15:00")
@@ -227,7 +227,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub J30_ExportsEitherPivotToXlsx()
+    Public Sub ExportsEitherPivotToXlsx()
         AddJis("6-P30", 1, "2006-06-30 08:00", deliveryDate:="2006-07-01 08:00")
         Dim form = Pivots(New Date(2006, 6, 30), New Date(2006, 7, 1))
         Program.Run(Sub()

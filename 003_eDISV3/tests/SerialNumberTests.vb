@@ -1,4 +1,4 @@
-''' <summary>Serial number screens: 4.1 create S/N CONSOLE, 4.2 print S/N IP, 4.3 S/N list (J43-J46).</summary>
+''' <summary>Serial number screens: 4.1 create S/N CONSOLE, 4.2 print S/N IP, 4.3 S/N list.</summary>
 Public Class SerialNumberTests
 
     ''' <summary>Puts a part into the master, opens a create screen from frmMain, picks the part, types the quantity and clicks the create button.</summary>
@@ -28,7 +28,7 @@ Public Class SerialNumberTests
     End Function
 
     <Fact>
-    Public Sub J43CreatesConsoleSerialsAfterTodaysLastRun()
+    Public Sub CreatesConsoleSerialsAfterTodaysLastRun()
         Db.Execute("INSERT INTO TB_eDIS_FG_SERIAL (partno,runno,serialno,datesys) VALUES ('I8-C43',7,'old',GETDATE())")
         Dim form = Create(Of Global.eDISV3.XtraForm53)(Function(m) m.NavBarItem27, "I8-C43", "CONSOLE", "2")
         Dim code = "C43" & DateCode()
@@ -43,7 +43,7 @@ Public Class SerialNumberTests
     End Sub
 
     <Fact>
-    Public Sub J44PrintsALabelPerIpSerial()
+    Public Sub PrintsALabelPerIpSerial()
         Dim spool = "C:/PRINT/LABELS.TXT"
         Dim before = If(IO.File.Exists(spool), IO.File.ReadAllText(spool).Length, 0)
         Create(Of Global.eDISV3.XtraForm54)(Function(m) m.NavBarItem28, "I8-I44", "IP", "2")
@@ -92,7 +92,7 @@ Public Class SerialNumberTests
     End Function
 
     <Fact>
-    Public Sub J45ListsTheSerialsOfTheDateRange()
+    Public Sub ListsTheSerialsOfTheDateRange()
         Db.Execute("INSERT INTO TB_eDIS_FG_SERIAL (partno,serialno,datesys) VALUES ('I8-L45','I8-L45-1','2008-04-05 08:00:00'), ('I8-L45','I8-L45-2','2008-04-05 23:59:00'), ('I8-L45','I8-L45-3','2008-04-06 00:00:00')")
         Dim form = Search(#4/5/2008#)
         Assert.Equal({"I8-L45-2", "I8-L45-1"}, Listed(form))
@@ -100,7 +100,7 @@ Public Class SerialNumberTests
     End Sub
 
     <Fact>
-    Public Sub J46DeletesByIdOrSerialAfterTheAdminLogIn()
+    Public Sub DeletesByIdOrSerialAfterTheAdminLogIn()
         Db.Execute("INSERT INTO TB_eDIS_FG_SERIAL (partno,serialno,datesys) VALUES ('I8-D46','I8-D46-1','2008-04-07'), ('I8-D46','I8-D46-2','2008-04-07')")
         Dim id = CInt(Db.Scalar("SELECT id FROM TB_eDIS_FG_SERIAL WHERE serialno='I8-D46-1'"))
         Dim form = Search(#4/7/2008#)

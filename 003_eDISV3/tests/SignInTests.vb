@@ -1,6 +1,6 @@
 Imports Settings = eDISV3.My.MySettings
 
-''' <summary>Jobs J1-J3: signing in at frmLogOn, and testing and saving the connection in frmSetting.</summary>
+''' <summary>Signing in at frmLogOn, and testing and saving the connection in frmSetting.</summary>
 Public Class SignInTests
 
     ''' <summary>Opens frmSetting through a button (it is modal) and returns it once it shows.</summary>

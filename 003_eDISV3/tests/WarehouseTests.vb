@@ -1,7 +1,7 @@
 Imports System.IO
 Imports DevExpress.XtraGrid.Views.Grid
 
-''' <summary>The warehouse screens: FG stock (menus 6.1-6.4) and RM stock (menus 7.1-7.4), jobs J73-J85.</summary>
+''' <summary>The warehouse screens: FG stock (menus 6.1-6.4) and RM stock (menus 7.1-7.4).</summary>
 Public Class WarehouseTests
 
     Private Shared Sub AddFgStock(serial As String, partno As String, parttype As String)
@@ -15,7 +15,7 @@ Public Class WarehouseTests
     ' ---- 6.1 receive FG
 
     <Fact>
-    Public Sub J73_ReceivesAPlannedUnitIntoFgStock()
+    Public Sub ReceivesAPlannedUnitIntoFgStock()
         Db.Execute("INSERT INTO TB_eDIS_MASTER (partno,detail,model,partcode,parttype) VALUES ('11-P73','FG 73','M73','Q11C73','COCKPIT')")
         Db.Execute("INSERT INTO TB_eDIS_PRODUCTION_ORDER_PLAN (serialno,partno) VALUES ('Q11C73A0001','11-P73')")
         Program.OpenMenu(Function(m) m.NavBarItem51)
@@ -40,7 +40,7 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
-    Public Sub J73_RefusesUnplannedDuplicateAndUnknownSerials()
+    Public Sub RefusesUnplannedDuplicateAndUnknownSerials()
         Db.Execute("INSERT INTO TB_eDIS_PRODUCTION_ORDER_PLAN (serialno,partno) VALUES ('Q11X7300001','11-X73')")
         AddFgStock("Q11D7300001", "11-D73", "COCKPIT")
         Db.Execute("INSERT INTO TB_eDIS_PRODUCTION_ORDER_PLAN (serialno,partno) VALUES ('Q11D7300001','11-D73')")
@@ -70,7 +70,7 @@ Public Class WarehouseTests
     End Function
 
     <Fact>
-    Public Sub J74_ListsFgStockByTypeAndOrder()
+    Public Sub ListsFgStockByTypeAndOrder()
         AddFgStock("11-S74A", "11-P74A", "COCKPIT")
         AddFgStock("11-S74B", "11-P74B", "CONSOLE")
         Dim form = OpenFgReport("11-S74B")
@@ -88,7 +88,7 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
-    Public Sub J75_DeletesASerialFromStockAndLabelsAfterTheAdminLogIn()
+    Public Sub DeletesASerialFromStockAndLabelsAfterTheAdminLogIn()
         AddFgStock("11-S75", "11-P75", "COCKPIT")
         Db.Execute("INSERT INTO TB_eDIS_FGBARCODE_HEADER (SERIALNO,PARTNO) VALUES ('11-S75','11-P75')")
         Db.Execute("INSERT INTO TB_eDIS_FGBARCODE_ITEM (SERIALNO,COMPONENT) VALUES ('11-S75','C75')")
@@ -103,7 +103,7 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
-    Public Sub J76_WritesOffASerial()
+    Public Sub WritesOffASerial()
         AddFgStock("11-S76", "11-P76", "COCKPIT")
         Dim form = OpenFgReport("11-S76")
         Program.AdminLogIn(form.sbAdmin)
@@ -114,7 +114,7 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
-    Public Sub J77_EditsTheRemarkOfASerial()
+    Public Sub EditsTheRemarkOfASerial()
         AddFgStock("11-S77", "11-P77", "COCKPIT")
         Dim form = OpenFgReport("11-S77")
         Program.AdminLogIn(form.sbAdmin)
@@ -127,7 +127,7 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
-    Public Sub J75_J76_J77_AskForASerialFirst()
+    Public Sub AskForASerialFirst()
         Program.OpenMenu(Function(m) m.NavBarItem52)
         Dim form = Program.Forms.XtraForm11
         Program.AdminLogIn(form.sbAdmin)
@@ -145,7 +145,7 @@ Public Class WarehouseTests
     ' ---- 6.3 stock summary, 6.4 FG pivot
 
     <Fact>
-    Public Sub J78_SummarisesStockOnHandWithItsSerials()
+    Public Sub SummarisesStockOnHandWithItsSerials()
         Db.Execute("INSERT INTO TB_eDIS_MASTER (partno,model,partcode) VALUES ('11-P78','M78','Q11C78')")
         AddFgStock("11-S78A", "11-P78", "CONSOLE")
         AddFgStock("11-S78B", "11-P78", "CONSOLE")
@@ -165,7 +165,7 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
-    Public Sub J79_PivotsTodaysFgReceiptsByPart()
+    Public Sub PivotsTodaysFgReceiptsByPart()
         Db.Execute("INSERT INTO TB_eDIS_MASTER (partno,model,detail,partcode) VALUES ('11-P79','M79','FG 79','Q11C79')")
         AddFgStock("11-S79A", "11-P79", "COCKPIT")
         AddFgStock("11-S79B", "11-P79", "COCKPIT")
@@ -183,7 +183,7 @@ Public Class WarehouseTests
     ' ---- 7.1 RM scan, 7.2 RM manual
 
     <Fact>
-    Public Sub J80_ScansAnRmBoxLabel()
+    Public Sub ScansAnRmBoxLabel()
         Program.OpenMenu(Function(m) m.NavBarItem61)
         Dim form = Program.Forms.XtraForm27
         Program.Scan(form.txtSN, "LOC80_11-P80_BC80_12.5_11-B80_KD80")
@@ -195,7 +195,7 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
-    Public Sub J80_RefusesAWrongFormatAndADuplicate()
+    Public Sub RefusesAWrongFormatAndADuplicate()
         Db.Execute("INSERT INTO TB_eDIS_RMSTOCK (barcode,boxno) VALUES ('L_11-P80D_B_1_11-B80D_K','11-B80D')")
         Program.OpenMenu(Function(m) m.NavBarItem61)
         Dim form = Program.Forms.XtraForm27
@@ -210,7 +210,7 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
-    Public Sub J81_ReceivesAnRmBoxByHand()
+    Public Sub ReceivesAnRmBoxByHand()
         Program.OpenMenu(Function(m) m.NavBarItem62)
         Dim form = Program.Forms.XtraForm31
         Program.Scan(form.txtPart, "11-P81")
@@ -222,7 +222,7 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
-    Public Sub J81_RefusesAnEmptyFieldAndAKnownBox()
+    Public Sub RefusesAnEmptyFieldAndAKnownBox()
         Db.Execute("INSERT INTO TB_eDIS_RMSTOCK (partno,boxno,qty) VALUES ('11-P81D','11-B81D',1)")
         Program.OpenMenu(Function(m) m.NavBarItem62)
         Dim form = Program.Forms.XtraForm31
@@ -256,7 +256,7 @@ Public Class WarehouseTests
     End Function
 
     <Fact>
-    Public Sub J82_J83_ImportsNewBarcodesOfAStockCsv()
+    Public Sub ImportsNewBarcodesOfAStockCsv()
         Db.Execute("INSERT INTO TB_eDIS_RMSTOCK (barcode,remark) VALUES ('L_11-P83_B_2_11-B83A_K','scanned')")
         Dim form = LoadCsv("DATE,A,B,C,BARCODE,F,G,H,I,DETAILS",
                            "2024-01-01,,,,L_11-P83_B_2_11-B83A_K,,,,,",
@@ -272,7 +272,7 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
-    Public Sub J83_RefusesACsvWithoutItsHeader()
+    Public Sub RefusesACsvWithoutItsHeader()
         Dim form = LoadCsv("L_11-P83F_B_3_11-B83F_K,,,,L_11-P83F_B_3_11-B83F_K,,,,,")
         Program.Messages.Clear()
         Program.Run(Sub() form.sbImport.PerformClick())
@@ -287,7 +287,7 @@ Public Class WarehouseTests
     ' ---- 7.4 RM data
 
     <Fact>
-    Public Sub J84_ListsRmStockByDateAndOrder()
+    Public Sub ListsRmStockByDateAndOrder()
         Db.Execute("INSERT INTO TB_eDIS_RMSTOCK (barcode,boxno,date_created) VALUES ('11-R84A','11-B84A',GETDATE())")
         Db.Execute("INSERT INTO TB_eDIS_RMSTOCK (barcode,boxno,date_created) VALUES ('11-R84B','11-B84B',GETDATE())")
         Program.OpenMenu(Function(m) m.NavBarItem64)
@@ -311,7 +311,7 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
-    Public Sub J85_DeletesRmStockByIdOrBarcodeAfterTheAdminLogIn()
+    Public Sub DeletesRmStockByIdOrBarcodeAfterTheAdminLogIn()
         Db.Execute("INSERT INTO TB_eDIS_RMSTOCK (barcode,date_created) VALUES ('11-R85A',GETDATE())")
         Db.Execute("INSERT INTO TB_eDIS_RMSTOCK (barcode,date_created) VALUES ('11-R85B',GETDATE())")
         Program.OpenMenu(Function(m) m.NavBarItem64)
