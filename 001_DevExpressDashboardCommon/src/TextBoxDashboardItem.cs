@@ -226,16 +226,15 @@ namespace DevExpress.DashboardCommon {
 			return base.GetSummaryTypeInfo(measure);
 		}
 		void Server_CalculateDocumentVariable(object sender, CalculateDocumentVariableEventArgs e) {
-			var dataSource =
+			var session =
 				DashboardCommon.DataProcessing.DataSessionFactory.Default.RequestSession(DashboardCommon.Server.DataManager.CreateDataSourceModel(new DataSourceInfo(DataSource, DataMember), null));
 			var query = (this as Native.ISliceDataQueryProvider).GetDataQuery(new DataQueryParameters(new ParametersProvider(new IParameter[0])));
-			var data = dataSource.GetData(query).SliceData;
+			var data = session.GetData(query).SliceData;
 			var dataProvider = new MultiDimensionalDataProvider(this, data, Dashboard);
 			var viewerData = dataProvider.Data;
-			var variableName = e.VariableName;
 			// The variable name is matched against measure IDs. An unknown name leaves e.Value
 			// unset, yet the event is still marked handled.
-			var descriptor = viewerData.GetMeasureDescriptorByID(variableName);
+			var descriptor = viewerData.GetMeasureDescriptorByID(e.VariableName);
 			if (descriptor != null) {
 				e.Value = viewerData.GetValue(descriptor).DisplayText;
 			}

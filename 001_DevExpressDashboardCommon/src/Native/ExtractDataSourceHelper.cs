@@ -148,8 +148,7 @@ namespace DevExpress.DashboardCommon.Native {
 			if(dataSource == null) {
 				return null;
 			}
-			XElement xml = dataSource.SaveToXml();
-			var newDataSource = DeserializeDataSource(xml);
+			var newDataSource = DeserializeDataSource(dataSource.SaveToXml());
 			var sqlDataSource = newDataSource as DashboardSqlDataSource;
 			if(sqlDataSource != null) {
 				// The index advances only when nothing is removed, because RemoveAt shifts the

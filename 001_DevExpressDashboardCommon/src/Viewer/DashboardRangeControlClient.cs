@@ -106,7 +106,7 @@ namespace DevExpress.DashboardCommon.Viewer {
         public bool IsValidType(Type type) { return type == typeof(T); }
         public double GetNormalizedValue(object value) {
             // A null value maps to the start of the scale.
-            return value == null? 0.0 : GetNormalizedValueInternal(value);
+            return value == null? StartNormalizedValue : GetNormalizedValueInternal(value);
         }
         public virtual double GetNormalizedMinValue(object minValue) {
             return GetNormalizedValue(minValue);
@@ -216,8 +216,7 @@ namespace DevExpress.DashboardCommon.Viewer {
             return GetNormalizedValueBase(maxValue, false);
         }
         object GetValueBase(double normalizedValue, bool left) {
-            int index = GetValueIndex(normalizedValue);
-            return GetValue(index, left);
+            return GetValue(GetValueIndex(normalizedValue), left);
         }
         public override object GetValue(double normalizedValue) {
             return GetValueBase(normalizedValue, IsLeftNormalizedValue(normalizedValue));
@@ -315,8 +314,7 @@ namespace DevExpress.DashboardCommon.Viewer {
             return GetValue(index);
         }
         T GetValue(double normalizedValue, bool left) {
-            int index = GetValueIndex(normalizedValue);
-            return GetValue(index, left);
+            return GetValue(GetValueIndex(normalizedValue), left);
         }
         /// <summary>
         /// The exact ends are matched first so 0.0 and 1.0 never go through rounding.
@@ -426,7 +424,7 @@ namespace DevExpress.DashboardCommon.Viewer {
         }
         protected static int GetQuartersCount(int monthsCount) {
             // Rounds up, so 7 months give 3 quarters.
-            int result = (int)(monthsCount / 3);
+            int result = monthsCount / 3;
             if((monthsCount % 3) > 0)
                 result++;
             return result;
@@ -463,8 +461,7 @@ namespace DevExpress.DashboardCommon.Viewer {
             // Steps to the first day of the next calendar quarter: from May, (12 - 5) % 3 + 1 = 2
             // months, giving 1 July.
             int diff = ((12 - date.Month) % 3) + 1;
-            DateTime result = new DateTime(date.Year, date.Month, 1).AddMonths(diff);
-            return result;
+            return new DateTime(date.Year, date.Month, 1).AddMonths(diff);
         }
     }
     public class DayMonthYearRangeClientScale : DateTimeRangeClientScale {

@@ -62,8 +62,7 @@ namespace DevExpress.DashboardCommon.DataProcessing.InMemoryDataProcessor
                 joinCriteria2 = new Buffer[] { new Buffer(project) };
             }
             Join join = new Join(joinCriteria1, joinCriteria2, dataFlow);
-            SingleFlowOperation extract = new Extract(join, 0);
-            return extract;
+            return new Extract(join, 0);
         }
 
         /// <summary>
@@ -78,7 +77,7 @@ namespace DevExpress.DashboardCommon.DataProcessing.InMemoryDataProcessor
             CustomFunctionCorrector preprocessAggr = new CustomFunctionCorrector(filterContextType, new Dictionary<string, Func<FunctionOperator, FilterContextType, string>> 
             {
                 {"aggrdatasource", (FunctionOperator theOp, FilterContextType cType)=> CorrectAggr(resolveDataSourceField, filterContextType, aggregateFlowCache, theOp, cType)
-}, {"aggrcontextual", (FunctionOperator theOp, FilterContextType cType)=> Correctaggrcontextual(criteria, resolveDataSourceField, filterContextType, aggregateFlowCache, resolveSummaryMeasure, aggrcStateContainer, theOp, cType) }
+}, {"aggrcontextual", (FunctionOperator theOp, FilterContextType cType)=> CorrectAggrContextual(criteria, resolveDataSourceField, filterContextType, aggregateFlowCache, resolveSummaryMeasure, aggrcStateContainer, theOp, cType) }
             }
             );
             // Must run before Calculate, which looks up property names in the aggregate cache
@@ -92,7 +91,7 @@ namespace DevExpress.DashboardCommon.DataProcessing.InMemoryDataProcessor
         /// Aggregates the second operand grouped by the call's grouping criteria. The result is
         /// then joined back onto the shared union group, so each row gets the value of its group.
         /// </summary>
-        static string Correctaggrcontextual(CriteriaOperator criteria, SingleFlowByNameSource resolveDataSourceField, FilterContextType filterContextType, AggregateFlowCache aggregateFlowCache, SummaryMeasureFlowSource resolveSummaryMeasure, AggrcStateContainer aggrcStateContainer, FunctionOperator theOp, FilterContextType cType)
+        static string CorrectAggrContextual(CriteriaOperator criteria, SingleFlowByNameSource resolveDataSourceField, FilterContextType filterContextType, AggregateFlowCache aggregateFlowCache, SummaryMeasureFlowSource resolveSummaryMeasure, AggrcStateContainer aggrcStateContainer, FunctionOperator theOp, FilterContextType cType)
         {
             List<SingleFlowOperation> flows = new List<SingleFlowOperation>();
             List<DimensionModel> pivotByDimensions = new List<DimensionModel>();
@@ -116,7 +115,7 @@ namespace DevExpress.DashboardCommon.DataProcessing.InMemoryDataProcessor
             // One Extract per grouping flow. The index is the position in flows, which is the same
             // order as pivotByDimensions.
             SingleFlowOperation[] storeAggrFirstScan = flows.Select((flowItem, index) => new Extract(innerAggrMappingMultiScanBuffer, index)).ToArray();
-            string expr = CriteriaOperator.ToString(((List<CriteriaOperator>)theOp.Operands)[1]);
+            string expr = CriteriaOperator.ToString(theOp.Operands[1]);
             SummaryMeasureFlowSource resolveMeasure = new SummaryMeasureFlowSource(new MeasureModel[] { new MeasureModel(null, "temp") { UnboundExpression = expr, UnboundMode = ExpressionMode.AggregateFunction } }, new GroupContainer(flow, pivotByDimensions), resolveDataSourceField, aggregateFlowCache);
             ContextualSingleFlowOperation SecondFilterAggr = SummaryLevelProjectCreator.Process(expr, resolveDataSourceField, resolveMeasure, cType);
             // Only the first aggrcontextual call builds the union group. Later calls reuse it and
@@ -175,28 +174,27 @@ namespace DevExpress.DashboardCommon.DataProcessing.InMemoryDataProcessor
             Group flow = new Group(flows.ToArray());
             MultiScanBuffer innerAggrMappingMultiScanBuffer = new MultiScanBuffer(flow);
             Buffer[] joinCriteria1 = flows.Select((SingleFlowOperation flowItem, int index) => new Buffer(new Extract(innerAggrMappingMultiScanBuffer, index))).ToArray();
-            string expr = CriteriaOperator.ToString(((List<CriteriaOperator>)theOp.Operands)[1]);
+            string expr = CriteriaOperator.ToString(theOp.Operands[1]);
             SummaryMeasureFlowSource resolveMeasure = new SummaryMeasureFlowSource(new MeasureModel[] { new MeasureModel(null, "temp") { UnboundExpression = expr, UnboundMode = ExpressionMode.AggregateFunction } }, new GroupContainer(flow, pivotByDimensions), resolveDataSourceField, aggregateFlowCache);
             ContextualSingleFlowOperation SecondFilterAggr = SummaryLevelProjectCreator.Process(expr, resolveDataSourceField, resolveMeasure, cType);
             SingleFlowOperation joinCriteria2 = SecondFilterAggr.Flow;
-            SingleFlowOperation[] joinCriteria1_1 = cFlows.ToArray();
-            SingleBlockOperation[] joinCriteria2_3 = joinCriteria1;
+            SingleFlowOperation[] rowJoinCriteria = cFlows.ToArray();
+            SingleBlockOperation[] groupJoinCriteria = joinCriteria1;
             SingleBlockOperation[] dataFlow = new Buffer[] { new Buffer(joinCriteria2) };
             // With no grouping, both sides key on a constant "1" projection, so the one total
             // repeats on every row.
-            if (joinCriteria1_1.Length == 0)
+            if (rowJoinCriteria.Length == 0)
             {
                 const string pName = "1";
-                joinCriteria1_1 = new SingleFlowOperation[]
+                rowJoinCriteria = new SingleFlowOperation[]
                 {
                     DataItemModelToFlowHelper.CreateProject(pName,resolveDataSourceField,cType)
                 };
                 Project pr = new Project(pName, new SingleFlowOperation[] { joinCriteria2 });
-                joinCriteria2_3 = new Buffer[] { new Buffer(pr) };
+                groupJoinCriteria = new Buffer[] { new Buffer(pr) };
             }
-            Join join = new Join(joinCriteria1_1, joinCriteria2_3, dataFlow);
-            SingleFlowOperation extract = new Extract(join, 0);
-            return aggregateFlowCache.Add(new ContextualSingleFlowOperation(extract));
+            Join join = new Join(rowJoinCriteria, groupJoinCriteria, dataFlow);
+            return aggregateFlowCache.Add(new ContextualSingleFlowOperation(new Extract(join, 0)));
         }
         /// <summary>
         /// Builds one group whose operands are the grouping flows of every aggrcontextual call,
@@ -291,8 +289,7 @@ namespace DevExpress.DashboardCommon.DataProcessing.InMemoryDataProcessor
             {
                 return base.Visit(theOperator);
             }
-            OperandProperty result = new OperandProperty(correctedExpression(theOperator, filterContextType));
-            return result;
+            return new OperandProperty(correctedExpression(theOperator, filterContextType));
         }
     }
     /// <summary>
