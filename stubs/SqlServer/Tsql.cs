@@ -6,18 +6,18 @@ namespace SqlServer;
 
 static class Tsql
 {
-    public enum T { Word, Str, Name, Num, Param, Op, Raw }
+    public enum TokenKind { Word, Str, Name, Num, Param, Op, Raw }
 
-    public readonly record struct Tok(T Kind, string Text)
+    public readonly record struct Tok(TokenKind Kind, string Text)
     {
-        public bool Is(string s) => Kind is T.Word or T.Op && string.Equals(Text, s, StringComparison.OrdinalIgnoreCase);
-        public bool IsIdent => Kind is T.Word or T.Name;
+        public bool Is(string s) => Kind is TokenKind.Word or TokenKind.Op && string.Equals(Text, s, StringComparison.OrdinalIgnoreCase);
+        public bool IsIdent => Kind is TokenKind.Word or TokenKind.Name;
         /// <summary>The identifier without [brackets] or "quotes".</summary>
-        public string Bare => Kind == T.Name ? Text[1..^1] : Text;
+        public string Bare => Kind == TokenKind.Name ? Text[1..^1] : Text;
     }
 
-    static Tok W(string s) => new(T.Word, s);
-    static Tok Raw(string s) => new(T.Raw, s);
+    static Tok Word(string s) => new(TokenKind.Word, s);
+    static Tok Raw(string s) => new(TokenKind.Raw, s);
 
     public static List<Tok> Lex(string s)
     {
@@ -36,22 +36,22 @@ static class Tsql
                 for (i++; i < s.Length; i++)
                     if (s[i] == close) { if (At(s, i + 1) == close) i++; else break; }
                 i = Math.Min(i + 1, s.Length);
-                toks.Add(new(c == '\'' ? T.Str : T.Name, s[start..i]));
+                toks.Add(new(c == '\'' ? TokenKind.Str : TokenKind.Name, s[start..i]));
             }
             else if (c == '@' || char.IsLetter(c) || c is '_' or '#')
             {
                 for (i++; i < s.Length && (char.IsLetterOrDigit(s[i]) || s[i] is '_' or '#' or '$' or '@'); i++) { }
-                toks.Add(new(c == '@' ? T.Param : T.Word, s[start..i]));
+                toks.Add(new(c == '@' ? TokenKind.Param : TokenKind.Word, s[start..i]));
             }
             else if (char.IsDigit(c) || c == '.' && char.IsDigit(At(s, i + 1)))
             {
                 for (i++; i < s.Length && (char.IsLetterOrDigit(s[i]) || s[i] == '.'); i++) { }
-                toks.Add(new(T.Num, s[start..i]));
+                toks.Add(new(TokenKind.Num, s[start..i]));
             }
             else
             {
                 i += At(s, i + 1) is '=' or '>' && c is '<' or '>' or '!' ? 2 : 1;
-                toks.Add(new(T.Op, s[start..i]));
+                toks.Add(new(TokenKind.Op, s[start..i]));
             }
         }
         return toks;
@@ -97,9 +97,9 @@ static class Tsql
         for (int i = 0; i < t.Count; i++)
         {
             var k = t[i];
-            if (k.Kind == T.Param) t[i] = new(T.Param, k.Text.ToLowerInvariant());
+            if (k.Kind == TokenKind.Param) t[i] = new(TokenKind.Param, k.Text.ToLowerInvariant());
             else if (k.Bare.Equals("dbo", StringComparison.OrdinalIgnoreCase) && Is(t, i + 1, ".")) { t.RemoveRange(i, 2); i--; }
-            else if (k.Is("ISNULL") && Is(t, i + 1, "(")) t[i] = W("IFNULL");
+            else if (k.Is("ISNULL") && Is(t, i + 1, "(")) t[i] = Word("IFNULL");
             else if (k.Is("GETDATE") && Is(t, i + 1, "(") && Is(t, i + 2, ")"))
             {
                 t[i] = Raw("strftime('%Y-%m-%d %H:%M:%f','now','localtime')");
@@ -112,8 +112,8 @@ static class Tsql
                 while (comma < t.Count && !t[comma].Is(",")) comma = t[comma].Is("(") ? Close(t, comma) + 1 : comma + 1;
                 var type = string.Concat(t.GetRange(i + 2, comma - i - 2).Select(x => x.Text));
                 t.RemoveRange(i + 2, comma - i - 2);
-                t.Insert(i + 2, new(T.Str, "'" + type + "'"));
-                t[i] = W("tconvert");
+                t.Insert(i + 2, new(TokenKind.Str, "'" + type + "'"));
+                t[i] = Word("tconvert");
             }
             else if (k.Is("TOP") && i > 0 && t[i - 1].Is("SELECT") && limit == null)
             {
@@ -123,8 +123,8 @@ static class Tsql
                 t.RemoveRange(i, paren ? 4 : 2);
                 i--;
             }
-            else if (k.Is("AS") && i + 1 < t.Count && t[i + 1].Kind == T.Str)
-                t[i + 1] = new(T.Name, "\"" + t[i + 1].Text[1..^1].Replace("''", "'").Replace("\"", "\"\"") + "\"");
+            else if (k.Is("AS") && i + 1 < t.Count && t[i + 1].Kind == TokenKind.Str)
+                t[i + 1] = new(TokenKind.Name, "\"" + t[i + 1].Text[1..^1].Replace("''", "'").Replace("\"", "\"\"") + "\"");
         }
         if (t.Count > 0 && t[0].Is("("))
         {
@@ -134,7 +134,7 @@ static class Tsql
             {
                 for (int j = close + 2; j + 2 < t.Count; j++)
                     if (t[j].IsIdent && t[j + 1].Is(".")) t.RemoveRange(j, 2);
-                t.InsertRange(0, [W("SELECT"), new(T.Op, "*"), W("FROM")]);
+                t.InsertRange(0, [Word("SELECT"), new(TokenKind.Op, "*"), Word("FROM")]);
             }
         }
         if (Is(t, 0, "CREATE") && Is(t, 1, "TABLE")) CreateTable(t);
@@ -142,7 +142,7 @@ static class Tsql
         {
             var def = ColumnDef(t.GetRange(Is(t, 4, "COLUMN") ? 5 : 4, t.Count - (Is(t, 4, "COLUMN") ? 5 : 4)));
             t.RemoveRange(4, t.Count - 4);
-            t.Add(W("COLUMN"));
+            t.Add(Word("COLUMN"));
             t.AddRange(def);
         }
         var sql = new StringBuilder(string.Join(" ", t.Select(x => x.Text)));
@@ -188,7 +188,7 @@ static class Tsql
         var map = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
         for (int i = 0; i < t.Count; i++)
         {
-            if (t[i].Kind != T.Param) continue;
+            if (t[i].Kind != TokenKind.Param) continue;
             Tok? col = null;
             if (i >= 2 && Comparisons.Contains(t[i - 1].Text) && t[i - 2].IsIdent) col = t[i - 2];
             else if (i + 2 < t.Count && Comparisons.Contains(t[i + 1].Text) && t[i + 2].IsIdent)
@@ -212,9 +212,9 @@ static class Tsql
                 if ((t[i - 1].Is("SET") || t[i - 1].Is(",")) && t[i].IsIdent && t[i + 1].Is("=") && (i + 3 == t.Count || t[i + 3].Is(",") || t[i + 3].Is("WHERE")))
                     stored.Add((i + 2, t[set - 1].Bare + "." + t[i].Bare));
         foreach (var (at, column) in stored)
-            if (t[at].Kind == T.Param) map[t[at].Text] = column;
-            else if (t[at].Kind == T.Str && Engine.Numeric(t[at].Text[1..^1].Replace("''", "'"), column, "varchar") is { } n)
-                t[at] = new(T.Num, Convert.ToString(n, System.Globalization.CultureInfo.InvariantCulture));
+            if (t[at].Kind == TokenKind.Param) map[t[at].Text] = column;
+            else if (t[at].Kind == TokenKind.Str && Engine.Numeric(t[at].Text[1..^1].Replace("''", "'"), column, "varchar") is { } n)
+                t[at] = new(TokenKind.Num, Convert.ToString(n, System.Globalization.CultureInfo.InvariantCulture));
         return map;
     }
 
@@ -225,8 +225,8 @@ static class Tsql
         var body = new List<Tok>();
         foreach (var def in Items(t, open + 1, close))
         {
-            if (body.Count > 0) body.Add(new(T.Op, ","));
-            bool constraint = def[0].Kind == T.Word && def[0].Text.ToUpperInvariant() is "CONSTRAINT" or "PRIMARY" or "UNIQUE" or "FOREIGN" or "CHECK";
+            if (body.Count > 0) body.Add(new(TokenKind.Op, ","));
+            bool constraint = def[0].Kind == TokenKind.Word && def[0].Text.ToUpperInvariant() is "CONSTRAINT" or "PRIMARY" or "UNIQUE" or "FOREIGN" or "CHECK";
             body.AddRange(constraint ? def : ColumnDef(def));
         }
         t.RemoveRange(open + 1, close - open - 1);
@@ -254,10 +254,10 @@ static class Tsql
         {
             if (d[i].Is("IDENTITY")) { identity = true; if (Is(d, i + 1, "(")) i = Close(d, i + 1); continue; }
             rest.Add(d[i]);
-            if (d[i].Is("KEY") && identity) rest.Add(W("AUTOINCREMENT"));
-            if (d[i].Is("DEFAULT") && i + 1 < d.Count && (d[i + 1].Kind == T.Raw || d[i + 1].Kind == T.Word && Is(d, i + 2, "(")))
+            if (d[i].Is("KEY") && identity) rest.Add(Word("AUTOINCREMENT"));
+            if (d[i].Is("DEFAULT") && i + 1 < d.Count && (d[i + 1].Kind == TokenKind.Raw || d[i + 1].Kind == TokenKind.Word && Is(d, i + 2, "(")))
             {
-                int end = d[i + 1].Kind == T.Raw ? i + 1 : Close(d, i + 2);
+                int end = d[i + 1].Kind == TokenKind.Raw ? i + 1 : Close(d, i + 2);
                 rest.Add(Raw("(" + string.Join(" ", d.GetRange(i + 1, end - i).Select(x => x.Text)) + ")"));
                 i = end;
             }
