@@ -1,6 +1,5 @@
 // Stand-in for DevExpress.XtraSplashScreen, DevExpress.XtraWaitForm, DevExpress.XtraEditors.ColorWheel,
-// DevExpress.XtraVerticalGrid and DevExpress.XtraRichEdit: wait form, colour dialog, property grid
-// and a rich text viewer, each on plain Windows Forms.
+// DevExpress.XtraVerticalGrid: wait form, colour dialog and property grid, each on plain Windows Forms.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
