@@ -8,9 +8,9 @@ Public Class AssemblyTests
     ''' <summary>Clicks a row of a grid, as a user does.</summary>
     Private Shared Sub ClickRow(grid As GridControl, row As Integer)
         Program.Run(Sub()
-                        Dim rows = grid.Controls.OfType(Of DataGridView)().First()
-                        Dim click As New DataGridViewCellMouseEventArgs(rows.ColumnCount - 1, row, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
-                        GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(rows, {click})
+                        Dim host = grid.Controls.OfType(Of DataGridView)().First()
+                        Dim click As New DataGridViewCellMouseEventArgs(host.ColumnCount - 1, row, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+                        GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(host, {click})
                     End Sub)
     End Sub
 

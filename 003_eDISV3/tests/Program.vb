@@ -154,7 +154,7 @@ Public Module Program
                 Dim raise = Sub(name As String, args As EventArgs) GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {args})
                 raise("OnKeyDown", New KeyEventArgs(key))
                 If key = Keys.Enter OrElse key = Keys.Back OrElse (key >= Keys.A AndAlso key <= Keys.Z) OrElse (key >= Keys.D0 AndAlso key <= Keys.D9) Then
-                    Dim c = If(key = Keys.Enter, ChrW(13), If(key = Keys.Back, ChrW(8), ChrW(key)))
+                    Dim c = If(key = Keys.Enter, ControlChars.Cr, If(key = Keys.Back, ControlChars.Back, ChrW(key)))
                     Dim press As New KeyPressEventArgs(c)
                     raise("OnKeyPress", press)
                     If Not press.Handled AndAlso key <> Keys.Enter AndAlso key <> Keys.Back Then control.Text &= c
