@@ -45,7 +45,7 @@ Public Class XtraForm11
     End If
     Dim DA As New SqlDataAdapter(strSelect, sqlConn)
     ' The combo text is compared directly with parttype, so the list items must match the stored
-    ' values. @PartType is added in both branches even though the query at 405 never references
+    ' values. @PartType is added in both branches even though the first query never references
     ' it.
     DA.SelectCommand.Parameters.AddWithValue("@PartType", ComboBoxEdit2.Text)
     DA.SelectCommand.Parameters.AddWithValue("@DateFrom", Format$(DateEdit1.DateTime, "yyyy-MM-dd"))
@@ -169,7 +169,7 @@ Public Class XtraForm11
           Using sqlConn As New SqlConnection(ConnectionString)
             sqlConn.Open()
             ' All three deletes share one transaction. If any of them fails, everything rolls back
-            ' and the error is rethrown to the message at 551.
+            ' and the error is rethrown to the message in the outer Catch.
             Using sqlTran As SqlTransaction = sqlConn.BeginTransaction
               Try
                 Using sqlComm As New SqlCommand

@@ -156,9 +156,7 @@ Public Class XtraForm14
         ' Columns from index 12 onward get captions from TB_eDIS_COMPONENT. This relies on the
         ' column order returned by SELECT *.
         For i As Integer = 12 To GridView1.Columns.Count - 1
-            Dim Fname As String = GridView1.Columns(i).FieldName
-
-            GridView1.Columns(i).Caption = getColumnName(Fname)
+            GridView1.Columns(i).Caption = getColumnName(GridView1.Columns(i).FieldName)
 
         Next
         GridView1.BestFitColumns()
@@ -166,24 +164,22 @@ Public Class XtraForm14
     End Sub
 
     Private Sub GridView1_RowCellStyle(sender As Object, e As DevExpress.XtraGrid.Views.Grid.RowCellStyleEventArgs) Handles GridView1.RowCellStyle
-        Dim GridView = DirectCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
+        Dim view = DirectCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
 
         Dim fcolor As String
         ' The display text is read for every cell painted, not only for the three styled columns.
-        fcolor = GridView.GetRowCellDisplayText(e.RowHandle, GridView.Columns("fontcolor")).ToString
+        fcolor = view.GetRowCellDisplayText(e.RowHandle, view.Columns("fontcolor")).ToString
         If e.Column.FieldName = "fontcolor" Then
             If fcolor <> "" Then
                 ' The font colour cell is filled with its own colour. Black text is used on
                 ' Transparent and White so the name stays readable; all other colours get white
                 ' text.
                 If fcolor = "Transparent" Or fcolor = "White" Then
-                    Dim convert As String = fcolor
-                    Dim newColor As Color = Color.FromName(convert)
+                    Dim newColor As Color = Color.FromName(fcolor)
                     e.Appearance.ForeColor = Color.Black
                     e.Appearance.BackColor = newColor
                 Else
-                    Dim convert As String = fcolor
-                    Dim newColor As Color = Color.FromName(convert)
+                    Dim newColor As Color = Color.FromName(fcolor)
                     e.Appearance.ForeColor = Color.White
                     e.Appearance.BackColor = newColor
                 End If
@@ -191,22 +187,20 @@ Public Class XtraForm14
             End If
         End If
         Dim bgcolor As String
-        bgcolor = GridView.GetRowCellDisplayText(e.RowHandle, GridView.Columns("bgcolor")).ToString
+        bgcolor = view.GetRowCellDisplayText(e.RowHandle, view.Columns("bgcolor")).ToString
 
         If e.Column.FieldName = "bgcolor" Then
             If bgcolor <> "" Then
-                Dim convert As String = bgcolor
                 ' The background cell previews the pair: text in the row's font colour on its
                 ' background colour.
-                Dim convert2 As String = fcolor
-                Dim newColor2 As Color = Color.FromName(convert2)
-                Dim newColor As Color = Color.FromName(convert)
+                Dim newColor2 As Color = Color.FromName(fcolor)
+                Dim newColor As Color = Color.FromName(bgcolor)
                 e.Appearance.ForeColor = newColor2
                 e.Appearance.BackColor = newColor
             End If
         End If
         Dim partno As String
-        partno = GridView.GetRowCellDisplayText(e.RowHandle, GridView.Columns("partno")).ToString
+        partno = view.GetRowCellDisplayText(e.RowHandle, view.Columns("partno")).ToString
         If e.Column.FieldName = "partno" Then
             If partno <> "" Then
                 e.Appearance.ForeColor = Color.White
@@ -392,8 +386,8 @@ Public Class XtraForm14
                                 For j As Integer = 0 To columnNames.Count - 1
                                     If columnNames(j).ToLower = "partno" Then
                                         partnoIndex = j
-                                        Dim warp = GridView1.GetRowCellValue(i, GridView1.Columns(columnNames(j)))
-                                        partno = If(warp Is Nothing, "", warp.ToString.Trim)
+                                        Dim cellValue = GridView1.GetRowCellValue(i, GridView1.Columns(columnNames(j)))
+                                        partno = If(cellValue Is Nothing, "", cellValue.ToString.Trim)
                                         Exit For
                                     End If
                                 Next
@@ -459,39 +453,39 @@ Public Class XtraForm14
 
                                 Else
                                     ' INSERT: บันทึกข้อมูลใหม่
-                                    Using checkCommand As New SqlCommand()
-                                        checkCommand.Connection = conn
-                                        checkCommand.Transaction = trans
+                                    Using insertCmd As New SqlCommand()
+                                        insertCmd.Connection = conn
+                                        insertCmd.Transaction = trans
 
                                         ' This copy lists the insert columns, while the loop below
                                         ' walks the original list. The two audit names are
                                         ' appended to both lists in the same order, so columns and
                                         ' parameters stay aligned. ID is never in the list, so the
                                         ' insert does not supply it.
-                                        Dim columnNamess As New List(Of String)(columnNames)
+                                        Dim insertColumns As New List(Of String)(columnNames)
                                         Dim paramsList As New List(Of String)
-                                        columnNamess.Add("user_created")
-                                        columnNamess.Add("date_created")
+                                        insertColumns.Add("user_created")
+                                        insertColumns.Add("date_created")
 
                                         ' สร้าง Parameters และ Columns สำหรับ INSERT
                                         For Each columnName As String In columnNames
                                             paramsList.Add($"@{columnName}")
 
                                             Dim value = GridView1.GetRowCellValue(i, GridView1.Columns(columnName))
-                                            checkCommand.Parameters.AddWithValue($"@{columnName}", If(value Is Nothing, DBNull.Value, value))
+                                            insertCmd.Parameters.AddWithValue($"@{columnName}", If(value Is Nothing, DBNull.Value, value))
                                         Next
                                         paramsList.Add("@user_created")
                                         paramsList.Add("@date_created")
 
                                         ' เพิ่มค่า user_created และ date_created
-                                        checkCommand.Parameters.AddWithValue("@user_created", frmMain.Bar_User.Caption)
-                                        checkCommand.Parameters.AddWithValue("@date_created", DateTime.Now)
+                                        insertCmd.Parameters.AddWithValue("@user_created", frmMain.Bar_User.Caption)
+                                        insertCmd.Parameters.AddWithValue("@date_created", DateTime.Now)
 
                                         ' สร้าง SQL Insert
-                                        checkCommand.CommandText = $"INSERT INTO TB_eDIS_MASTER ({String.Join(", ", columnNamess)}) VALUES ({String.Join(", ", paramsList)})"
+                                        insertCmd.CommandText = $"INSERT INTO TB_eDIS_MASTER ({String.Join(", ", insertColumns)}) VALUES ({String.Join(", ", paramsList)})"
 
                                         ' Execute SQL Command
-                                        checkCommand.ExecuteNonQuery()
+                                        insertCmd.ExecuteNonQuery()
                                     End Using
 
                                 End If

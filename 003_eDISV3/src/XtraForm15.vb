@@ -157,8 +157,6 @@ Public Class XtraForm15
 
     Private Function getID() As Integer
 
-        Dim newID As Integer
-
         Dim conn As New System.Data.SqlClient.SqlConnection(ConnectionString)
         Dim cmd As System.Data.SqlClient.SqlCommand
         cmd = conn.CreateCommand()
@@ -168,8 +166,7 @@ Public Class XtraForm15
         conn.Open()
         cmd.CommandText = query
         ' CInt throws OverflowException if the maximum id is beyond the Int32 range.
-        newID = CInt(Convert.ToInt64(cmd.ExecuteScalar()))
-        Return newID
+        Return CInt(Convert.ToInt64(cmd.ExecuteScalar()))
     End Function
 
     Private Sub sbAdd_Click(sender As Object, e As EventArgs) Handles sbAdd.Click

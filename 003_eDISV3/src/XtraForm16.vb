@@ -203,8 +203,7 @@ Public Class XtraForm16
         ' name. Positions follow the SELECT * order of both tables. Each lookup opens its own
         ' connection, once per column on every reload.
         For i As Integer = 17 To GridView1.Columns.Count - 1
-            Dim column1 As String = GridView1.Columns(i).FieldName
-            GridView1.Columns(i).Caption = getColumnName(column1)
+            GridView1.Columns(i).Caption = getColumnName(GridView1.Columns(i).FieldName)
         Next
         GridView1.Columns("column21").Visible = False
         GridView1.BestFitColumns()
@@ -224,7 +223,7 @@ Public Class XtraForm16
             GridView1.Appearance.FooterPanel.Font = New Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView1.Appearance.GroupFooter.Font = New Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView1.BestFitColumns()
-            GridView1.Columns("bgcolor").Width = CInt("50")
+            GridView1.Columns("bgcolor").Width = 50
             My.Settings.myFontSize_16 = txtFont.Text
             My.Settings.Save()
         Catch ex As Exception

@@ -165,7 +165,7 @@ Public Class XtraForm23
             If boolComponent Then result = 1 Else result = 0
 
             ' The Integer 1 or 0 is converted to True or False by the Boolean "check" column.
-            table.Rows.Add(result, dr2("partno").ToString(), dr2("partname").ToString(), Convert.ToInt32(tempQty), tempChkdup)
+            table.Rows.Add(result, dr2("partno").ToString(), dr2("partname").ToString(), tempQty, tempChkdup)
         Next
 
         Return table

@@ -65,9 +65,7 @@ Public Class XtraForm36
     ''' </summary>
     Dim con As New SqlConnection
     Public Sub ConSQL()
-        Dim strcon As String = Connect.ConnectionString
-
-        con.ConnectionString = strcon
+        con.ConnectionString = Connect.ConnectionString
 
         con.Open()
     End Sub
@@ -150,10 +148,10 @@ Public Class XtraForm36
             strSQL = "SELECT *" & _
          " FROM TB_eDIS_VC_WORKSHOP" & _
                " ORDER BY id asc"
-            Dim cmd As New SqlDataAdapter(strSQL, cns)
+            Dim da As New SqlDataAdapter(strSQL, cns)
             Dim ds As New DataSet
 
-            cmd.Fill(ds)
+            da.Fill(ds)
             GridControl1.DataSource = ds.Tables(0)
             cns.Close()
             ' Columns exist only once the DataSource is set, so the sizing and the count summary
@@ -183,11 +181,11 @@ Public Class XtraForm36
         strSQL = "select TOP 1  date_created from TB_eDIS_VC_WORKSHOP where  workshop='BS1-Body WorkShop' order by id asc"
         Dim cmd As SqlCommand = New SqlCommand(strSQL, Connection)
         Connection.Open()
-        Dim reader As String
+        Dim firstDate As String
 
-        reader = CStr(cmd.ExecuteScalar)
+        firstDate = CStr(cmd.ExecuteScalar)
         Connection.Close()
-        Return reader
+        Return firstDate
 
     End Function
     Function getTS() As String
@@ -200,11 +198,11 @@ Public Class XtraForm36
         strSQL = "select TOP 1  date_created from TB_eDIS_VC_WORKSHOP where  workshop='PS1-Paint WorkShop' order by id asc"
         Dim cmd As SqlCommand = New SqlCommand(strSQL, Connection)
         Connection.Open()
-        Dim reader As String
+        Dim firstDate As String
 
-        reader = CStr(cmd.ExecuteScalar)
+        firstDate = CStr(cmd.ExecuteScalar)
         Connection.Close()
-        Return reader
+        Return firstDate
 
     End Function
 End Class

@@ -32,7 +32,7 @@ Public Class XtraForm41
     ''' matches.
     ''' </summary>
     Private Function getColumnName(ByVal name As String) As String
-        Dim re As String
+        Dim columnName As String
 
         Try
             Dim reader As SqlDataReader
@@ -49,19 +49,19 @@ Public Class XtraForm41
             If (reader.HasRows) Then
 
                 While (reader.Read())
-                    re = reader("columnname")
+                    columnName = reader("columnname")
                     Exit While
                 End While
             Else
-                re = ""
+                columnName = ""
             End If
             reader.Close()
 
             cn.Close()
         Catch ex As Exception
-            re = False
+            columnName = False
         End Try
-        Return re
+        Return columnName
     End Function
 
     Private Sub sbSearch_Click(sender As Object, e As EventArgs) Handles sbSearch.Click
@@ -83,14 +83,14 @@ Public Class XtraForm41
 
             End Try
 
-            Dim tt As String
+            Dim sort As String
 
             ' Only index 0 sorts ascending; any other index, including no selection, sorts
             ' descending.
             If RadioGroup1.SelectedIndex = 0 Then
-                tt = "ASC"
+                sort = "ASC"
             Else
-                tt = "DESC"
+                sort = "DESC"
             End If
 
             Dim cn As New SqlConnection(ConnectionString)
@@ -100,7 +100,7 @@ Public Class XtraForm41
             ' Both dates are compared as yyyy-MM-dd text, so the time of day is dropped and both
             ' end days are inclusive: an order created late on the end day still matches.
             sql = "SELECT  * FROM TB_eDIS_PRODUCTION_ORDER_PLAN a LEFT JOIN TB_eDIS_MASTER b ON a.partno=b.partno " &
-                " where a.parttype='CONSOLE' and CONVERT (VARCHAR(10),a.date_created, 120) between '" & Format(DateEdit1.DateTime, "yyyy-MM-dd") & "' And '" & Format(DateEdit2.DateTime, "yyyy-MM-dd") & "'order by a.id " & tt
+                " where a.parttype='CONSOLE' and CONVERT (VARCHAR(10),a.date_created, 120) between '" & Format(DateEdit1.DateTime, "yyyy-MM-dd") & "' And '" & Format(DateEdit2.DateTime, "yyyy-MM-dd") & "'order by a.id " & sort
             Dim da As New SqlDataAdapter(sql, cn)
             Dim ds As New DataSet
             da.Fill(ds)
@@ -278,8 +278,7 @@ Public Class XtraForm41
         ' Captions for columns from index 17 on come from TB_eDIS_COMPONENT, one query per column.
         ' A field with no matching row gets an empty caption.
         For i As Integer = 17 To GridView1.Columns.Count - 1
-            Dim Colname = GridView1.Columns(i).FieldName
-            GridView1.Columns(i).Caption = getColumnName(Colname)
+            GridView1.Columns(i).Caption = getColumnName(GridView1.Columns(i).FieldName)
         Next
         ' Set after the loop so the table lookup cannot overwrite this caption.
         GridView1.Columns("date_edited").Caption = "Date Edited"

@@ -161,9 +161,9 @@ Public Class XtraForm45
             groupProducts.Caption = "FG"
             GalleryControl1.Gallery.Groups.Add(groupProducts)
 
-            Dim groupDepartments As New GalleryItemGroup()
-            groupDepartments.Caption = "COMPONENT"
-            GalleryControl1.Gallery.Groups.Add(groupDepartments)
+            Dim groupComponents As New GalleryItemGroup()
+            groupComponents.Caption = "COMPONENT"
+            GalleryControl1.Gallery.Groups.Add(groupComponents)
 
             ' Scanning stays off until sbEnter accepts a serial.
             txtBarcode.Enabled = False
@@ -385,25 +385,24 @@ Public Class XtraForm45
     End Function
 
     Private Sub txtBarcode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBarcode.KeyPress
-        Dim objKP As KeyPressEventArgs = e
-        If objKP.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             If txtBarcode.Text <> "" Then
 
                 ' Scans are handled only when the BOM grid holds two or more rows. With zero or
                 ' one row, Enter does nothing.
                 If GridView1.RowCount > 1 Then
-                    Dim xxCheck As Short = 0
+                    Dim matchCount As Short = 0
 
                     For i As Integer = 0 To GridView1.RowCount - 1
 
                         Dim checkSCANBARCODE As String
-                        Dim checkitemno As String
+                        Dim component As String
                         Dim CheckDup As Boolean
                         Dim componentTemp As String
 
                         checkSCANBARCODE = txtBarcode.Text
 
-                        checkitemno = GridView1.GetRowCellValue(i, "COMPONENT").ToString
+                        component = GridView1.GetRowCellValue(i, "COMPONENT").ToString
                         Dim PULLCODE As String = GridView1.GetRowCellValue(i, "PULLCODE").ToString
 
 
@@ -412,7 +411,7 @@ Public Class XtraForm45
                         CheckDup = GridView1.GetRowCellValue(i, "CHKDUPLICATE").ToString
 
                         If PULLCODE = "" Then
-                            componentTemp = checkitemno
+                            componentTemp = component
                         Else
                             componentTemp = PULLCODE
                         End If
@@ -425,7 +424,7 @@ Public Class XtraForm45
                         ' Contains("") is True, so that row matches every barcode.
                         result = checkSCANBARCODE.Contains(componentTemp)
                         If result = True Then
-                            xxCheck = xxCheck + 1
+                            matchCount = matchCount + 1
 
                             If CheckDup = True Then
 
@@ -477,7 +476,7 @@ Public Class XtraForm45
                                 ' NO numbers accepted scans from 1 in scan order and is stored as
                                 ' COMPONENTNO when the unit is booked.
                                 NewRow("NO") = GridView2.RowCount + 1
-                                NewRow("COMPONENT") = checkitemno
+                                NewRow("COMPONENT") = component
                                 NewRow("PULLCODE") = PULLCODE
                                 NewRow("BARCODE") = txtBarcode.Text
                                 NewRow("SYSDATE") = Date.Now
@@ -502,7 +501,7 @@ Public Class XtraForm45
                                 Dim NewRow As DataRow
                                 NewRow = table2.NewRow()
                                 NewRow("NO") = GridView2.RowCount + 1
-                                NewRow("COMPONENT") = checkitemno
+                                NewRow("COMPONENT") = component
                                 NewRow("PULLCODE") = PULLCODE
                                 NewRow("BARCODE") = txtBarcode.Text
                                 NewRow("SYSDATE") = Date.Now
@@ -529,12 +528,12 @@ Public Class XtraForm45
                             End If
                             Exit For
                         Else
-                            xxCheck = xxCheck + 0
+                            matchCount = matchCount + 0
                         End If
                     Next
 
                     ' Nothing for a Short is 0, so this branch means no BOM row matched the scan.
-                    If xxCheck = Nothing Then
+                    If matchCount = Nothing Then
                         lbComponentStatus.ForeColor = Color.White
                         lbComponentStatus.BackColor = Color.Red
                         lbComponentStatus.Text = Format(Date.Now, "dd.MM.yyyy HH:mm:ss") + " " + txtBarcode.Text + "  Barcode Component ไม่ถูกต้อง!"
@@ -543,10 +542,10 @@ Public Class XtraForm45
                     Else
 
                     End If
-                    Dim xDIFF As Short = 0
+                    Dim diffTotal As Short = 0
                     For i As Integer = 0 To GridView1.RowCount - 1
-                        Dim xDIFFStatus As Short = GridView1.GetRowCellValue(i, "DIFF").ToString
-                        xDIFF += xDIFFStatus
+                        Dim rowDiff As Short = GridView1.GetRowCellValue(i, "DIFF").ToString
+                        diffTotal += rowDiff
                     Next
 
                     ' Nothing for a Short is 0, so the unit is booked once the DIFF values sum to
@@ -555,7 +554,7 @@ Public Class XtraForm45
                     ' This runs after every Enter, so the scan that completes the last row also
                     ' books, prints and clears. The plan row is marked status_fgstock=1 first.
                     ' That flag makes sbEnter reject the serial and drops it from the cboSN list.
-                    If xDIFF = Nothing Then
+                    If diffTotal = Nothing Then
                         '--- Update Serial Production Order
                         cmdSQLExecute("UPDATE TB_eDIS_PRODUCTION_ORDER_PLAN SET status_fgstock=1 WHERE serialno='" & SqlText(cboSN.Text) & "'")
 
@@ -568,9 +567,9 @@ Public Class XtraForm45
                         ' txtDate holds gDate formatted as dd.MM.yyyy HH:mm:ss by sbEnter. Parsing
                         ' it back to a Date depends on the current culture reading that pattern.
                         ' Only the yyyy-MM-dd part goes into PROD_DATE.
-                        Dim DataTemp As Date = txtDate.Text
+                        Dim prodDate As Date = txtDate.Text
                         '---  Insert Barcode Header
-                        cmdSQLExecute("INSERT INTO TB_eDIS_FGBARCODE_HEADER(SERIALNO,PARTNO,PARTNAME,PROD_DATE,SYSUSER,SYSDATE) VALUES('" & SqlText(cboSN.Text) & "','" & SqlText(txtMaterial.Text) & "','" & SqlText(txtMaterialName.Text) & "','" & Format(DataTemp, "yyyy-MM-dd") & "','" & SqlText(userLogIn) & "',GETDATE())")
+                        cmdSQLExecute("INSERT INTO TB_eDIS_FGBARCODE_HEADER(SERIALNO,PARTNO,PARTNAME,PROD_DATE,SYSUSER,SYSDATE) VALUES('" & SqlText(cboSN.Text) & "','" & SqlText(txtMaterial.Text) & "','" & SqlText(txtMaterialName.Text) & "','" & Format(prodDate, "yyyy-MM-dd") & "','" & SqlText(userLogIn) & "',GETDATE())")
 
                         '--- Insert Barcode Item
                         For i As Integer = 0 To GridView2.RowCount - 1
@@ -771,22 +770,21 @@ Public Class XtraForm45
         groupProducts.Caption = "FG"
         GalleryControl1.Gallery.Groups.Add(groupProducts)
 
-        Dim groupDepartments As New GalleryItemGroup()
-        groupDepartments.Caption = "Component"
-        GalleryControl1.Gallery.Groups.Add(groupDepartments)
+        Dim groupComponents As New GalleryItemGroup()
+        groupComponents.Caption = "Component"
+        GalleryControl1.Gallery.Groups.Add(groupComponents)
         groupProducts.Items.Add(New GalleryItem(images(0), txtMaterial.Text, String.Empty))
 
         For i As Integer = 1 To Item
             Dim COMPONENT As String = GridView1.GetRowCellValue(i - 1, "COMPONENT").ToString
-            groupDepartments.Items.Add(New GalleryItem(images(i), COMPONENT, String.Empty))
+            groupComponents.Items.Add(New GalleryItem(images(i), COMPONENT, String.Empty))
 
         Next
 
     End Function
 
     Private Sub txtSERIAL_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        Dim objKP As KeyPressEventArgs = e
-        If objKP.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
 
             sbEnter.PerformClick()
         End If
@@ -948,8 +946,7 @@ Public Class XtraForm45
     End Function
 
     Private Sub cboPart_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboPart.KeyPress
-        Dim objKP As KeyPressEventArgs = e
-        If objKP.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             cboSN.Text = ""
             cboSN.Properties.DataSource = Nothing
             cboSN.Focus()
@@ -973,7 +970,7 @@ Public Class XtraForm45
             Directory.CreateDirectory(mydir)
         End If
 
-        NewFile = (mydir & Convert.ToString("CODE.TXT"))
+        NewFile = (mydir & "CODE.TXT")
 
         If File.Exists(NewFile) = True Then
             File.Delete(NewFile)
@@ -1052,7 +1049,7 @@ Public Class XtraForm45
             Directory.CreateDirectory(mydir)
         End If
 
-        NewFile = (mydir & Convert.ToString("CODE.TXT"))
+        NewFile = (mydir & "CODE.TXT")
 
         ' The old file is deleted and recreated empty, so the append-mode writer below leaves
         ' exactly one job in it.
@@ -1194,8 +1191,7 @@ Public Class XtraForm45
     ''' Enter in the serial box runs the same checks as the ENTER button.
     ''' </summary>
     Private Sub cboSN_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboSN.KeyPress
-        Dim objKP As KeyPressEventArgs = e
-        If objKP.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             sbEnter.PerformClick()
         End If
     End Sub

@@ -287,10 +287,7 @@ FROM
     End Sub
 
     Sub ConSQL()
-        Dim ConnectionString As String
-
-        ConnectionString = Connect.ConnectionString
-        con.ConnectionString = ConnectionString
+        con.ConnectionString = Connect.ConnectionString
         con.Open()
     End Sub
 

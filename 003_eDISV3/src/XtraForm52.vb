@@ -269,7 +269,7 @@ Public Class XtraForm52
 
                     sqlCon.ConnectionString = Connect.ConnectionString
                     sqlCon.Open()
-                    Dim pdType As String = ComboBox1.Text.Replace("'", "").ToString.Replace("$", "")
+                    Dim pdType As String = ComboBox1.Text.Replace("'", "").Replace("$", "")
 
 
                     For row = 1 To GridView1.RowCount - 1
@@ -294,7 +294,7 @@ Public Class XtraForm52
                             ' rest to Integer, so "XY0042" gives 42. The rest must be a whole
                             ' number, or the conversion throws and the outer Catch stops the
                             ' import at this row. Rows already written stay written.
-                            Dim l As Integer = Mid(startcsn, 3, startcsn.Length - 2)
+                            Dim csnNo As Integer = Mid(startcsn, 3, startcsn.Length - 2)
 
                             Dim endcsn As String = GridView1.GetRowCellValue(row, "F9").ToString
 
@@ -313,7 +313,7 @@ Public Class XtraForm52
                                 ' Removes the master part number plus a dash from the full name.
                                 ' With part number "A1" and full name "A1-COVER", the part name is
                                 ' "COVER".
-                                Dim partname As String = partfullname.ToString.Replace(partno, "")
+                                Dim partname As String = partfullname.Replace(partno, "")
 
 
                                 ' Existence is checked on sheet number and full part name only.
@@ -365,9 +365,9 @@ Public Class XtraForm52
                                     sqlcon_New.ConnectionString = Connect.ConnectionString
                                     sqlcon_New.Open()
                                     sqlCmd_New.Connection = sqlcon_New
-                                    Dim sqlupdate As String = "" & _
+                                    Dim sqlinsert As String = "" & _
                                     "insert into TB_eDIS_JIS (plant,carriers,sheetno,status,pullcode,rackno,totalqty,startcsn,csn_no,endcsn,reqarrivetime,partfullname,partno,partname,model,fontcolor,bgcolor,user_sys,date_sys,parttype) values (@plant,@carriers,@sheetno,@status,@pullcode,@rackno,@totalqty,@startcsn,@csn_no,@endcsn,@reqarrivetime,@partfullname,@partno,@partname,@model,@fontcolor,@bgcolor,@user_sys,getdate(),@parttype)"
-                                    sqlCmd_New.CommandText = sqlupdate
+                                    sqlCmd_New.CommandText = sqlinsert
                                     sqlCmd_New.Parameters.AddWithValue("@plant", plant)
                                     sqlCmd_New.Parameters.AddWithValue("@carriers", carr)
                                     sqlCmd_New.Parameters.AddWithValue("@sheetno", sheetno)
@@ -378,7 +378,7 @@ Public Class XtraForm52
                                     sqlCmd_New.Parameters.AddWithValue("@startcsn", startcsn)
                                     ' csn_no, partno and partname are written only when a row is
                                     ' first inserted. The UPDATE leaves them as they were.
-                                    sqlCmd_New.Parameters.AddWithValue("@csn_no", CStr(l))
+                                    sqlCmd_New.Parameters.AddWithValue("@csn_no", CStr(csnNo))
                                     sqlCmd_New.Parameters.AddWithValue("@endcsn", endcsn)
                                     sqlCmd_New.Parameters.AddWithValue("@reqarrivetime", reqarrivetime)
                                     sqlCmd_New.Parameters.AddWithValue("@partfullname", partfullname)
@@ -437,7 +437,7 @@ Public Class XtraForm52
     ''' The second argument is compared with partfullname. Returns True as soon as one matching row
     ''' exists.
     ''' </summary>
-    Private Function getSheetNo(sheetno As String, partno As String) As Boolean
+    Private Function getSheetNo(sheetno As String, partfullname As String) As Boolean
         Try
             Using sqlcon As New SqlConnection
                 sqlcon.ConnectionString = Connect.ConnectionString
@@ -445,7 +445,7 @@ Public Class XtraForm52
                 Dim strfindSNo = "select * from TB_eDIS_JIS where  sheetno=@sheetno and partfullname=@partfullname"
                 Dim sqlCmdfindSNo = New SqlCommand(strfindSNo, sqlcon)
                 sqlCmdfindSNo.Parameters.AddWithValue("@sheetno", sheetno & "")
-                sqlCmdfindSNo.Parameters.AddWithValue("@partfullname", partno & "")
+                sqlCmdfindSNo.Parameters.AddWithValue("@partfullname", partfullname & "")
                 Dim dr As SqlDataReader
                 dr = sqlCmdfindSNo.ExecuteReader()
 
@@ -470,11 +470,11 @@ Public Class XtraForm52
             Using sqlcon As New SqlConnection
                 sqlcon.ConnectionString = Connect.ConnectionString
                 sqlcon.Open()
-                Dim strfindSNo = "select * from TB_eDIS_MASTER where  partjis=@partjis"
-                Dim sqlCmdfindSNo = New SqlCommand(strfindSNo, sqlcon)
-                sqlCmdfindSNo.Parameters.AddWithValue("@partjis", partjis & "")
+                Dim strFindPart = "select * from TB_eDIS_MASTER where  partjis=@partjis"
+                Dim sqlCmdFindPart = New SqlCommand(strFindPart, sqlcon)
+                sqlCmdFindPart.Parameters.AddWithValue("@partjis", partjis & "")
                 Dim dr As SqlDataReader
-                dr = sqlCmdfindSNo.ExecuteReader()
+                dr = sqlCmdFindPart.ExecuteReader()
 
                 If dr.HasRows Then
                     While dr.Read()

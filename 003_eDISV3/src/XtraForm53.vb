@@ -183,7 +183,7 @@ Public Class XtraForm53
                         ' serial insert below must complete before the next pass. If it doesn't,
                         ' the same runno repeats. Numbering restarts at 1 per part number per
                         ' calendar day, where the day is the txtDate text set by getDateCode.
-                        Dim runno As Integer = GetMaxID(cboPart.Text, txtDate.Text) + 1
+                        Dim runno As Integer = GetMaxRunNo(cboPart.Text, txtDate.Text) + 1
                         ' runno.ToString("000") pads to at least three digits: 7 becomes "007". It
                         ' does not truncate, so 1000 becomes "1000" and the serial grows by one
                         ' character.
@@ -272,7 +272,7 @@ VALUES(@partno,@partname,@parttype,@partcode,@datecode,@runno,@serialno,'',GETDA
         End Try
     End Sub
     ''' <summary>
-    ''' Also sets txtDate. GetMaxID compares against txtDate, so the date code and the run-number
+    ''' Also sets txtDate. GetMaxRunNo compares against txtDate, so the date code and the run-number
     ''' day are always refreshed together.
     ''' </summary>
     Private Function getDateCode() As String
@@ -281,8 +281,7 @@ VALUES(@partno,@partname,@parttype,@partcode,@datecode,@runno,@serialno,'',GETDA
         Dim y1 As String = YearServer(Format(dateToday, "yyyy"))
         Dim m As String = MonthServer(CInt(Format(dateToday, "MM")))
         Dim d As String = Format(dateToday, "dd")
-        Dim dateCode As String = y1 & m & d
-        Return dateCode
+        Return y1 & m & d
     End Function
 
     ''' <summary>
@@ -345,7 +344,7 @@ VALUES(@partno,@partname,@parttype,@partcode,@datecode,@runno,@serialno,'',GETDA
     ''' Returns the highest runno saved for this part on the given "yyyy-MM-dd" day, or 0 if there
     ''' is none.
     ''' </summary>
-    Private Function GetMaxID(ByVal PartNo As String, ByVal DateToDay As String) As Integer
+    Private Function GetMaxRunNo(ByVal PartNo As String, ByVal DateToDay As String) As Integer
         Dim strsql As String
         ' CONVERT style 120 gives "yyyy-MM-dd hh:mi:ss", and VARCHAR(10) cuts it to "yyyy-MM-dd",
         ' the same format getDateCode writes into txtDate. ISNULL makes a day with no rows return
@@ -360,11 +359,11 @@ VALUES(@partno,@partname,@parttype,@partcode,@datecode,@runno,@serialno,'',GETDA
             cmdQuery.Parameters.AddWithValue("@datetoday", DateToDay)
             cn.Open()
             'Execute the query
-            Dim sresult As Int64 = -1
-            sresult = Convert.ToInt64(cmdQuery.ExecuteScalar())
+            Dim maxRunNo As Int64 = -1
+            maxRunNo = Convert.ToInt64(cmdQuery.ExecuteScalar())
             cn.Close()
             ' The Int64 result is narrowed to Integer on return.
-            Return sresult
+            Return maxRunNo
         End Using
     End Function
 

@@ -369,7 +369,7 @@ Public Class XtraForm57
 
                     ' Without BOM rows no part is loaded, and scans are ignored.
                     If GridView1.RowCount >= 1 Then
-                        Dim summCCTOT As Int16 = 0
+                        Dim matchCount As Int16 = 0
                         For i As Integer = 0 To GridView1.RowCount - 1
                             Dim Barcode As String = txtBarcode.Text
                             Dim xComponent As String = GridView1.GetRowCellValue(i, "COMPONENT").ToString()
@@ -391,7 +391,7 @@ Public Class XtraForm57
                             ' component number, so if one row's code is contained in another's,
                             ' the earlier row takes every scan that contains it.
                             If Barcode.Contains(Cal_Code) Then
-                                summCCTOT += 1
+                                matchCount += 1
 
                                 ' Uniqueness is enforced only for rows flagged chkdup. The barcode
                                 ' is checked first against those already saved in
@@ -486,9 +486,9 @@ Public Class XtraForm57
 
                         Next
 
-                        ' summCCTOT is at most 1, because the loop stops at the first match. A
+                        ' matchCount is at most 1, because the loop stops at the first match. A
                         ' value of 0 means no BOM code occurs in the barcode.
-                        If summCCTOT = 0 Then
+                        If matchCount = 0 Then
                             lbComponentStatus.ForeColor = Color.White
                             lbComponentStatus.BackColor = Color.Red
                             lbComponentStatus.Text = Format(Date.Now, "dd.MM.yyyy HH:mm:ss") & " " & txtBarcode.Text & "  Barcode Component ไม่ถูกต้อง!"
@@ -503,8 +503,8 @@ Public Class XtraForm57
                         ' the required quantity is refused.
                         Dim DIFF As Int16 = 0
                         For idif As Integer = 0 To GridView1.RowCount - 1
-                            Dim xActQTY As Int16 = GridView1.GetRowCellValue(idif, "DIFF").ToString()
-                            DIFF += xActQTY
+                            Dim rowDiff As Int16 = GridView1.GetRowCellValue(idif, "DIFF").ToString()
+                            DIFF += rowDiff
 
                         Next
 
@@ -576,10 +576,10 @@ Public Class XtraForm57
     ''' </summary>
     Private Sub GridView1_RowCellStyle(sender As Object, e As RowCellStyleEventArgs) Handles GridView1.RowCellStyle
         Dim View As GridView = sender
-        Dim xkey As Int16 = View.GetRowCellDisplayText(e.RowHandle, View.Columns("DIFF")).ToString()
+        Dim diff As Int16 = View.GetRowCellDisplayText(e.RowHandle, View.Columns("DIFF")).ToString()
 
         If e.Column.FieldName = "DIFF" Then
-            If xkey = 0 Then
+            If diff = 0 Then
                 e.Appearance.ForeColor = Color.White
                 e.Appearance.BackColor = Color.Green
             Else
@@ -819,13 +819,13 @@ Public Class XtraForm57
         table.Columns.Add("DIFF", GetType(System.String))
         table.Columns.Add("CHKDUPLICATE", GetType(System.Boolean))
         ' Connect Database
-        Dim ConStr As SqlConnection = New SqlConnection(ConnectionString)
-        ConStr.Open()
+        Dim conn As SqlConnection = New SqlConnection(ConnectionString)
+        conn.Open()
 
         ' Add data to Datagrid
         Dim SQL As String = "SELECT A.part_fg,A.part_component,A.qty,B.partname,B.pullcode,A.chkdup FROM TB_eDIS_BOMLIST A
   LEFT OUTER JOIN TB_eDIS_MASTER_COMPONENT B ON (A.part_component = B.partno) WHERE  A.part_fg=@part_fg ORDER BY A.part_component ASC"
-        Dim Adapter As SqlDataAdapter = New SqlDataAdapter(SQL, ConStr)
+        Dim Adapter As SqlDataAdapter = New SqlDataAdapter(SQL, conn)
         Adapter.SelectCommand.Parameters.AddWithValue("@part_fg", If(MATERIAL, ""))
         Dim pubs As DataSet = New DataSet("Pubs")
         Adapter.FillSchema(pubs, SchemaType.Source, "TB_SEQ")
@@ -916,8 +916,8 @@ Public Class XtraForm57
 
         Threading.Thread.Sleep(200)
 
-        Dim modelCode As String = xPart.ToUpper
-        Dim modelPack As String = xFGBarcode.ToUpper
+        Dim partnoUpper As String = xPart.ToUpper
+        Dim fgBarcodeUpper As String = xFGBarcode.ToUpper
 
         Dim LabelDir As String = "C:\PRINT\"
         If Not System.IO.Directory.Exists(LabelDir) Then
@@ -946,9 +946,9 @@ Public Class XtraForm57
         Dim CMDAA8 As String = "<xpml></page></xpml><xpml><page quantity='1' pitch='35.0 mm'></xpml>SET TEAR ON"
         Dim CMDAA9 As String = "CLS"
         Dim CMDA10 As String = "CODEPAGE 1254"
-        Dim CMDA11 As String = "TEXT 374,220,""1"",180,2,2," & Chr(34) & modelCode & Chr(34)
-        Dim CMDA12 As String = "BARCODE 399,191,""EAN128"",83,0,180,2,4," & Chr(34) & modelPack & Chr(34)
-        Dim CMDA13 As String = "TEXT 347,99,""3"",180,1,1," & Chr(34) & modelPack & Chr(34)
+        Dim CMDA11 As String = "TEXT 374,220,""1"",180,2,2," & ControlChars.Quote & partnoUpper & ControlChars.Quote
+        Dim CMDA12 As String = "BARCODE 399,191,""EAN128"",83,0,180,2,4," & ControlChars.Quote & fgBarcodeUpper & ControlChars.Quote
+        Dim CMDA13 As String = "TEXT 347,99,""3"",180,1,1," & ControlChars.Quote & fgBarcodeUpper & ControlChars.Quote
         Dim CMDA14 As String = "PRINT 1,1"
         Dim CMDA15 As String = "<xpml></page></xpml><xpml><end/></xpml>"
         Using myFile As New System.IO.StreamWriter(LABEL_TEXT, True)
@@ -1007,14 +1007,14 @@ Public Class XtraForm57
 
     Private Sub cboPart_GotFocus(sender As Object, e As EventArgs) Handles cboPart.GotFocus
         Try
-            Dim ConStr As SqlConnection
+            Dim conn As SqlConnection
             Dim SQL As String
-            ConStr = New SqlConnection(ConnectionString)
-            ConStr.Open()
+            conn = New SqlConnection(ConnectionString)
+            conn.Open()
             ' Only parts of type CONSOLE are offered.
             SQL = "SELECT model as 'Model',partno as 'PartNo',detail as 'Name',parttype as 'Type',partcode as 'Code' FROM TB_eDIS_MASTER WHERE parttype='CONSOLE' " & " Order by partno asc"
 
-            Dim Adapter As SqlDataAdapter = New SqlDataAdapter(SQL, ConStr)
+            Dim Adapter As SqlDataAdapter = New SqlDataAdapter(SQL, conn)
             Dim DS As DataSet = New DataSet()
 
             Adapter.Fill(DS, "Material Code")
@@ -1023,7 +1023,7 @@ Public Class XtraForm57
             cboPart.Properties.NullText = ""
             cboPart.Properties.ValueMember = "PartNo"
 
-            ConStr.Close()
+            conn.Close()
         Catch ex As Exception
             XtraMessageBox.Show(ex.Message.ToString())
         End Try
@@ -1034,10 +1034,10 @@ Public Class XtraForm57
     ''' </summary>
     Private Sub cboSN_GotFocus(sender As Object, e As EventArgs) Handles cboSN.GotFocus
         Try
-            Dim ConStr As SqlConnection
+            Dim conn As SqlConnection
             Dim SQL As String
-            ConStr = New SqlConnection(ConnectionString)
-            ConStr.Open()
+            conn = New SqlConnection(ConnectionString)
+            conn.Open()
 
             ' Lists only CONSOLE serials planned for the chosen day and part that are not yet in
             ' stock and have no TB_eDIS_FGBARCODE_HEADER row, so a unit already saved here drops
@@ -1054,7 +1054,7 @@ Public Class XtraForm57
     AND f.serialno IS NULL 
     ORDER BY p.SerialNo ASC"
 
-            Dim Adapter As SqlDataAdapter = New SqlDataAdapter(SQL, ConStr)
+            Dim Adapter As SqlDataAdapter = New SqlDataAdapter(SQL, conn)
             Adapter.SelectCommand.Parameters.AddWithValue("@date_created", Format(DateEdit1.DateTime, "yyyy-MM-dd"))
             Adapter.SelectCommand.Parameters.AddWithValue("@partno", If(cboPart.Text, ""))
             Dim DS As DataSet = New DataSet()
@@ -1065,7 +1065,7 @@ Public Class XtraForm57
             cboSN.Properties.NullText = ""
             cboSN.Properties.ValueMember = "SerialNo"
 
-            ConStr.Close()
+            conn.Close()
         Catch ex As Exception
             XtraMessageBox.Show(ex.Message.ToString())
         End Try

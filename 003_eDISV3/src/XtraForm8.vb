@@ -5,8 +5,8 @@ Imports DevExpress.XtraEditors
 Imports DevExpress.XtraGrid.Views.Grid.ViewInfo
 Imports DevExpress.XtraGrid
 Public Class XtraForm8
-    Dim i1 As Integer = 0
-    Dim i2 As Integer = 0
+    Dim deliveredCount As Integer = 0
+    Dim stockCount As Integer = 0
     Dim _CellColorHelper As CellColorHelper
     Private lines As List(Of Rectangle) = New List(Of Rectangle)()
     Sub New()
@@ -28,8 +28,8 @@ Public Class XtraForm8
             ' any range, but an auto-refreshing one is reset to yesterday through today.
             If DateDiff(DateInterval.Day, DateEdit1.DateTime, DateEdit2.DateTime) > 7 And CheckEdit1.CheckState = CheckState.Checked Then
                 XtraMessageBox.Show("ไม่สามารถเรียกดูข้อมูล เกิน 7 วัน")
-                DateEdit1.EditValue = CDate(Date.Now.AddDays(-1))
-                DateEdit2.EditValue = CDate(Date.Now)
+                DateEdit1.EditValue = Date.Now.AddDays(-1)
+                DateEdit2.EditValue = Date.Now
             Else
             End If
             ' Errors from loading or column setup are swallowed here. The sequence check below
@@ -56,9 +56,9 @@ Public Class XtraForm8
                     Else
                         Dim csn_no2 As Integer = GridView1.GetRowCellValue(rs - 1, "csn_no") + 1
                         If csn_no = csn_no2 Then
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(rs), GridView1.Columns("startcsn"), Color.Transparent)
+                            _CellColorHelper.SetCellColor(rs, GridView1.Columns("startcsn"), Color.Transparent)
                         Else
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(rs), GridView1.Columns("startcsn"), Color.Red)
+                            _CellColorHelper.SetCellColor(rs, GridView1.Columns("startcsn"), Color.Red)
                         End If
 
                     End If
@@ -75,9 +75,9 @@ Public Class XtraForm8
                         ' e.g. 1045 then 1044.
                         Dim csn_no2 As Integer = GridView1.GetRowCellValue(rs - 1, "csn_no") - 1
                         If csn_no = csn_no2 Then
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(rs), GridView1.Columns("startcsn"), Color.Transparent)
+                            _CellColorHelper.SetCellColor(rs, GridView1.Columns("startcsn"), Color.Transparent)
                         Else
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(rs), GridView1.Columns("startcsn"), Color.Red)
+                            _CellColorHelper.SetCellColor(rs, GridView1.Columns("startcsn"), Color.Red)
                         End If
 
                     End If
@@ -93,8 +93,8 @@ Public Class XtraForm8
 
     Private Sub XtraForm8_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.WindowState = FormWindowState.Maximized
-        DateEdit1.EditValue = CDate(Date.Now.AddDays(-1))
-        DateEdit2.EditValue = CDate(Date.Now)
+        DateEdit1.EditValue = Date.Now.AddDays(-1)
+        DateEdit2.EditValue = Date.Now
 
         DateEdit1.Properties.Mask.Culture = New System.Globalization.CultureInfo("en-US")
         DateEdit1.Properties.Mask.EditMask = "dd-MMM-yyyy"
@@ -209,28 +209,28 @@ Public Class XtraForm8
         objDT.Columns.Add("csn_no", GetType(System.String))
         objDT.Columns.Add("parttype", GetType(System.String))
 
-        Dim squery As String
+        Dim sortOrder As String
         If RadioGroup1.SelectedIndex = 0 Then
-            squery = "ASC"
+            sortOrder = "ASC"
 
         Else
-            squery = "DESC"
+            sortOrder = "DESC"
         End If
 
         Dim objConn As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connect.ConnectionString)
         objConn.Open()
-        Dim objCmd As SqlClient.SqlDataAdapter = _
-            New SqlClient.SqlDataAdapter("SELECT id,delivery_status,sheetno,startcsn,model,bgcolor,partno,reqarrivetime,date_sys,barcode,csn_no,parttype FROM TB_eDIS_JIS where parttype='COCKPIT' and CONVERT (VARCHAR(10),date_sys, 120) between @date1 And @date2 " & "order by startcsn " & squery, objConn)
-        objCmd.SelectCommand.Parameters.AddWithValue("@date1", Format(CDate(DateEdit1.DateTime), "yyyy-MM-dd"))
-        objCmd.SelectCommand.Parameters.AddWithValue("@date2", Format(CDate(DateEdit2.DateTime), "yyyy-MM-dd"))
+        Dim objAdapter As SqlClient.SqlDataAdapter = _
+            New SqlClient.SqlDataAdapter("SELECT id,delivery_status,sheetno,startcsn,model,bgcolor,partno,reqarrivetime,date_sys,barcode,csn_no,parttype FROM TB_eDIS_JIS where parttype='COCKPIT' and CONVERT (VARCHAR(10),date_sys, 120) between @date1 And @date2 " & "order by startcsn " & sortOrder, objConn)
+        objAdapter.SelectCommand.Parameters.AddWithValue("@date1", Format(DateEdit1.DateTime, "yyyy-MM-dd"))
+        objAdapter.SelectCommand.Parameters.AddWithValue("@date2", Format(DateEdit2.DateTime, "yyyy-MM-dd"))
 
         ''อ่านข้อมูลเข้า DataSet
         Dim objDataSet As DataSet = New DataSet("Pubs")
 
         ' The source schema is loaded before filling so the columns keep their database types for
         ' the copy loop below.
-        objCmd.FillSchema(objDataSet, SchemaType.Source, "TB_SEQ")
-        objCmd.Fill(objDataSet, "TB_SEQ")
+        objAdapter.FillSchema(objDataSet, SchemaType.Source, "TB_SEQ")
+        objAdapter.Fill(objDataSet, "TB_SEQ")
 
         '--- Process the DataSet. 
         Dim table As DataTable = objDataSet.Tables("TB_SEQ")
@@ -241,12 +241,12 @@ Public Class XtraForm8
             ' and now 09:35 gives 95. A delivered row gets an empty string, which the cell style
             ' handler skips.
             If CBool(row("delivery_status")) = False Then
-                i2 = i2 + 1
+                stockCount = stockCount + 1
                 ' The wait is fixed when the query runs. It grows only on the next search or auto
                 ' refresh.
                 diff = DateDiff(DateInterval.Minute, CDate(row("date_sys")), Date.Now)
             Else
-                i1 = i1 + 1
+                deliveredCount = deliveredCount + 1
                 diff = ""
             End If
 
@@ -256,10 +256,10 @@ Public Class XtraForm8
 
         ' The counts are form fields, so they are zeroed after display to keep the next load from
         ' adding onto them.
-        lbCountDelivery.Text = i1
-        lbCountStock.Text = i2
-        i1 = 0
-        i2 = 0
+        lbCountDelivery.Text = deliveredCount
+        lbCountStock.Text = stockCount
+        deliveredCount = 0
+        stockCount = 0
         Return objDT
     End Function
 
@@ -403,8 +403,8 @@ Public Class XtraForm8
         End If
         If CheckEdit1.CheckState = CheckState.Checked Then
             If DateDiff(DateInterval.Day, DateEdit1.DateTime, DateEdit2.DateTime) > 7 Then
-                DateEdit1.EditValue = CDate(Date.Now.AddDays(-1))
-                DateEdit2.EditValue = CDate(Date.Now)
+                DateEdit1.EditValue = Date.Now.AddDays(-1)
+                DateEdit2.EditValue = Date.Now
 
             End If
 
