@@ -241,7 +241,7 @@ Public Class XtraForm19
 
                         SqlCmd.CommandText = "delete from TB_eDIS_ORDER_PLAN WHERE id=@id"
                         ' The ID is sent as a parameter after trimming. A value the server cannot
-                        ' compare with id raises an error, which is shown at 509.
+                        ' compare with id raises an error, which is shown by the Catch below.
                         SqlCmd.Parameters.AddWithValue("@id", txtID.Text.Trim)
                         SqlCmd.ExecuteNonQuery()
                     Finally

@@ -110,19 +110,19 @@ Public Class XtraForm20
       "  a.partname,a.parttype," & vbNewLine &
       "  CONVERT(VARCHAR(10), a.delivery_date, 120)"
         End If
-        Dim myCommand As New SqlDataAdapter(SqlCmd, myConnection)
+        Dim myAdapter As New SqlDataAdapter(SqlCmd, myConnection)
         ' The parameter is always added, even when the chosen query has no @parttype. Typing is
         ' disabled in the combo, so Text is always one of its listed items.
-        myCommand.SelectCommand.Parameters.AddWithValue("@parttype", ComboBoxEdit2.Text)
+        myAdapter.SelectCommand.Parameters.AddWithValue("@parttype", ComboBoxEdit2.Text)
         ' This format must match CONVERT style 120 in the query, or the string comparison stops
         ' lining up with dates.
-        myCommand.SelectCommand.Parameters.AddWithValue("@date1", Format(DateEdit1.DateTime, "yyyy-MM-dd"))
-        myCommand.SelectCommand.Parameters.AddWithValue("@date2", Format(DateEdit2.DateTime, "yyyy-MM-dd"))
+        myAdapter.SelectCommand.Parameters.AddWithValue("@date1", Format(DateEdit1.DateTime, "yyyy-MM-dd"))
+        myAdapter.SelectCommand.Parameters.AddWithValue("@date2", Format(DateEdit2.DateTime, "yyyy-MM-dd"))
         Dim myDataSet As New DataSet()
 
         ' The table name given here is the one looked up on the next assignment. The two must stay
         ' equal, or the grid gets no table.
-        myCommand.Fill(myDataSet, "TB_eDIS_JIS")
+        myAdapter.Fill(myDataSet, "TB_eDIS_JIS")
 
 
         PivotGridControl1.DataSource = myDataSet.Tables("TB_eDIS_JIS")
@@ -207,13 +207,13 @@ Public Class XtraForm20
         "  a.partname,a.parttype," & vbNewLine &
         "  CONVERT(VARCHAR(10), a.date_sys, 120),  CONVERT(VARCHAR(10), a.delivery_date, 120) order by date_sys asc"
         End If
-        Dim myCommand As New SqlDataAdapter(SqlCmd, myConnection)
-        myCommand.SelectCommand.Parameters.AddWithValue("@parttype", ComboBoxEdit2.Text)
-        myCommand.SelectCommand.Parameters.AddWithValue("@date1", Format(DateEdit3.DateTime, "yyyy-MM-dd"))
-        myCommand.SelectCommand.Parameters.AddWithValue("@date2", Format(DateEdit4.DateTime, "yyyy-MM-dd"))
+        Dim myAdapter As New SqlDataAdapter(SqlCmd, myConnection)
+        myAdapter.SelectCommand.Parameters.AddWithValue("@parttype", ComboBoxEdit2.Text)
+        myAdapter.SelectCommand.Parameters.AddWithValue("@date1", Format(DateEdit3.DateTime, "yyyy-MM-dd"))
+        myAdapter.SelectCommand.Parameters.AddWithValue("@date2", Format(DateEdit4.DateTime, "yyyy-MM-dd"))
         Dim myDataSet As New DataSet()
 
-        myCommand.Fill(myDataSet, "TB_eDIS_JIS2")
+        myAdapter.Fill(myDataSet, "TB_eDIS_JIS2")
 
 
         PivotGridControl2.DataSource = myDataSet.Tables("TB_eDIS_JIS2")

@@ -199,8 +199,7 @@ group by D.model,B.partno,B.parttype,CONVERT(VARCHAR(10), B.date_sys, 120)) orde
 
     'Function getPlanOrder
     Private Function getPlanOrder(ByVal partno As String, ByVal sysdate As Date) As Short
-        Dim connectionString As String = Connect.ConnectionString
-        Dim myConnection As New SqlConnection(connectionString)
+        Dim myConnection As New SqlConnection(Connect.ConnectionString)
 
         Dim SQLStr As String = "select isnull(sum(qty),0) from tb_edis_order_plan where partno=@partno and CONVERT(VARCHAR(10),orderdate1 , 120)  ='" & Format(sysdate, "yyyy-MM-dd") & "'"
         Dim myCMD As New SqlCommand(SQLStr, myConnection)
@@ -216,8 +215,7 @@ group by D.model,B.partno,B.parttype,CONVERT(VARCHAR(10), B.date_sys, 120)) orde
 
     'Function getJIS
     Private Function getJIS(ByVal partno As String, ByVal sysdate As Date) As Short
-        Dim connectionString As String = Connect.ConnectionString
-        Dim myConnection As New SqlConnection(connectionString)
+        Dim myConnection As New SqlConnection(Connect.ConnectionString)
 
         ' COUNT with GROUP BY returns no row when the part has no JIS rows that day, so
         ' ExecuteScalar gives Nothing, which converts to 0 here.
@@ -233,8 +231,7 @@ group by D.model,B.partno,B.parttype,CONVERT(VARCHAR(10), B.date_sys, 120)) orde
 
     'Function getDelivery
     Private Function getDelivery(ByVal partno As String, ByVal sysdate As Date) As Short
-        Dim connectionString As String = Connect.ConnectionString
-        Dim myConnection As New SqlConnection(connectionString)
+        Dim myConnection As New SqlConnection(Connect.ConnectionString)
 
         ' Only JIS rows with delivery_status 1 count as delivered.
         Dim SQLStr As String = "select isnull(count(partno),0) from TB_eDIS_JIS where delivery_status=1 and  partno=@partno and CONVERT(VARCHAR(10),date_sys , 120)  ='" & Format(sysdate, "yyyy-MM-dd") & "' group by partno "
@@ -249,8 +246,7 @@ group by D.model,B.partno,B.parttype,CONVERT(VARCHAR(10), B.date_sys, 120)) orde
 
     'Function getStock
     Private Function getStock(ByVal partno As String) As Short
-        Dim connectionString As String = Connect.ConnectionString
-        Dim myConnection As New SqlConnection(connectionString)
+        Dim myConnection As New SqlConnection(Connect.ConnectionString)
 
         ' Stock is not limited by date; it counts all undelivered finished goods for the part.
         Dim SQLStr As String = "select isnull(COUNT(partno),0) FROM TB_eDIS_FGSTOCK  where status_delivery = 0   and  partno=@partno  group by partno "
@@ -265,8 +261,7 @@ group by D.model,B.partno,B.parttype,CONVERT(VARCHAR(10), B.date_sys, 120)) orde
 
     'Function getWIP
     Private Function getWIP(ByVal partno As String) As Short
-        Dim connectionString As String = Connect.ConnectionString
-        Dim myConnection As New SqlConnection(connectionString)
+        Dim myConnection As New SqlConnection(Connect.ConnectionString)
 
         ' WIP counts production orders not yet moved to finished stock, with no date limit.
         Dim SQLStr As String = "select isnull(COUNT(partno),0) FROM TB_eDIS_PRODUCTION_ORDER_PLAN   where status_fgstock = 0   and  partno=@partno group by partno "
@@ -298,15 +293,15 @@ group by D.model,B.partno,B.parttype,CONVERT(VARCHAR(10), B.date_sys, 120)) orde
         'รอบสุดท้าย
         Dim viewInfo As GridViewInfo = TryCast(view.GetViewInfo(), GridViewInfo)
         ' RowsInfo covers only visible rows, and OfType keeps data rows and skips group rows.
-        Dim LastRowsInfo As New List(Of GridDataRowInfo)(viewInfo.RowsInfo.OfType(Of GridDataRowInfo)())
+        Dim dataRowInfos As New List(Of GridDataRowInfo)(viewInfo.RowsInfo.OfType(Of GridDataRowInfo)())
         'เข้าไปดูทีละ Row รอบสุดท้าย
-        Dim GridDatalastRowInfo As GridDataRowInfo
+        Dim rowInfo As GridDataRowInfo
         Dim datelastrow As DateTime = DateTime.MinValue
         'loop ก่อนกรอก
-        For i As Integer = 0 To LastRowsInfo.Count - 1
-            GridDatalastRowInfo = LastRowsInfo(i)
+        For i As Integer = 0 To dataRowInfos.Count - 1
+            rowInfo = dataRowInfos(i)
             ' Top - 1 puts the line on the border just above the row.
-            lines.Add(New Rectangle(GridDatalastRowInfo.Bounds.Left, GridDatalastRowInfo.Bounds.Top - 1, GridDatalastRowInfo.Bounds.Width, 1)) '1 หมายถึงความหนาของเส้น
+            lines.Add(New Rectangle(rowInfo.Bounds.Left, rowInfo.Bounds.Top - 1, rowInfo.Bounds.Width, 1)) '1 หมายถึงความหนาของเส้น
         Next
     End Sub
     '******************************************

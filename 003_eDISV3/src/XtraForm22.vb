@@ -24,10 +24,10 @@ Public Class XtraForm22
         ' column would appear twice.
         ClearPivotGrid()
         Dim myConn As New SqlConnection(Connect.ConnectionString)
-        Dim sSet As String
+        Dim sqlText As String
         ' Index 0 is the "ทั้งหมด" item, meaning every part type.
         If ComboBoxEdit2.SelectedIndex = 0 Then
-            sSet = "SELECT 
+            sqlText = "SELECT 
   a.parttype,a.partno,
   b.model,
   b.detail,
@@ -45,7 +45,7 @@ GROUP BY
   b.detail,
   CONVERT(VARCHAR(10), a.date_created, 120)"
         Else
-            sSet = "SELECT 
+            sqlText = "SELECT 
    a.parttype,a.partno,
   b.model,
   b.detail,
@@ -62,18 +62,18 @@ GROUP BY
   b.detail,
   CONVERT(VARCHAR(10), a.date_created, 120)"
         End If
-        Dim dscmd As New SqlDataAdapter(sSet, myConn)
+        Dim adapter As New SqlDataAdapter(sqlText, myConn)
         ' The dates go in as "yyyy-MM-dd" text because the query compares style-120 text of
         ' date_created, which cuts off the time, so a range of 2017-03-01 to 2017-03-31 takes in
         ' the whole last day. A start date after the end date returns no rows and leaves the grid
         ' empty.
-        dscmd.SelectCommand.Parameters.AddWithValue("@DateFrom", Format(DateEdit1.DateTime, "yyyy-MM-dd"))
-        dscmd.SelectCommand.Parameters.AddWithValue("@DateTo", Format(DateEdit2.DateTime, "yyyy-MM-dd"))
+        adapter.SelectCommand.Parameters.AddWithValue("@DateFrom", Format(DateEdit1.DateTime, "yyyy-MM-dd"))
+        adapter.SelectCommand.Parameters.AddWithValue("@DateTo", Format(DateEdit2.DateTime, "yyyy-MM-dd"))
         ' This is added even when the query has no @PartType. The combo text must match parttype
         ' values exactly, such as "COCKPIT".
-        dscmd.SelectCommand.Parameters.AddWithValue("@PartType", ComboBoxEdit2.Text)
+        adapter.SelectCommand.Parameters.AddWithValue("@PartType", ComboBoxEdit2.Text)
         Dim ds As New DataSet()
-        dscmd.Fill(ds, "TB_eDIS_STOCK")
+        adapter.Fill(ds, "TB_eDIS_STOCK")
         PivotGridControl1.DataSource = ds.Tables("TB_eDIS_STOCK")
 
         Dim ColumnTYPE As New DevExpress.XtraPivotGrid.PivotGridField("parttype", DevExpress.XtraPivotGrid.PivotArea.RowArea)

@@ -136,14 +136,14 @@ Public Class XtraForm26
                     SQLConnect.ConnectionString = ConnectionString
                     SQLConnect.Open()
                     Dim imgData() As Byte = Nothing
-                    Dim strSQL As SqlCommand
+                    Dim cmd As SqlCommand
                     ' Without a picture, partimage is left out of the insert column list.
                     If txtImage.Image Is Nothing Then
                         imgData = Nothing
                         Dim strSQLInsert As String = "insert into TB_eDIS_MASTER_COMPONENT (partno,partname,created_user,created_date,location,remark,pullcode)
 values (@partno,@partname,@user,getdate(),@location,@remark,@pullcode)"
-                        strSQL = New SqlCommand(strSQLInsert, SQLConnect)
-                        strSQL.Connection = SQLConnect
+                        cmd = New SqlCommand(strSQLInsert, SQLConnect)
+                        cmd.Connection = SQLConnect
 
                     Else
                         ' Pictures are always stored as BMP, whatever the source file format. For
@@ -153,18 +153,18 @@ values (@partno,@partname,@user,getdate(),@location,@remark,@pullcode)"
 
                         Dim strSQLInsert As String = "insert into TB_eDIS_MASTER_COMPONENT (partno,partname,partimage,created_user,created_date,location,remark,pullcode)
 values (@partno,@partname,@IMG,@user,getdate(),@location,@remark,@pullcode)"
-                        strSQL = New SqlCommand(strSQLInsert, SQLConnect)
-                        strSQL.Connection = SQLConnect
-                        strSQL.Parameters.Add(New SqlParameter("@IMG", imgData))
+                        cmd = New SqlCommand(strSQLInsert, SQLConnect)
+                        cmd.Connection = SQLConnect
+                        cmd.Parameters.Add(New SqlParameter("@IMG", imgData))
                     End If
-                    strSQL.Parameters.AddWithValue("@partno", txtPartno.Text)
-                    strSQL.Parameters.AddWithValue("@partname", txtPartname.Text)
-                    strSQL.Parameters.AddWithValue("@user", If(strUser, ""))
-                    strSQL.Parameters.AddWithValue("@location", cboLocation.Text)
-                    strSQL.Parameters.AddWithValue("@remark", txtRemark.Text)
-                    strSQL.Parameters.AddWithValue("@pullcode", txtPullCode.Text)
+                    cmd.Parameters.AddWithValue("@partno", txtPartno.Text)
+                    cmd.Parameters.AddWithValue("@partname", txtPartname.Text)
+                    cmd.Parameters.AddWithValue("@user", If(strUser, ""))
+                    cmd.Parameters.AddWithValue("@location", cboLocation.Text)
+                    cmd.Parameters.AddWithValue("@remark", txtRemark.Text)
+                    cmd.Parameters.AddWithValue("@pullcode", txtPullCode.Text)
 
-                    strSQL.ExecuteNonQuery()
+                    cmd.ExecuteNonQuery()
                     SQLConnect.Close()
 
                     GETDATA()
@@ -202,8 +202,8 @@ values (@partno,@partname,@IMG,@user,getdate(),@location,@remark,@pullcode)"
             Dim img As Image
             ' A DBNull or empty picture value fails in the cast or the decode. The Catch then
             ' shows no picture, but the text fields filled above keep their values.
-            Dim Str As New System.IO.MemoryStream(CType(GridView1.GetRowCellValue(GridView1.FocusedRowHandle, "partimage"), Byte()))
-            img = Image.FromStream(Str)
+            Dim imageStream As New System.IO.MemoryStream(CType(GridView1.GetRowCellValue(GridView1.FocusedRowHandle, "partimage"), Byte()))
+            img = Image.FromStream(imageStream)
             txtImage.Image = img
         Catch ex As Exception
             txtImage.Image = Nothing
@@ -232,7 +232,7 @@ values (@partno,@partname,@IMG,@user,getdate(),@location,@remark,@pullcode)"
 
 
                     Dim imgData() As Byte = Nothing
-                    Dim strSQL As New SqlCommand
+                    Dim cmd As New SqlCommand
                     Dim SQLConnect As New SqlClient.SqlConnection
                     Dim da As New SqlClient.SqlDataAdapter
                     Dim ds As New DataSet
@@ -240,14 +240,14 @@ values (@partno,@partname,@IMG,@user,getdate(),@location,@remark,@pullcode)"
 
                     SQLConnect.ConnectionString = ConnectionString
                     SQLConnect.Open()
-                    strSQL.Connection = SQLConnect
+                    cmd.Connection = SQLConnect
                     If txtImage.Image Is Nothing Then
                         imgData = Nothing
 
                         ' An empty picture box overwrites the stored picture, so clearing the
                         ' picture in the editor clears it in the table.
                         Dim strUpdateNoImage As String = "UPDATE TB_eDIS_MASTER_COMPONENT SET partname=@partname,partimage='',location=@location,remark=@remark,pullcode=@pullcode   WHERE partno=@partno"
-                        strSQL.CommandText = strUpdateNoImage
+                        cmd.CommandText = strUpdateNoImage
 
 
                     Else
@@ -255,19 +255,19 @@ values (@partno,@partname,@IMG,@user,getdate(),@location,@remark,@pullcode)"
                         Dim strUpdateHaveImage As String = "UPDATE TB_eDIS_MASTER_COMPONENT SET partname=@partname,location=@location,remark=@remark ,pullcode=@pullcode,partimage=@IMG   WHERE partno=@partno"
                         ' This replaces the command created above. For that reason the shared
                         ' parameters are added after the branch, to whichever command is current.
-                        strSQL = New SqlCommand(strUpdateHaveImage, SQLConnect)
-                        strSQL.Connection = SQLConnect
+                        cmd = New SqlCommand(strUpdateHaveImage, SQLConnect)
+                        cmd.Connection = SQLConnect
 
-                        strSQL.Parameters.Add(New SqlParameter("@IMG", imgData))
+                        cmd.Parameters.Add(New SqlParameter("@IMG", imgData))
                     End If
                     ' SqlClient binds parameters by name, so their order does not have to match
                     ' the SQL text.
-                    strSQL.Parameters.AddWithValue("@partname", txtPartname.Text)
-                    strSQL.Parameters.AddWithValue("@location", cboLocation.Text)
-                    strSQL.Parameters.AddWithValue("@remark", txtRemark.Text)
-                    strSQL.Parameters.AddWithValue("@pullcode", txtPullCode.Text)
-                    strSQL.Parameters.AddWithValue("@partno", txtPartno.Text)
-                    strSQL.ExecuteNonQuery()
+                    cmd.Parameters.AddWithValue("@partname", txtPartname.Text)
+                    cmd.Parameters.AddWithValue("@location", cboLocation.Text)
+                    cmd.Parameters.AddWithValue("@remark", txtRemark.Text)
+                    cmd.Parameters.AddWithValue("@pullcode", txtPullCode.Text)
+                    cmd.Parameters.AddWithValue("@partno", txtPartno.Text)
+                    cmd.ExecuteNonQuery()
                     SQLConnect.Close()
 
                     GETDATA()
@@ -319,17 +319,17 @@ values (@partno,@partname,@IMG,@user,getdate(),@location,@remark,@pullcode)"
             If XtraMessageBox.Show("คุณต้องการลบ Part No. : " & txtPartno.Text & " ใช่หรือไม่ ?", "ยืนยัน", MessageBoxButtons.YesNo) = DialogResult.Yes Then
 
                 Dim SQLConnect As New SqlClient.SqlConnection
-                Dim strSQL As New SqlCommand
+                Dim cmd As New SqlCommand
                 Dim da As New SqlClient.SqlDataAdapter
                 Dim ds As New DataSet
                 Try
                     SQLConnect.ConnectionString = ConnectionString
                     SQLConnect.Open()
 
-                    strSQL.Connection = SQLConnect
-                    strSQL.CommandText = "delete from TB_eDIS_MASTER_COMPONENT WHERE partno=@partno"
-                    strSQL.Parameters.AddWithValue("@partno", txtPartno.Text)
-                    strSQL.ExecuteNonQuery()
+                    cmd.Connection = SQLConnect
+                    cmd.CommandText = "delete from TB_eDIS_MASTER_COMPONENT WHERE partno=@partno"
+                    cmd.Parameters.AddWithValue("@partno", txtPartno.Text)
+                    cmd.ExecuteNonQuery()
                 Finally
                     ' The connection closes even if the delete throws. The outer Catch then skips
                     ' the reload and the field reset.

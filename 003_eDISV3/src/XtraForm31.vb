@@ -93,7 +93,7 @@ Public Class XtraForm31
             End If
             ' A box number that already has any row in the table is refused before anything is
             ' written.
-            If getBonxNo(txtBoxNo.Text) = True Then
+            If getBoxNo(txtBoxNo.Text) = True Then
                 lbStatus.Text = "Box No.ซ้ำในระบบ!"
                 lbStatus.ForeColor = Color.White
                 lbStatus.BackColor = Color.Red
@@ -140,9 +140,9 @@ Public Class XtraForm31
     ''' Returns True on the first matching row. If anything throws, the error is swallowed and the
     ''' default False is returned.
     ''' </summary>
-    Private Function getBonxNo(ByVal boxno As String) As Boolean
+    Private Function getBoxNo(ByVal boxno As String) As Boolean
         Try
-            Dim resault As SqlDataReader
+            Dim reader As SqlDataReader
             Dim sqlConn As New SqlConnection
             sqlConn.ConnectionString = Connect.ConnectionString
             sqlConn.Open()
@@ -150,19 +150,19 @@ Public Class XtraForm31
                 " WHERE boxno= @boxno"
             Dim sq As New SqlCommand(strSQL, sqlConn)
             sq.Parameters.AddWithValue("@boxno", boxno)
-            resault = sq.ExecuteReader
-            If resault.HasRows Then
-                While resault.Read()
-                    resault.Close()
+            reader = sq.ExecuteReader
+            If reader.HasRows Then
+                While reader.Read()
+                    reader.Close()
                     sqlConn.Close()
                     Return True
                 End While
             Else
-                resault.Close()
+                reader.Close()
                 sqlConn.Close()
                 Return False
             End If
-            resault.Close()
+            reader.Close()
             sqlConn.Close()
             Exit Function
         Catch ex As Exception
@@ -191,7 +191,7 @@ Public Class XtraForm31
         With e
             ' Enter moves from part to box to qty and then triggers Add. An empty field keeps the
             ' focus where it is.
-            If .KeyChar = Chr(13) Then
+            If .KeyChar = ChrW(Keys.Enter) Then
                 If txtPart.Text = "" Then
                     Exit Sub
                 End If
@@ -202,7 +202,7 @@ Public Class XtraForm31
 
     Private Sub txtQty_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtQty.KeyPress
         With e
-            If .KeyChar = Chr(13) Then
+            If .KeyChar = ChrW(Keys.Enter) Then
                 If txtQty.Text = "" Then
                     Exit Sub
                 End If
@@ -213,7 +213,7 @@ Public Class XtraForm31
 
     Private Sub txtBoxNo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtBoxNo.KeyPress
         With e
-            If .KeyChar = Chr(13) Then
+            If .KeyChar = ChrW(Keys.Enter) Then
                 If txtBoxNo.Text = "" Then
                     Exit Sub
                 End If

@@ -246,7 +246,7 @@ Public Class XtraForm33
                 DevExpress.XtraSplashScreen.SplashScreenManager.ShowForm(Me, GetType(WaitForm1), True, True, False)
 
                 ' Starts at 1 to skip the header row. The body runs only when RowCount is at least
-                ' 2, so the divisor at 429 is never zero.
+                ' 2, so the divisor below is never zero.
                 For i As Integer = 1 To GridView1.RowCount - 1
 
                     Dim tVin As String = GridView1.GetRowCellValue(i, "F1").ToString.Trim

@@ -91,9 +91,9 @@ ByVal e As System.EventArgs) Handles MyBase.Load
         End Try
     End Sub
     Private Sub GetExcelSheetNames(ByVal fileName As String)
-        Dim oleDbConnection As String = (("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" _
+        Dim excelConnectionString As String = (("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" _
                         + (fileName + ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";")))
-        Dim MyConnection As OleDbConnection = New OleDbConnection(oleDbConnection)
+        Dim MyConnection As OleDbConnection = New OleDbConnection(excelConnectionString)
         MyConnection.Open()
         ' Only the table list is read, so the HDR setting here does not change which names are
         ' shown.
@@ -121,10 +121,10 @@ ByVal e As System.EventArgs) Handles MyBase.Load
             Dim fileName As String = OpenFileDialog1.FileName.ToUpper
             Dim builder As New OleDb.OleDbConnectionStringBuilder With {.DataSource = fileName}
             Dim strSheetname As String = ComboBox1.Text
-            Dim uploadFileName As String = Path.GetExtension(fileName)
+            Dim fileExtension As String = Path.GetExtension(fileName)
             ' fileName was upper-cased, so the extension test matches .xlsx in any case. Every
             ' other extension goes to the Jet provider as an .xls workbook.
-            If uploadFileName = ".XLSX" Then
+            If fileExtension = ".XLSX" Then
                 builder.Provider = "Microsoft.ACE.OLEDB.12.0"
                 ' IMEX=1 reads mixed-type columns as text, so codes and part numbers keep their
                 ' written form. HDR=NO keeps the header row as data for the format check on
@@ -143,10 +143,10 @@ ByVal e As System.EventArgs) Handles MyBase.Load
                 cmd.CommandText = "SELECT * FROM [" & strSheetname & "]"
                 cmd.Connection = conn
                 conn.Open()
-                Dim ds As New System.Data.DataTable
+                Dim sheetTable As New System.Data.DataTable
 
-                ds.Load(cmd.ExecuteReader)
-                GridControl1.DataSource = ds
+                sheetTable.Load(cmd.ExecuteReader)
+                GridControl1.DataSource = sheetTable
                 ' Gives a footer row count on the first column. The count includes the header row.
                 GridView1.Columns(0).SummaryItem.SummaryType = DevExpress.Data.SummaryItemType.Count
             End Using
@@ -163,12 +163,12 @@ ByVal e As System.EventArgs) Handles MyBase.Load
     Private Sub sbImport_Click(sender As System.Object, e As System.EventArgs) Handles sbImport.Click
 
         Try
-            Dim intColCout As Integer
+            Dim intColCount As Integer
             ' With HDR=NO the provider names columns F1, F2, ... and the sheet's header row
             ' arrives as data row 0, so the layout is checked there: F1 must read MODEL and F4
             ' PART NO, in any letter case.
             If GridView1.DataRowCount > 0 AndAlso GridView1.GetRowCellValue(0, "F1").ToString.ToUpper = "MODEL" And GridView1.GetRowCellValue(0, "F4").ToString.ToUpper = "PART NO" Then
-                intColCout = GridView1.Columns.Count
+                intColCount = GridView1.Columns.Count
                 Dim filename As String
                 filename = Path.GetFileName(OpenFileDialog1.FileName)
                 Dim userid As String = Environment.UserDomainName + "\" + Environment.UserName
@@ -177,7 +177,7 @@ ByVal e As System.EventArgs) Handles MyBase.Load
                 Dim nID As Integer = 0
                 Dim dgridview As DataGridView
                 Dim rvalue As String
-                Dim vcolname As String
+                Dim sqlText As String
                 Dim model As String
                 Dim detail As String
                 Dim vccode As String
@@ -186,7 +186,7 @@ ByVal e As System.EventArgs) Handles MyBase.Load
 
                 oCon.ConnectionString = Connect.ConnectionString
                 oCon.Open()
-                Dim sheetname As String = ComboBox1.Text.Replace("'", "").ToString.Replace("$", "")
+                Dim sheetname As String = ComboBox1.Text.Replace("'", "").Replace("$", "")
                 ' Starts at 1 to skip the header row checked above. With only the header row, the
                 ' loop body never runs.
                 For i As Integer = 1 To GridView1.RowCount - 1 Step 1
@@ -209,8 +209,8 @@ ByVal e As System.EventArgs) Handles MyBase.Load
                         oCommand.Connection = oCon1
                         ' Matches on vc_code alone, so every master row with this code gets the
                         ' sheet's model, detail and part number.
-                        vcolname = "update TB_eDIS_VC_MASTER set model=@model,detail=@detail,partno=@partno,user_modified=@user_modified,date_modified =getdate() where vc_code=@vc_code"
-                        oCommand.CommandText = vcolname
+                        sqlText = "update TB_eDIS_VC_MASTER set model=@model,detail=@detail,partno=@partno,user_modified=@user_modified,date_modified =getdate() where vc_code=@vc_code"
+                        oCommand.CommandText = sqlText
                         oCommand.Parameters.AddWithValue("@model", model)
                         oCommand.Parameters.AddWithValue("@detail", detail)
                         oCommand.Parameters.AddWithValue("@partno", partno)
@@ -227,8 +227,8 @@ ByVal e As System.EventArgs) Handles MyBase.Load
                         oCon1.ConnectionString = Connect.ConnectionString
                         oCon1.Open()
                         oCommand.Connection = oCon1
-                        vcolname = "insert into TB_eDIS_VC_MASTER (model,detail,vc_code,partno,date_created,user_created) values (@model,@detail,@vc_code,@partno,GETDATE(),@user_created)"
-                        oCommand.CommandText = vcolname
+                        sqlText = "insert into TB_eDIS_VC_MASTER (model,detail,vc_code,partno,date_created,user_created) values (@model,@detail,@vc_code,@partno,GETDATE(),@user_created)"
+                        oCommand.CommandText = sqlText
                         oCommand.Parameters.AddWithValue("@model", model)
                         oCommand.Parameters.AddWithValue("@detail", detail)
                         oCommand.Parameters.AddWithValue("@vc_code", vccode)
@@ -262,7 +262,7 @@ ByVal e As System.EventArgs) Handles MyBase.Load
     ''' Returns True when at least one master row has this vc_code. It returns False when none is
     ''' found or when the query fails.
     ''' </summary>
-    Private Function getVCCode(ByVal sheetno As String) As Boolean
+    Private Function getVCCode(ByVal vccode As String) As Boolean
         Try
             Dim dtr As SqlClient.SqlDataReader
             Dim oCon As New SqlClient.SqlConnection
@@ -271,7 +271,7 @@ ByVal e As System.EventArgs) Handles MyBase.Load
             oCon.Open()
             Dim sCols As String = "select * from TB_eDIS_VC_MASTER where  vc_code=@vc_code"
             Dim cmd As SqlClient.SqlCommand = New SqlClient.SqlCommand(sCols, oCon)
-            cmd.Parameters.AddWithValue("@vc_code", sheetno)
+            cmd.Parameters.AddWithValue("@vc_code", vccode)
             dtr = cmd.ExecuteReader
             If dtr.HasRows Then
                 While dtr.Read

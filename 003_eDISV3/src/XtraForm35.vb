@@ -150,26 +150,26 @@ Public Class XtraForm35
     Private Function getID(id As String) As Boolean
         Try
             Dim drd As SqlDataReader
-            Dim sqlconnot As New SqlConnection
-            sqlconnot.ConnectionString = ConnectionString
-            sqlconnot.Open()
+            Dim sqlConn As New SqlConnection
+            sqlConn.ConnectionString = ConnectionString
+            sqlConn.Open()
             Dim strSQLCMD As String = "select * from TB_eDIS_VC_MASTER  where id=@id"
-            Dim cmd As New SqlCommand(strSQLCMD, sqlconnot)
+            Dim cmd As New SqlCommand(strSQLCMD, sqlConn)
             cmd.Parameters.AddWithValue("@id", id)
             drd = cmd.ExecuteReader
             If drd.HasRows = True Then
                 Do While drd.Read
                     drd.Close()
-                    sqlconnot.Close()
+                    sqlConn.Close()
                     Return True
                 Loop
             Else
                 drd.Close()
-                sqlconnot.Close()
+                sqlConn.Close()
                 Return False
             End If
             drd.Close()
-            sqlconnot.Close()
+            sqlConn.Close()
         Catch ex As Exception
             XtraMessageBox.Show(ex.Message.ToString)
         End Try

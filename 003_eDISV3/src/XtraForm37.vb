@@ -249,13 +249,13 @@ Public Class XtraForm37
 
         connSQL.Open()
 
-        Dim reader As String
+        Dim dateCreated As String
 
-        reader = CStr(querySQL.ExecuteScalar)
+        dateCreated = CStr(querySQL.ExecuteScalar)
 
         connSQL.Close()
 
-        Return reader
+        Return dateCreated
 
     End Function
 
@@ -275,13 +275,13 @@ Public Class XtraForm37
 
         connSQL.Open()
 
-        Dim reader As String
+        Dim dateCreated As String
 
-        reader = CStr(querySQL.ExecuteScalar)
+        dateCreated = CStr(querySQL.ExecuteScalar)
 
         connSQL.Close()
 
-        Return reader
+        Return dateCreated
 
     End Function
 
@@ -502,11 +502,11 @@ Public Class XtraForm37
         ' A cell whose text does not convert to an Integer throws inside CInt. The exception is
         ' swallowed here, so that cell keeps its default look.
         Try
-            Dim smile As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("TotalWIP")).ToString()
+            Dim totalWipText As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("TotalWIP")).ToString()
             If e.Column.FieldName = "TotalWIP" Then
                 ' TotalWIP is always orange, and bold only when it is above zero. A value of 3
                 ' gives bold orange, and 0 gives plain orange.
-                If CInt(smile) > 0 Then
+                If CInt(totalWipText) > 0 Then
                     e.Appearance.Font = New Drawing.Font(e.Appearance.Font.FontFamily, e.Appearance.Font.Size, FontStyle.Bold)
                     e.Appearance.BackColor = Color.Orange
                 Else
@@ -518,9 +518,9 @@ Public Class XtraForm37
         End Try
 
         Try
-            Dim slump As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("ค้างส่ง")).ToString()
+            Dim cellText As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("ค้างส่ง")).ToString()
             If e.Column.FieldName = "ค้างส่ง" Then
-                If CInt(slump) > 0 Then
+                If CInt(cellText) > 0 Then
                     e.Appearance.Font = New Drawing.Font(e.Appearance.Font.FontFamily, e.Appearance.Font.Size, FontStyle.Bold)
                 Else
                 End If
@@ -530,9 +530,9 @@ Public Class XtraForm37
         End Try
 
         Try
-            Dim slump As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("Stock")).ToString()
+            Dim cellText As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("Stock")).ToString()
             If e.Column.FieldName = "Stock" Then
-                If CInt(slump) > 0 Then
+                If CInt(cellText) > 0 Then
                     e.Appearance.Font = New Drawing.Font(e.Appearance.Font.FontFamily, e.Appearance.Font.Size, FontStyle.Bold)
                 Else
                 End If
@@ -542,9 +542,9 @@ Public Class XtraForm37
         End Try
 
         Try
-            Dim slump As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("WIP")).ToString()
+            Dim cellText As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("WIP")).ToString()
             If e.Column.FieldName = "WIP" Then
-                If CInt(slump) > 0 Then
+                If CInt(cellText) > 0 Then
                     e.Appearance.Font = New Drawing.Font(e.Appearance.Font.FontFamily, e.Appearance.Font.Size, FontStyle.Bold)
                 Else
                 End If
@@ -554,11 +554,11 @@ Public Class XtraForm37
         End Try
 
         Try
-            Dim slump As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("Status")).ToString()
+            Dim cellText As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("Status")).ToString()
             If e.Column.FieldName = "Status" Then
                 ' A zero balance counts as covered and is shown green. Any negative value, such as
                 ' -1, is shown salmon. Both cases are bold.
-                If CInt(slump) >= 0 Then
+                If CInt(cellText) >= 0 Then
                     e.Appearance.Font = New Drawing.Font(e.Appearance.Font.FontFamily, e.Appearance.Font.Size, FontStyle.Bold)
                     e.Appearance.BackColor = Color.LightGreen
                 Else
@@ -622,7 +622,7 @@ Public Class XtraForm37
         table = ds.Tables("TB_SEQ")
 
         Dim Count As Integer
-        Dim Percen As Double
+        Dim percent As Double
         Count = 0
 
         ' The wait form appears only after the query has returned, so it covers the row-copy loop
@@ -641,8 +641,8 @@ Public Class XtraForm37
 
             ' With 37 of 150 rows done, 3700 / 150 = 24.666…, which shows as "24.67%". The loop
             ' body never runs on an empty result, so the divisor is at least 1 here.
-            Percen = Count * 100 / table.Rows.Count
-            SplashScreenManager.Default.SetWaitFormDescription(Math.Round(Percen, 2, MidpointRounding.AwayFromZero).ToString & "%")
+            percent = Count * 100 / table.Rows.Count
+            SplashScreenManager.Default.SetWaitFormDescription(Math.Round(percent, 2, MidpointRounding.AwayFromZero).ToString & "%")
 
         Next
 
@@ -726,9 +726,9 @@ Public Class XtraForm37
             ' are neither updated nor inserted again, so their ticks are lost after the DELETE.
             For i As Integer = 0 To BandedGridView1.RowCount - 1
 
-                Dim A As String = CType(BandedGridView1.GetRowCellValue(i, "partno"), Object).ToString().Trim()
+                Dim partNo As String = BandedGridView1.GetRowCellValue(i, "partno").ToString().Trim()
                 ' The tick is read back through its text. CBool accepts "True" or "False".
-                Dim B As Boolean = CBool(CType(BandedGridView1.GetRowCellValue(i, "check"), Object).ToString().Trim())
+                Dim isChecked As Boolean = CBool(BandedGridView1.GetRowCellValue(i, "check").ToString().Trim())
 
                 Dim connSQL1 As SqlConnection
                 Dim editcmd1 As SqlCommand
@@ -750,14 +750,14 @@ Public Class XtraForm37
                 editcmd1.CommandText = UpdString1
                 ' CStr(True) gives "True", the same text GetDataTable parses back into the check
                 ' column from nocal.
-                editcmd1.Parameters.AddWithValue("@nocal", CStr(B))
-                editcmd1.Parameters.AddWithValue("@partno", A)
+                editcmd1.Parameters.AddWithValue("@nocal", CStr(isChecked))
+                editcmd1.Parameters.AddWithValue("@partno", partNo)
 
                 editcmd1.ExecuteNonQuery()
 
                 connSQL1.Close()
 
-                If B = True Then
+                If isChecked = True Then
 
                     Dim connSQL2 As SqlConnection
                     Dim editcmd2 As SqlCommand
@@ -776,7 +776,7 @@ Public Class XtraForm37
                     Dim UpdString2 As String = "INSERT INTO TB_eDIS_VC_PARTCHK(partno,datesys) VALUES (@partno,GETDATE())"
 
                     editcmd2.CommandText = UpdString2
-                    editcmd2.Parameters.AddWithValue("@partno", A)
+                    editcmd2.Parameters.AddWithValue("@partno", partNo)
 
                     editcmd2.ExecuteNonQuery()
 

@@ -8,8 +8,8 @@ Imports System.Windows.Forms
 Imports DevExpress.XtraGrid.Views.Grid.ViewInfo
 Imports DevExpress.XtraGrid.Views.Grid
 Public Class XtraForm38
-    Dim i1 As Integer = 0
-    Dim i2 As Integer = 0
+    Dim deliveredCount As Integer = 0
+    Dim pendingCount As Integer = 0
     Dim _CellColorHelper As CellColorHelper
     Public Sub New()
         InitializeComponent()
@@ -158,24 +158,24 @@ Public Class XtraForm38
         For Each r1 As DataRow In t1.Rows
             Dim timediff As Object
             If CBool(r1("delivery_status")) = False Then '0 = ค้างส่ง
-                i2 += 1
+                pendingCount += 1
                 ' Minutes since the row was created, fixed at fetch time, so the value only
                 ' changes on the next search. Delivered rows get an empty string, which the String
                 ' column accepts.
                 timediff = DateDiff(DateInterval.Minute, CDate(r1("date_sys")), DateTime.Now)
             Else
-                i1 += 1
+                deliveredCount += 1
                 timediff = ""
             End If
             ' Values must follow the column order added above. timediff is computed here and sits
             ' between date_sys and barcode.
             tb1.Rows.Add(r1("id"), r1("delivery_status"), r1("sheetno"), r1("startcsn"), r1("model"), r1("bgcolor"), r1("partno"), r1("reqarrivetime"), r1("date_sys"), timediff, r1("barcode"), r1("csn_no"), r1("parttype"))
         Next
-        lbCountDelivery.Text = CStr(i1)
-        lbCountStock.Text = CStr(i2)
+        lbCountDelivery.Text = CStr(deliveredCount)
+        lbCountStock.Text = CStr(pendingCount)
         ' The counters are form fields, cleared after each fetch so the next one starts from zero.
-        i1 = 0
-        i2 = 0
+        deliveredCount = 0
+        pendingCount = 0
         Return tb1
     End Function
 
@@ -267,7 +267,7 @@ Public Class XtraForm38
         ' Columns(0) is id, the first column added, so the footer shows the row count.
         GridView1.Columns(0).SummaryItem.SummaryType = DevExpress.Data.SummaryItemType.Count
         ' Set after BestFitColumns, which would otherwise widen it again.
-        GridView1.Columns("bgcolor").Width = CInt("50")
+        GridView1.Columns("bgcolor").Width = 50
         GridView1.Columns("csn_no").Visible = False
         For indexColumn As Integer = 0 To GridView1.Columns.Count - 1
             GridView1.Columns(indexColumn).OptionsFilter.FilterPopupMode = DevExpress.XtraGrid.Columns.FilterPopupMode.CheckedList
@@ -285,7 +285,7 @@ Public Class XtraForm38
             GridView1.Appearance.FooterPanel.Font = New Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView1.Appearance.GroupFooter.Font = New Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView1.BestFitColumns()
-            GridView1.Columns("bgcolor").Width = CInt("50")
+            GridView1.Columns("bgcolor").Width = 50
             My.Settings.myFontSize_8 = txtFont.Text
             My.Settings.Save()
         Catch ex As Exception

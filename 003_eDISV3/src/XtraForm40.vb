@@ -222,8 +222,7 @@ Public Class XtraForm40
         ' caption from TB_eDIS_COMPONENT by field name, which costs one query per column on each
         ' reload.
         For i = 17 To GridView1.Columns.Count - 1
-            Dim name As String = GridView1.Columns(i).FieldName
-            GridView1.Columns(i).Caption = getColumnName(name)
+            GridView1.Columns(i).Caption = getColumnName(GridView1.Columns(i).FieldName)
         Next
         GridView1.Columns("column18").Visible = False
         GridView1.Columns("column19").Visible = False

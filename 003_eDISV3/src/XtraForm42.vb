@@ -44,23 +44,23 @@ Public Class XtraForm42
 
 
 
-            Dim sType As String
+            Dim sortDirection As String
             ' Index 0 sorts ascending. Any other value, including no selection, sorts descending.
             If RadioGroup1.SelectedIndex = 0 Then
-                sType = "ASC"
+                sortDirection = "ASC"
             Else
-                sType = "DESC"
+                sortDirection = "DESC"
             End If
             Dim conn As New SqlConnection(Connect.ConnectionString)
             conn.Open()
-            Dim square As String
+            Dim sqlText As String
             ' The date is cut to its first 10 characters in style 120 ("yyyy-MM-dd") and compared
             ' as text, so BETWEEN covers whole days and includes both end days. Only ASC or DESC
             ' is ever appended to the SQL.
-            square = "SELECT  * FROM TB_eDIS_USE_COMPONENT a where a.parttype='CONSOLE' " & _
+            sqlText = "SELECT  * FROM TB_eDIS_USE_COMPONENT a where a.parttype='CONSOLE' " & _
                   " and CONVERT (VARCHAR(10),a.date_created, 120) between @StartDate And @EndDate " & _
-                  "order by a.id " & sType
-            Dim da As New SqlDataAdapter(square, conn)
+                  "order by a.id " & sortDirection
+            Dim da As New SqlDataAdapter(sqlText, conn)
             ' This format must match the style-120 text, or the text comparison would not follow
             ' date order.
             da.SelectCommand.Parameters.AddWithValue("@StartDate", Format(DateEdit1.DateTime, "yyyy-MM-dd"))

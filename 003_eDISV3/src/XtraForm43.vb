@@ -92,7 +92,7 @@ Public Class XtraForm43
                 '3.เช็คว่า Barcode เคยผ่านเข้า Stock มา ถ้าไม่เคย ให้แจ้งว่าไม่มี Barcode นี้ใน Stock
                 '4.เช็คว่า Barcode ไม่ update hand scan
 
-                Dim xPosition As Boolean = txtPartNo.Text.Contains(lbPartcode.Text)
+                Dim containsPartCode As Boolean = txtPartNo.Text.Contains(lbPartcode.Text)
 
                 ' Exact equality must be tested before Contains. A scan of the bare part code also
                 ' contains the part code and would otherwise pass as a serial. A valid serial
@@ -108,7 +108,7 @@ Public Class XtraForm43
                     txtJIS.Enabled = False
                     txtPartNo.Enabled = True
                     txtPartNo.Focus()
-                ElseIf xPosition Then
+                ElseIf containsPartCode Then
                     ' Checks run in order: duplicate, then stock. Each failure keeps the sheet
                     ' loaded, keeps the sheet field locked and waits for another serial.
                     If getBarcode(txtPartNo.Text) = True Then
@@ -169,8 +169,8 @@ Public Class XtraForm43
                                 ' The stock row is marked delivered in both branches. The barcode
                                 ' is also written to TB_eDIS_JIS in both, so rescanning a prepared
                                 ' serial is caught by getBarcode as a duplicate.
-                                Dim strSQLStockkk As String = "UPDATE TB_eDIS_FGSTOCK SET status_delivery=1,date_delivery=GETDATE() where serialno=@serialno and parttype='CONSOLE' "
-                                Dim cmdRenderStock As SqlCommand = New SqlCommand(strSQLStockkk, myConnectionStock)
+                                Dim strSQLStock As String = "UPDATE TB_eDIS_FGSTOCK SET status_delivery=1,date_delivery=GETDATE() where serialno=@serialno and parttype='CONSOLE' "
+                                Dim cmdRenderStock As SqlCommand = New SqlCommand(strSQLStock, myConnectionStock)
                                 cmdRenderStock.Parameters.AddWithValue("@serialno", txtPartNo.Text)
                                 cmdRenderStock.ExecuteNonQuery()
                                 myConnectionStock.Close()
@@ -244,14 +244,14 @@ Public Class XtraForm43
                                         ' sCsn_no is the text loaded by the last getJIS call and
                                         ' is converted implicitly to Integer here. A non-numeric
                                         ' value throws and lands in the Catch below.
-                                        Dim xckCSN As Integer = sCsn_no
+                                        Dim scannedCsn As Integer = sCsn_no
                                         For Each myRow2 As DataRow In myTbl2.Rows
                                             nRec += 1
-                                            ' XZCSN is the number expected at this position: the
+                                            ' expectedCsn is the number expected at this position: the
                                             ' scanned csn_no plus the row's one-based position.
                                             ' Any gap ends the chain.
-                                            Dim XZCSN As Integer = xckCSN + nRec
-                                            If myRow2("csn_no") = XZCSN Then
+                                            Dim expectedCsn As Integer = scannedCsn + nRec
+                                            If myRow2("csn_no") = expectedCsn Then
 
                                                 Dim myConnectionaa As SqlConnection = New SqlConnection
                                                 myConnectionaa.ConnectionString = Connect.ConnectionString
@@ -401,11 +401,11 @@ Public Class XtraForm43
         Dim view As GridView = sender
         ' bgcolor holds a colour name for Color.FromName. Fore and back colours are the same, so
         ' the cell shows a swatch and hides its text.
-        Dim category As String = view.GetRowCellDisplayText(e.RowHandle, view.Columns("bgcolor")).ToString()
+        Dim bgColorName As String = view.GetRowCellDisplayText(e.RowHandle, view.Columns("bgcolor")).ToString()
 
         If e.Column.FieldName = "bgcolor" Then
-            If category <> "" Then
-                Dim clr As String = category
+            If bgColorName <> "" Then
+                Dim clr As String = bgColorName
                 Dim ForeColor As System.Drawing.Color = System.Drawing.Color.FromName(clr)
                 Dim BackColor As System.Drawing.Color = System.Drawing.Color.FromName(clr)
 
@@ -487,8 +487,7 @@ Public Class XtraForm43
         End If
     End Sub
     Private Sub txtFont_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtFont.KeyPress
-        Dim e2 As System.Windows.Forms.KeyPressEventArgs = CType(e, KeyPressEventArgs)
-        If e2.KeyChar = CType(ChrW(Keys.Enter), Char) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             Try
 
                 GridView1.OptionsView.ShowIndicator = False
@@ -735,8 +734,7 @@ Public Class XtraForm43
     ''' False.
     ''' </summary>
     Private Function getBarcode(ByVal Barcode As String) As Boolean
-        Dim strConnection As String = Connect.ConnectionString
-        Dim myConnection As New SqlConnection(strConnection)
+        Dim myConnection As New SqlConnection(Connect.ConnectionString)
         Dim strSQL As String = "SELECT * FROM TB_eDIS_JIS WHERE barcode=@barcode and parttype='CONSOLE'"
         Dim mySQLCommand As New SqlCommand(strSQL, myConnection)
         mySQLCommand.Parameters.AddWithValue("@barcode", If(Barcode, ""))
@@ -762,8 +760,7 @@ Public Class XtraForm43
 
     End Sub
     Private Function getOnStock(ByVal Barcode As String) As Boolean
-        Dim strConnection As String = Connect.ConnectionString
-        Dim myConnection As New SqlConnection(strConnection)
+        Dim myConnection As New SqlConnection(Connect.ConnectionString)
         Dim strSQL As String = "SELECT * FROM TB_eDIS_FGSTOCK WHERE serialno=@serialno and parttype='CONSOLE'"
         Dim mySQLCommand As New SqlCommand(strSQL, myConnection)
         mySQLCommand.Parameters.AddWithValue("@serialno", If(Barcode, ""))
@@ -777,8 +774,7 @@ Public Class XtraForm43
     ''' converts to False.
     ''' </summary>
     Private Function getPrepare(ByVal JISNo As String) As Boolean
-        Dim strConnection As String = Connect.ConnectionString
-        Dim myConnection As New SqlConnection(strConnection)
+        Dim myConnection As New SqlConnection(Connect.ConnectionString)
         Dim strSQL As String = "SELECT prepare_status FROM TB_eDIS_JIS WHERE sheetno=@sheetno and parttype='CONSOLE'"
         Dim mySQLCommand As New SqlCommand(strSQL, myConnection)
         mySQLCommand.Parameters.AddWithValue("@sheetno", If(JISNo, ""))
@@ -791,8 +787,7 @@ Public Class XtraForm43
     ''' True when a CONSOLE row with a lower csn_no still has delivery_status 0.
     ''' </summary>
     Private Function getBackSEQ(ByVal csn_no As String) As Boolean
-        Dim strConnection As String = Connect.ConnectionString
-        Dim myConnection As New SqlConnection(strConnection)
+        Dim myConnection As New SqlConnection(Connect.ConnectionString)
         Dim strSQL As String = "SELECT top 100 * FROM TB_eDIS_JIS WHERE csn_no<@csn_no and delivery_status=0 and parttype='CONSOLE'"
         Dim mySQLCommand As New SqlCommand(strSQL, myConnection)
         mySQLCommand.Parameters.AddWithValue("@csn_no", If(csn_no, ""))
@@ -806,8 +801,7 @@ Public Class XtraForm43
     ''' txtPartNo_KeyPress.
     ''' </summary>
     Private Function getNextSEQ(ByVal csn_no As String) As Boolean
-        Dim strConnection As String = Connect.ConnectionString
-        Dim myConnection As New SqlConnection(strConnection)
+        Dim myConnection As New SqlConnection(Connect.ConnectionString)
         Dim strSQL As String = "SELECT top 100 * FROM TB_eDIS_JIS WHERE csn_no>@csn_no and prepare_status=1 and parttype='CONSOLE' "
         Dim mySQLCommand As New SqlCommand(strSQL, myConnection)
         mySQLCommand.Parameters.AddWithValue("@csn_no", If(csn_no, ""))
@@ -984,14 +978,14 @@ Public Class XtraForm43
 
         Dim myTbl As DataTable = myDs.Tables("TB_SEQ")
 
-        Dim countStock As Boolean
+        Dim firstRowPrepared As Boolean
 
         Dim nRec As Integer = 0
         For Each myRow As DataRow In myTbl.Rows
             nRec += 1
             ' Only the first row's prepare_status is kept for the promotion check.
             If nRec = 1 Then
-                countStock = myRow("prepare_status")
+                firstRowPrepared = myRow("prepare_status")
             End If
 
             Dim diff As Object
@@ -1005,18 +999,18 @@ Public Class XtraForm43
             End If
 
             Dim status As String
-            Dim barcodeAA As String
+            Dim preparedBarcode As String
             ' The serial is shown only for prepared rows; other rows leave the barcode column
             ' empty.
             If myRow("prepare_status") = True Then
                 status = "เตรียมส่ง"
-                barcodeAA = myRow("barcode")
+                preparedBarcode = myRow("barcode")
             Else
                 status = Nothing
-                barcodeAA = Nothing
+                preparedBarcode = Nothing
             End If
 
-            myTable.Rows.Add(myRow("sheetno"), myRow("startcsn"), myRow("model"), myRow("bgcolor"), myRow("partno"), myRow("reqarrivetime"), diff, myRow("csn_no"), myRow("prepare_status"), status, barcodeAA)
+            myTable.Rows.Add(myRow("sheetno"), myRow("startcsn"), myRow("model"), myRow("bgcolor"), myRow("partno"), myRow("reqarrivetime"), diff, myRow("csn_no"), myRow("prepare_status"), status, preparedBarcode)
         Next myRow
 
         lbCountStock.Text = myCounts
@@ -1027,7 +1021,7 @@ Public Class XtraForm43
         ' is already prepared, prepared CONSOLE rows are marked delivered in csn_no order while
         ' their numbers stay consecutive. Example: prepared csn_no 57, 58, 59 and 62 marks 57 to
         ' 59 delivered and stops at 62. This runs on every reload, so GetTable is not a pure read.
-        If countStock = True Then
+        If firstRowPrepared = True Then
             Dim conItem As New SqlConnection(Connect.ConnectionString)
             conItem.Open()
             Dim adapterItem As New SqlDataAdapter("SELECT * FROM TB_eDIS_JIS WHERE prepare_status=1 and parttype='CONSOLE' order by csn_no asc ", conItem)
@@ -1039,7 +1033,7 @@ Public Class XtraForm43
             Dim MyTable2 As DataTable = DaSetItem.Tables("TB_SEQ2")
 
             Dim RowSeq As Integer = 0
-            Dim myResuft As Integer
+            Dim expectedCsn As Integer
 
             For Each myRow2 As DataRow In MyTable2.Rows
                 RowSeq = RowSeq + 1
@@ -1047,14 +1041,14 @@ Public Class XtraForm43
 
                     ' The first prepared row sets the base, and each following row must equal the
                     ' previous number plus one.
-                    myResuft = myRow2("csn_no")
+                    expectedCsn = myRow2("csn_no")
                 Else
 
-                    myResuft = myResuft + 1
+                    expectedCsn = expectedCsn + 1
 
                 End If
 
-                If myRow2("csn_no") = myResuft Then
+                If myRow2("csn_no") = expectedCsn Then
 
                     Dim myConnectionxx As SqlConnection = New SqlConnection
                     myConnectionxx.ConnectionString = Connect.ConnectionString

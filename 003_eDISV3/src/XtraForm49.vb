@@ -119,12 +119,12 @@ Public Class XtraForm49
             ' blanks the serial instead of loading components.
             Dim cSerialNo As String = GridView1.GetFocusedRowCellValue("SERIALNO").ToString
             txtFGlabel.Text = cSerialNo
-            Data2(cSerialNo)
+            LoadComponentItems(cSerialNo)
         Catch ex As Exception
             txtFGlabel.Text = ""
         End Try
     End Sub
-    Private Sub Data2(SN As String)
+    Private Sub LoadComponentItems(SN As String)
 
         Dim connection As SqlConnection
         connection = New SqlConnection(ConnectionString)

@@ -35,9 +35,9 @@ Public Class XtraForm55
         ' ignored and both end days are included; picking the same day twice returns every row
         ' stamped that day at any hour.
         Dim SQL As String = "SELECT  * FROM TB_eDIS_FG_SERIAL where CONVERT (VARCHAR(10), datesys,120) between '" & Format(Me.DateEdit1.DateTime, "yyyy-MM-dd") & "' And '" & Format(Me.DateEdit2.DateTime, "yyyy-MM-dd") & "'order by id " & SortBY
-        Dim command As SqlDataAdapter = New SqlDataAdapter(SQL, connection)
+        Dim adapter As SqlDataAdapter = New SqlDataAdapter(SQL, connection)
         Dim dataSet As DataSet = New DataSet
-        command.Fill(dataSet)
+        adapter.Fill(dataSet)
 
         GridControl1.DataSource = dataSet.Tables(0)
         connection.Close()

@@ -105,13 +105,11 @@ Public Class XtraForm6
                 ' The font colour cell paints the chosen colour as its background. White or
                 ' Transparent behind white text would be unreadable, so those two get black text.
                 If colorname = "Transparent" Or colorname = "White" Then
-                    Dim myBrushesColName = colorname 'need to add System.Drawing
-                    Dim myBrushesColor As Color = Color.FromName(myBrushesColName)
+                    Dim myBrushesColor As Color = Color.FromName(colorname)
                     e.Appearance.ForeColor = Color.Black
                     e.Appearance.BackColor = myBrushesColor
                 Else
-                    Dim myBrushesColName = colorname 'need to add System.Drawing
-                    Dim myBrushesColor As Color = Color.FromName(myBrushesColName)
+                    Dim myBrushesColor As Color = Color.FromName(colorname)
                     e.Appearance.ForeColor = Color.White
                     e.Appearance.BackColor = myBrushesColor
                 End If
@@ -124,12 +122,10 @@ Public Class XtraForm6
         Dim color2name As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("bgcolor")).ToString
         If e.Column.FieldName = "bgcolor" Then
             If color2name <> "" Then
-                Dim myBrushesCol2Name = color2name 'need to add System.Drawing
-                Dim myBrushesCol2Color As Color = Color.FromName(myBrushesCol2Name)
+                Dim myBrushesCol2Color As Color = Color.FromName(color2name)
 
 
-                Dim myBrushesCol1Name = colorname 'need to add System.Drawing
-                Dim myBrushesCol1Color As Color = Color.FromName(myBrushesCol1Name)
+                Dim myBrushesCol1Color As Color = Color.FromName(colorname)
 
                 e.Appearance.ForeColor = myBrushesCol1Color
                 e.Appearance.BackColor = myBrushesCol2Color
@@ -284,7 +280,7 @@ Public Class XtraForm6
     Public Function GetPart(ByVal partno As String) As Boolean
         Dim result As Boolean
         Try
-            Dim sdrgerMaster As SqlDataReader
+            Dim sdrGetMaster As SqlDataReader
             Dim p_sqlconn As New SqlConnection
             p_sqlconn.ConnectionString = Connect.ConnectionString
             p_sqlconn.Open()
@@ -293,12 +289,12 @@ Public Class XtraForm6
             strsqlgetPart = " SELECT  *  FROM  TB_eDIS_MASTER  WHERE partno=@partno  "
             Dim cmdgetPart As New SqlCommand(strsqlgetPart, p_sqlconn)
             cmdgetPart.Parameters.AddWithValue("@partno", If(partno, ""))
-            sdrgerMaster = cmdgetPart.ExecuteReader()
+            sdrGetMaster = cmdgetPart.ExecuteReader()
 
 
-            If sdrgerMaster.HasRows Then
+            If sdrGetMaster.HasRows Then
 
-                Do While sdrgerMaster.Read
+                Do While sdrGetMaster.Read
                     result = True
                     Return result
 
@@ -309,11 +305,11 @@ Public Class XtraForm6
                 Return result
             End If
 
-            sdrgerMaster.Close()
+            sdrGetMaster.Close()
             p_sqlconn.Close()
 
         Catch ex As Exception
-            XtraMessageBox.Show(ex.ToString.ToString)
+            XtraMessageBox.Show(ex.ToString)
         End Try
         Return result
     End Function
@@ -334,7 +330,7 @@ Public Class XtraForm6
                     Dim lastID As Integer
 
                     Dim short_user As String = Environment.UserName
-                    Dim sdrgerMaster As SqlDataReader
+                    Dim sdrGetMaster As SqlDataReader
                     ' The part number must not exist yet. A duplicate stops the add before any
                     ' insert.
                     If GetPart(txtPartno.Text) = True Then
@@ -398,7 +394,7 @@ Public Class XtraForm6
                 Dim lastID As Integer
 
                 Dim short_user As String = Environment.UserName
-                Dim sdrgerMaster As SqlDataReader
+                Dim sdrGetMaster As SqlDataReader
 
 
                 Try
@@ -444,7 +440,7 @@ Public Class XtraForm6
                 Dim lastID As Integer
 
                 Dim short_user As String = Environment.UserName
-                Dim sdrgerMaster As SqlDataReader
+                Dim sdrGetMaster As SqlDataReader
 
 
                 Try

@@ -15,8 +15,8 @@ Imports DevExpress.XtraEditors
 Imports DevExpress.Utils
 Imports System.Data.OleDb
 Public Class XtraForm7
-    Dim i1 As Integer = 0
-    Dim i2 As Integer = 0
+    Dim deliveredCount As Integer = 0
+    Dim pendingCount As Integer = 0
     ''' <summary>
     ''' Bound to GridView3 and used only to colour startcsn cells in the continuity check.
     ''' </summary>
@@ -82,9 +82,9 @@ Public Class XtraForm7
                     Else
                         Dim previousvalue1 As Integer = GridView3.GetRowCellValue(index1 - 1, "csn_no") + 1
                         If currentvalue1 <> previousvalue1 Then
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(index1), GridView3.Columns("startcsn"), Color.Red)
+                            _CellColorHelper.SetCellColor(index1, GridView3.Columns("startcsn"), Color.Red)
                         Else
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(index1), GridView3.Columns("startcsn"), Color.Transparent)
+                            _CellColorHelper.SetCellColor(index1, GridView3.Columns("startcsn"), Color.Transparent)
                         End If
                     End If
 
@@ -100,9 +100,9 @@ Public Class XtraForm7
                     Else
                         Dim previousvalue2 As Integer = GridView3.GetRowCellValue(index2 - 1, "csn_no") - 1
                         If currentvalue2 <> previousvalue2 Then
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(index2), GridView3.Columns("startcsn"), Color.Red)
+                            _CellColorHelper.SetCellColor(index2, GridView3.Columns("startcsn"), Color.Red)
                         Else
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(index2), GridView3.Columns("startcsn"), Color.Transparent)
+                            _CellColorHelper.SetCellColor(index2, GridView3.Columns("startcsn"), Color.Transparent)
                         End If
                     End If
 
@@ -322,19 +322,19 @@ Public Class XtraForm7
         table.Columns.Add("csn_no", GetType(String))
         table.Columns.Add("parttype", GetType(String))
 
-        Dim f1 As String
+        Dim sortDirection As String
 
         If RadioGroup1.SelectedIndex = 0 Then
-            f1 = "ASC"
+            sortDirection = "ASC"
         Else
-            f1 = "DESC"
+            sortDirection = "DESC"
         End If
 
         Dim cn As New SqlConnection(ConnectionString)
         cn.Open()
         ' Converting date_sys to style 120 text keeps only yyyy-MM-dd. The BETWEEN therefore
         ' covers whole days and includes both end days, ignoring the time of day.
-        Dim da As SqlDataAdapter = New SqlDataAdapter("SELECT id,delivery_status,sheetno,startcsn,model,bgcolor,partno,reqarrivetime,date_sys,barcode,csn_no,parttype FROM TB_eDIS_JIS where parttype='COCKPIT' and  CONVERT (VARCHAR(10),date_sys, 120) between '" & Format(DateEdit1.DateTime, "yyyy-MM-dd") & "' And '" & Format(DateEdit2.DateTime, "yyyy-MM-dd") & "'order by startcsn " & f1, cn)
+        Dim da As SqlDataAdapter = New SqlDataAdapter("SELECT id,delivery_status,sheetno,startcsn,model,bgcolor,partno,reqarrivetime,date_sys,barcode,csn_no,parttype FROM TB_eDIS_JIS where parttype='COCKPIT' and  CONVERT (VARCHAR(10),date_sys, 120) between '" & Format(DateEdit1.DateTime, "yyyy-MM-dd") & "' And '" & Format(DateEdit2.DateTime, "yyyy-MM-dd") & "'order by startcsn " & sortDirection, cn)
         Dim ds As DataSet = New DataSet("Pubs")
 
         da.FillSchema(ds, SchemaType.Source, "TB_SEQ")
@@ -352,10 +352,10 @@ Public Class XtraForm7
             ' so RowCellStyle leaves their Diff cell uncoloured. A NULL delivery_status makes
             ' CBool throw.
             If Not CBool(row.Item("delivery_status")) Then
-                i2 = i2 + 1
+                pendingCount = pendingCount + 1
                 timediff = DateDiff(DateInterval.Minute, row.Item("date_sys"), Date.Now)
             Else
-                i1 = i1 + 1
+                deliveredCount = deliveredCount + 1
                 timediff = ""
             End If
 
@@ -363,12 +363,12 @@ Public Class XtraForm7
             table.Rows.Add(New Object() {row.Item("id").ToString, row.Item("delivery_status").ToString, row.Item("sheetno").ToString, row.Item("startcsn").ToString, row.Item("model").ToString, row.Item("bgcolor").ToString, row.Item("partno").ToString, row.Item("reqarrivetime").ToString, row.Item("date_sys"), timediff, row.Item("barcode").ToString, row.Item("csn_no").ToString, row.Item("parttype").ToString})
 
         Next
-        ' i1 counts delivered rows and i2 counts pending rows. They are form fields, so they must
+        ' deliveredCount counts delivered rows and pendingCount counts pending rows. They are form fields, so they must
         ' be zeroed after use or the next refresh would add to them.
-        lbCountDelivery.Text = i1
-        lbCountStock.Text = i2
-        i1 = 0
-        i2 = 0
+        lbCountDelivery.Text = deliveredCount
+        lbCountStock.Text = pendingCount
+        deliveredCount = 0
+        pendingCount = 0
         Return table
     End Function
     ''' <summary>
@@ -740,15 +740,13 @@ Public Class XtraForm7
         End If
     End Sub
     Private Sub txtFont_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtFont.KeyPress
-        Dim key As KeyPressEventArgs = e
-        If key.KeyChar = ChrW(Keys.Enter) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             sbFont.PerformClick()
         End If
     End Sub
 
     Private Sub txtSN_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtSN.KeyPress
-        Dim key As KeyPressEventArgs = e
-        If key.KeyChar = ChrW(Keys.Enter) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             Try
                 If frmMain.btConnect.Caption = "Offline" Then
                     Exit Sub
@@ -765,21 +763,21 @@ Public Class XtraForm7
                     Exit Sub
                 End If
                 Dim check1 As String
-                Dim ttrim As String
-                Dim ccc As Integer = 4
+                Dim prefix As String
+                Dim prefixLength As Integer = 4
 
 ' Matches the scanned serial against partcode by prefix, starting with the first 4 characters and
 ' adding one at a time up to 8. The shortest prefix that exists in the master wins. For a scan of
 ' "AB12XY9", "AB12" is tried first, then "AB12X", and so on. A serial shorter than the prefix
 ' length gives the whole serial each time, because Mid$ stops at the end of the string.
 R1:
-                ttrim = Mid$(txtSN.Text, 1, ccc)
+                prefix = Mid$(txtSN.Text, 1, prefixLength)
 
                 ' On a match, getMaster fills the form-level model, partno, parttype, detail and
                 ' Codepart fields. The insert below and GetUSEComponent read those fields, so
                 ' nothing may call getMaster between here and GetUSEComponent. An exception inside
                 ' getMaster yields False and leaves the previous field values in place.
-                If getMaster(ttrim) = True Then
+                If getMaster(prefix) = True Then
                     Dim cn As New SqlConnection()
                     Dim cmd As New SqlCommand
                     Dim da As New SqlDataAdapter
@@ -798,7 +796,7 @@ R1:
 
                     cn.Close()
 
-                    check1 = ttrim
+                    check1 = prefix
                     GridControl1.DataSource = GetTable1()
                     SettingGridview1()
                     GridView1.Columns(0).SortOrder = DevExpress.Data.ColumnSortOrder.Descending
@@ -824,8 +822,8 @@ R1:
 
                 End If
 
-                ccc = ccc + 1
-                If ccc <= 8 Then
+                prefixLength = prefixLength + 1
+                If prefixLength <= 8 Then
                     GoTo R1
 
                 End If
@@ -858,9 +856,9 @@ R1:
     ('" & Format(a, "yyyy-MM-dd") & "' BETWEEN startdate  AND enddate)
    OR 
     ('" & Format(b, "yyyy-MM-dd") & "' BETWEEN  startdate  AND enddate ))"
-        Dim sqlReducesoyBeans As New SqlCommand(strQuery, sc)
+        Dim cmd As New SqlCommand(strQuery, sc)
         sc.Open()
-        Dim result = Convert.ToString(sqlReducesoyBeans.ExecuteScalar())
+        Dim result = Convert.ToString(cmd.ExecuteScalar())
 
         sc.Close()
         Return result
@@ -1056,8 +1054,8 @@ R1:
             Dim xBN As Integer = xOVD + I + H - (xC + xD)
             ' Quotes are doubled so that a part number containing an apostrophe still forms a
             ' valid Select filter. A part already listed under case 1 is skipped here.
-            Dim view As DataRow() = table.Select("partno = '" & partno.Replace("'", "''") & "'")
-            If view.Length = 0 Then
+            Dim existingRows As DataRow() = table.Select("partno = '" & partno.Replace("'", "''") & "'")
+            If existingRows.Length = 0 Then
                 rowNo = rowNo + 1
                 Dim ck As Integer = Math.Abs(xE)
                 ' The case 2 quantity uses the same cap as case 1: |Status|, at most 8.
@@ -1086,9 +1084,9 @@ R1:
             sc.Open()
 
             Dim strQuery = "SELECT * FROM TB_eDIS_MASTER  WHERE partcode= @partcode"
-            Dim sqlReducesoyBeans As New SqlCommand(strQuery, sc)
-            sqlReducesoyBeans.Parameters.AddWithValue("@partcode", partcode)
-            sdr = sqlReducesoyBeans.ExecuteReader
+            Dim cmd As New SqlCommand(strQuery, sc)
+            cmd.Parameters.AddWithValue("@partcode", partcode)
+            sdr = cmd.ExecuteReader
 
             If sdr.HasRows Then
                 While sdr.Read()
@@ -1133,9 +1131,9 @@ R1:
             sc.Open()
 
             Dim strQuery = "SELECT * FROM TB_eDIS_PRODUCTION_ORDER_PLAN  WHERE serialno= @serialno"
-            Dim sqlReducesoyBeans As New SqlCommand(strQuery, sc)
-            sqlReducesoyBeans.Parameters.AddWithValue("@serialno", serialno)
-            sdr = sqlReducesoyBeans.ExecuteReader
+            Dim cmd As New SqlCommand(strQuery, sc)
+            cmd.Parameters.AddWithValue("@serialno", serialno)
+            sdr = cmd.ExecuteReader
 
             If sdr.HasRows Then
                 While sdr.Read()

@@ -131,13 +131,13 @@ Public Class frmLogOn
 
     Private  Sub TextEdit1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextEdit1.KeyPress
         ' 13 is the Enter key, which moves focus to the password box.
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             TextEdit2.Focus()
         End If
     End Sub
 
     Private Sub TextEdit2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextEdit2.KeyPress
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             Try
                 Dim myConnect As String = My.Settings.iConnect
                 Dim ConLogin As New SqlConnection(myConnect)

@@ -36,7 +36,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Random.Next excludes its upper bound, so this is a value from 1111 to 9998.
     ''' </summary>
-    Private NIckFrefix As Integer = New Random().Next(1111, 9999)
+    Private nickPrefix As Integer = New Random().Next(1111, 9999)
 
 #Region "Initialization"
 
