@@ -20,9 +20,9 @@ Module Connect
     ''' </summary>
     Public ReadOnly Property Connection As SqlConnection
         Get
-            Dim _sql As New SqlClient.SqlConnection(ConnectionString)
-            _sql.Open()
-            Return _sql
+            Dim conn As New SqlClient.SqlConnection(ConnectionString)
+            conn.Open()
+            Return conn
         End Get
     End Property
     Public dt As DataTable
@@ -108,15 +108,15 @@ Module Connect
 
         Dim sql As String = "SELECT GETDATE()"
 
-        Using _sql As New SqlClient.SqlConnection(ConnectionString)
+        Using conn As New SqlClient.SqlConnection(ConnectionString)
             Dim _cmd As New SqlClient.SqlCommand
-            _cmd.Connection = _sql
+            _cmd.Connection = conn
             _cmd.CommandText = sql
-            _sql.Open()
+            conn.Open()
 
-            Dim oj As Object = _cmd.ExecuteScalar
-            _sql.Close()
-            Return oj
+            Dim result As Object = _cmd.ExecuteScalar
+            conn.Close()
+            Return result
         End Using
 
     End Function
@@ -124,19 +124,19 @@ Module Connect
 
         Dim sql As String = "SELECT CODE FROM TB_YEAR_CODE WHERE YEAR=@yy"
 
-        Using _sql As New SqlClient.SqlConnection(ConnectionString)
+        Using conn As New SqlClient.SqlConnection(ConnectionString)
             Dim _cmd As New SqlClient.SqlCommand
-            _cmd.Connection = _sql
+            _cmd.Connection = conn
             _cmd.CommandText = sql
             ' Nothing is sent as an empty string, because a parameter whose value is Nothing is
             ' not sent with the command.
             _cmd.Parameters.AddWithValue("@yy", If(yy, ""))
-            _sql.Open()
+            conn.Open()
 
-            Dim oj As Object = _cmd.ExecuteScalar
-            _sql.Close()
+            Dim result As Object = _cmd.ExecuteScalar
+            conn.Close()
             ' When no row matches, ExecuteScalar returns Nothing and so does this function.
-            Return oj
+            Return result
         End Using
 
     End Function
@@ -144,17 +144,17 @@ Module Connect
 
         Dim sql As String = "SELECT CODE FROM TB_MONTH_CODE WHERE MONTH=@mm"
 
-        Using _sql As New SqlClient.SqlConnection(ConnectionString)
+        Using conn As New SqlClient.SqlConnection(ConnectionString)
             Dim _cmd As New SqlClient.SqlCommand
-            _cmd.Connection = _sql
+            _cmd.Connection = conn
             _cmd.CommandText = sql
             ' The month goes as text without padding, e.g. 3 is sent as "3", not "03".
             _cmd.Parameters.AddWithValue("@mm", CStr(mm))
-            _sql.Open()
+            conn.Open()
 
-            Dim oj As String = _cmd.ExecuteScalar
-            _sql.Close()
-            Return oj
+            Dim result As String = _cmd.ExecuteScalar
+            conn.Close()
+            Return result
         End Using
 
     End Function

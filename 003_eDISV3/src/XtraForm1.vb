@@ -271,8 +271,8 @@ Public Class XtraForm1
                     colCount = GridView1.Columns.Count
 
                     Dim fileSendString As String = Path.GetFileName(OpenFileDialog1.FileName)
-                    Dim MacAddr As String
-                    MacAddr = System.Environment.UserDomainName & "\" & System.Environment.UserName
+                    Dim domainUser As String
+                    domainUser = System.Environment.UserDomainName & "\" & System.Environment.UserName
                     Dim conn As New SqlConnection
                     Dim rows As Integer = 0
                     SplashScreenManager.ShowForm(Me, GetType(WaitForm1), True, True, False)
@@ -280,7 +280,7 @@ Public Class XtraForm1
 
 
                     conn.Open()
-                    Dim sheetname = ComboBox1.Text.Replace("'", "").ToString().Replace("$", "")
+                    Dim sheetname = ComboBox1.Text.Replace("'", "").Replace("$", "")
 
                     Dim partno As String = Nothing
                     Dim orderdate As String = Nothing
@@ -329,7 +329,7 @@ Public Class XtraForm1
                             ' A non-numeric cell is marked red and reported. Only that cell is
                             ' skipped, and the import goes on with the next column.
                             If Not IsNumeric(qty) Then
-                                _CellColorHelper.SetCellColor(Convert.ToInt32(rows), GridView1.Columns(col), Color.Red)
+                                _CellColorHelper.SetCellColor(rows, GridView1.Columns(col), Color.Red)
                                 XtraMessageBox.Show(GridView1.GetRowCellValue(rows, GridView1.Columns(col)).ToString() + "  ไม่ใช่ตัวเลข!!")
                                 Continue For
                             End If
@@ -390,107 +390,107 @@ Public Class XtraForm1
     ''' zero-padded "01" to "09", and Thai abbreviated and full month names. Any other token gives
     ''' an empty string, so the header becomes something like "05--YYYY" and is rejected at import.
     ''' </summary>
-    Public Function GenMonth(ByVal intMonth As String)
-        Dim uname As String = String.Empty
-        Select Case intMonth.ToString()
+    Public Function GenMonth(ByVal monthToken As String)
+        Dim monthAbbr As String = String.Empty
+        Select Case monthToken.ToString()
             Case "1"
-                uname = "Jan"
+                monthAbbr = "Jan"
             Case "2"
-                uname = "Feb"
+                monthAbbr = "Feb"
             Case "3"
-                uname = "Mar"
+                monthAbbr = "Mar"
             Case "4"
-                uname = "Apr"
+                monthAbbr = "Apr"
             Case "5"
-                uname = "May"
+                monthAbbr = "May"
             Case "6"
-                uname = "Jun"
+                monthAbbr = "Jun"
             Case "7"
-                uname = "Jul"
+                monthAbbr = "Jul"
             Case "8"
-                uname = "Aug"
+                monthAbbr = "Aug"
             Case "9"
-                uname = "Sep"
+                monthAbbr = "Sep"
             Case "10"
-                uname = "Oct"
+                monthAbbr = "Oct"
             Case "11"
-                uname = "Nov"
+                monthAbbr = "Nov"
             Case "12"
-                uname = "Dec"
+                monthAbbr = "Dec"
 
             Case "01"
-                uname = "Jan"
+                monthAbbr = "Jan"
             Case "02"
-                uname = "Feb"
+                monthAbbr = "Feb"
             Case "03"
-                uname = "Mar"
+                monthAbbr = "Mar"
             Case "04"
-                uname = "Apr"
+                monthAbbr = "Apr"
             Case "05"
-                uname = "May"
+                monthAbbr = "May"
             Case "06"
-                uname = "Jun"
+                monthAbbr = "Jun"
             Case "07"
-                uname = "Jul"
+                monthAbbr = "Jul"
             Case "08"
-                uname = "Aug"
+                monthAbbr = "Aug"
             Case "09"
-                uname = "Sep"
+                monthAbbr = "Sep"
 
 
             Case "ม.ค."
-                uname = "Jan"
+                monthAbbr = "Jan"
             Case "ก.พ."
-                uname = "Feb"
+                monthAbbr = "Feb"
             Case "มี.ค."
-                uname = "Mar"
+                monthAbbr = "Mar"
             Case "เม.ย."
-                uname = "Apr"
+                monthAbbr = "Apr"
             Case "พ.ค."
-                uname = "May"
+                monthAbbr = "May"
             Case "มิ.ย."
-                uname = "Jun"
+                monthAbbr = "Jun"
             Case "ก.ค."
-                uname = "Jul"
+                monthAbbr = "Jul"
             Case "ส.ค."
-                uname = "Aug"
+                monthAbbr = "Aug"
             Case "ก.ย."
-                uname = "Sep"
+                monthAbbr = "Sep"
             Case "ต.ค."
-                uname = "Oct"
+                monthAbbr = "Oct"
             Case "พ.ย."
-                uname = "Nov"
+                monthAbbr = "Nov"
             Case "ธ.ค."
-                uname = "Dec"
+                monthAbbr = "Dec"
 
 
 
             Case "มกราคม"
-                uname = "Jan"
+                monthAbbr = "Jan"
             Case "กุมภาพันธ์"
-                uname = "Feb"
+                monthAbbr = "Feb"
             Case "มีนาคม"
-                uname = "Mar"
+                monthAbbr = "Mar"
             Case "เมษายน"
-                uname = "Apr"
+                monthAbbr = "Apr"
             Case "พฤษภาคม"
-                uname = "May"
+                monthAbbr = "May"
             Case "มิถุนายน"
-                uname = "Jun"
+                monthAbbr = "Jun"
             Case "กรกฎาคม"
-                uname = "Jul"
+                monthAbbr = "Jul"
             Case "สิงหาคม"
-                uname = "Aug"
+                monthAbbr = "Aug"
             Case "กันยายน"
-                uname = "Sep"
+                monthAbbr = "Sep"
             Case "ตุลาคม"
-                uname = "Oct"
+                monthAbbr = "Oct"
             Case "พฤศจิกายน"
-                uname = "Nov"
+                monthAbbr = "Nov"
             Case "ธันวาคม"
-                uname = "Dec"
+                monthAbbr = "Dec"
         End Select
-        Return uname
+        Return monthAbbr
     End Function
 
     ''' <summary>
@@ -499,7 +499,7 @@ Public Class XtraForm1
     ''' </summary>
     Private Function getPart(ByVal part As String, ByVal orderdate As String) As Boolean
         Try
-            Dim MySQLDataReader As SqlDataReader
+            Dim reader As SqlDataReader
             Dim thisConnection As New SqlConnection
             thisConnection.ConnectionString = Connect.ConnectionString
             thisConnection.Open()
@@ -507,21 +507,21 @@ Public Class XtraForm1
             Dim thisCommand As New SqlCommand(sql, thisConnection)
             thisCommand.Parameters.AddWithValue("@partno", If(part, ""))
             thisCommand.Parameters.AddWithValue("@orderdate", If(orderdate, ""))
-            MySQLDataReader = thisCommand.ExecuteReader()
-            If MySQLDataReader.HasRows Then
-                While MySQLDataReader.Read
-                    MySQLDataReader.Close()
+            reader = thisCommand.ExecuteReader()
+            If reader.HasRows Then
+                While reader.Read
+                    reader.Close()
                     thisConnection.Close()
                     Return True
                 End While
             Else
-                MySQLDataReader.Close()
+                reader.Close()
                 thisConnection.Close()
                 Return False
 
 
             End If
-            MySQLDataReader.Close()
+            reader.Close()
 
             thisConnection.Close()
         Catch ex As Exception
@@ -535,21 +535,21 @@ Public Class XtraForm1
     ''' </summary>
     Private Function getPartMaster(ByVal partjis As String) As Boolean
         Try
-            Dim MySQLDataReader As SqlDataReader
+            Dim reader As SqlDataReader
             Dim thisConnection As New SqlConnection
             thisConnection.ConnectionString = Connect.ConnectionString
             thisConnection.Open()
             Dim sql As String = "select * from TB_eDIS_MASTER where  partjis=@partjis"
             Dim thisCommand As New SqlCommand(sql, thisConnection)
             thisCommand.Parameters.AddWithValue("@partjis", If(partjis, ""))
-            MySQLDataReader = thisCommand.ExecuteReader()
-            If MySQLDataReader.HasRows Then
-                While MySQLDataReader.Read
-                    TempMasterPartNo = MySQLDataReader("partno")
-                    TempMasterPartName = MySQLDataReader("detail")
-                    TempFontColor = MySQLDataReader("fontcolor")
-                    TempBgColor = MySQLDataReader("bgcolor")
-                    TempModel = MySQLDataReader("model")
+            reader = thisCommand.ExecuteReader()
+            If reader.HasRows Then
+                While reader.Read
+                    TempMasterPartNo = reader("partno")
+                    TempMasterPartName = reader("detail")
+                    TempFontColor = reader("fontcolor")
+                    TempBgColor = reader("bgcolor")
+                    TempModel = reader("model")
                     Return True
                 End While
             Else
@@ -562,7 +562,7 @@ Public Class XtraForm1
 
 
             End If
-            MySQLDataReader.Close()
+            reader.Close()
 
             thisConnection.Close()
         Catch ex As Exception

@@ -27,15 +27,15 @@ Public Class XtraForm12
 
         ds.Tables.Clear()
         ds.Relations.Clear()
-        Dim cm As String = ""
-        Dim details As String = ""
+        Dim summarySql As String = ""
+        Dim detailSql As String = ""
 
         ' Index 0 is the first combo item, which applies no type filter. Any other item filters on
         ' the selected text.
         If ComboBoxEdit2.SelectedIndex = 0 Then
             ' This WHERE clause must match the details query below. Every detail row needs a
             ' summary row with the same partno, or adding the relation fails.
-            cm = "
+            summarySql = "
         SELECT a.parttype, b.model, a.partno, COUNT(a.partno) AS qty
         FROM TB_eDIS_FGSTOCK a
         LEFT JOIN TB_eDIS_MASTER b ON a.partno = b.partno
@@ -44,7 +44,7 @@ Public Class XtraForm12
         GROUP BY a.parttype, b.model, a.partno
     "
 
-            details = "
+            detailSql = "
         SELECT a.id, a.parttype, b.[model], a.partno, a.partname, a.partcode, a.serialno, a.date_created
         FROM TB_eDIS_FGSTOCK a
         LEFT JOIN TB_eDIS_MASTER b ON a.partno = b.partno
@@ -52,7 +52,7 @@ Public Class XtraForm12
         ORDER BY a.id ASC
     "
         Else
-            cm = "
+            summarySql = "
         SELECT a.parttype, b.model, a.partno, COUNT(a.partno) AS qty
         FROM TB_eDIS_FGSTOCK a
         LEFT JOIN TB_eDIS_MASTER b ON a.partno = b.partno
@@ -62,7 +62,7 @@ Public Class XtraForm12
         GROUP BY a.parttype, b.model, a.partno
     "
 
-            details = "
+            detailSql = "
         SELECT a.id, a.parttype, b.[model], a.partno, a.partname, a.partcode, a.serialno, a.date_created
         FROM TB_eDIS_FGSTOCK a
         LEFT JOIN TB_eDIS_MASTER b ON a.partno = b.partno
@@ -73,8 +73,8 @@ Public Class XtraForm12
         End If
 
         ' The "all" queries have no @parttype, so the parameter added for them is ignored.
-        dtmain = ViewDataDataTable(cm, ComboBoxEdit2.Text)
-        dtdetail = ViewDataDataTable(details, ComboBoxEdit2.Text)
+        dtmain = ViewDataDataTable(summarySql, ComboBoxEdit2.Text)
+        dtdetail = ViewDataDataTable(detailSql, ComboBoxEdit2.Text)
 
         dtmain.TableName = "summary"
         dtdetail.TableName = "detail"
@@ -169,9 +169,7 @@ Public Class XtraForm12
     End Sub
 
     Public Sub ConSQL()
-        Dim strCon As String = Connect.ConnectionString
-
-        con.ConnectionString = strCon
+        con.ConnectionString = Connect.ConnectionString
         ' One connection field is shared by every query. Each query opens it here and closes it in
         ' CloseSQL.
         con.Open()

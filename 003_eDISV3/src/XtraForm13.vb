@@ -62,8 +62,7 @@ Public Class XtraForm13
 
     Private Function getUserName(username As String, password As String) As Boolean
 
-        Dim connstring As String = Connect.ConnectionString
-        Dim conn As New SqlConnection(connstring)
+        Dim conn As New SqlConnection(Connect.ConnectionString)
         Dim SQL As String
 
         SQL = "SELECT * FROM TB_eDIS_User WHERE username=@username and password=@password"
@@ -72,9 +71,9 @@ Public Class XtraForm13
         sqlcmd.Parameters.AddWithValue("@username", If(username, String.Empty))
         sqlcmd.Parameters.AddWithValue("@password", If(password, String.Empty))
         conn.Open()
-        Dim NonQueryReturnValue As Boolean = CBool(sqlcmd.ExecuteScalar())
+        Dim userFound As Boolean = CBool(sqlcmd.ExecuteScalar())
         conn.Close()
-        Return NonQueryReturnValue
+        Return userFound
     End Function
 
     Private Sub XtraForm13_Load(sender As Object, e As EventArgs) Handles Me.Load

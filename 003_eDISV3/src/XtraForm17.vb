@@ -59,12 +59,12 @@ Public Class XtraForm17
             Finally
                 GridControl1.EndUpdate()
             End Try
-            Dim orderasc As String
+            Dim sortDirection As String
             ' Index 0 sorts ascending; any other index, including no selection, sorts descending.
             If Me.RadioGroup1.SelectedIndex = 0 Then
-                orderasc = "ASC"
+                sortDirection = "ASC"
             Else
-                orderasc = "DESC"
+                sortDirection = "DESC"
             End If
             Dim sqlCon As New SqlClient.SqlConnection(ConnectionString)
             sqlCon.Open()
@@ -73,7 +73,7 @@ Public Class XtraForm17
             ' formatted the same way, so time of day is ignored and both end days are included. A
             ' row created at 23:59 on the end day still matches. If the start date is after the
             ' end date, no rows come back.
-            Dim SQLQuery As String = "SELECT * FROM TB_eDIS_PRODUCTION_ORDER_PLAN a LEFT JOIN TB_eDIS_MASTER b ON a.partno=b.partno  where a.parttype='COCKPIT' and CONVERT (VARCHAR(10),a.date_created, 120) between @datefrom And @dateto order by a.id " & orderasc
+            Dim SQLQuery As String = "SELECT * FROM TB_eDIS_PRODUCTION_ORDER_PLAN a LEFT JOIN TB_eDIS_MASTER b ON a.partno=b.partno  where a.parttype='COCKPIT' and CONVERT (VARCHAR(10),a.date_created, 120) between @datefrom And @dateto order by a.id " & sortDirection
             Dim sqlda As New SqlClient.SqlDataAdapter(SQLQuery, sqlCon)
             sqlda.SelectCommand.Parameters.AddWithValue("@datefrom", Format(Me.DateEdit1.DateTime, "yyyy-MM-dd"))
             sqlda.SelectCommand.Parameters.AddWithValue("@dateto", Format(Me.DateEdit2.DateTime, "yyyy-MM-dd"))
@@ -231,9 +231,7 @@ Public Class XtraForm17
         ' Columns from index 17 onward take captions from TB_eDIS_COMPONENT. This depends on the
         ' column order of SELECT *, and each column opens its own connection and query.
         For b = 17 To GridView1.Columns.Count - 1
-            Dim tonamecomp = GridView1.Columns(b).FieldName
-
-            GridView1.Columns(b).Caption = getColumnName(tonamecomp)
+            GridView1.Columns(b).Caption = getColumnName(GridView1.Columns(b).FieldName)
         Next
         ' This is set after the lookup loop so the loop cannot replace this caption.
         GridView1.Columns("date_edited").Caption = "Date Edited"

@@ -113,7 +113,7 @@ Public Class XtraForm2
                     Dim connBuilder As New OleDb.OleDbConnectionStringBuilder()
                     connBuilder.DataSource = FNameX
 
-                    Dim ComboBoxX As String = Me.ComboBox1.Text
+                    Dim sheetName As String = Me.ComboBox1.Text
                     If System.IO.Path.GetExtension(FNameX) = ".XLSX" Then
                         connBuilder.Provider = "Microsoft.ACE.OLEDB.12.0"
                         ' HDR=NO names the columns F1 to F11 for the query below, and IMEX=1 reads
@@ -132,7 +132,7 @@ Public Class XtraForm2
                         Dim cmd As New OleDb.OleDbCommand()
                         ' The sheet name comes from the schema table as is, including its "$" and
                         ' any quotes, so it is only wrapped in brackets.
-                        cmd.CommandText = "SELECT F1,F2,F3,F4,F5,F6,F7,F8,F9,F10,F11 FROM [" & ComboBoxX & "] "
+                        cmd.CommandText = "SELECT F1,F2,F3,F4,F5,F6,F7,F8,F9,F10,F11 FROM [" & sheetName & "] "
                         cmd.Connection = conn
 
                         conn.Open()
@@ -248,7 +248,7 @@ Public Class XtraForm2
                 ' With HDR=NO the sheet's header is grid row 0, and its first cell must read
                 ' "PLANT" for the sheet to be accepted.
                 If (Me.GridView1.DataRowCount > 0 AndAlso GridView1.GetRowCellValue(0, "F1").ToString.ToUpper = "PLANT") Then
-                    Dim column_names As Integer = Me.GridView1.Columns.Count
+                    Dim columnCount As Integer = Me.GridView1.Columns.Count
 
                     Dim FNAME As String = System.IO.Path.GetFileName(OpenFileDialog1.FileName)
                     Dim UserDomain As String = Environment.UserDomainName & "\" & Environment.UserName
@@ -262,7 +262,7 @@ Public Class XtraForm2
                     Connection.Open()
                     ' Schema names carry a trailing "$" and, for names with spaces, single quotes;
                     ' both are removed here.
-                    Dim SheetNo As String = Me.ComboBox1.Text.Replace("'", "").ToString.Replace("$", "")
+                    Dim SheetNo As String = Me.ComboBox1.Text.Replace("'", "").Replace("$", "")
                     ' Starts at 1 to skip the header row. Row handles and RowCount follow the
                     ' grid's current view, so an active auto-filter or sort changes which rows are
                     ' imported.
@@ -303,8 +303,8 @@ Public Class XtraForm2
                             ' Progress over the data rows, e.g. row 5 of RowCount 11 gives 5 * 100
                             ' / 10 = 50. RowCount 1 never enters the loop, so the divisor is never
                             ' zero.
-                            Dim y As Integer = ((i) * 100) / (Me.GridView1.RowCount - 1)
-                            SplashScreenManager.Default.SetWaitFormDescription(System.Math.Round(y, 2, MidpointRounding.AwayFromZero).ToString & "%")
+                            Dim percent As Integer = ((i) * 100) / (Me.GridView1.RowCount - 1)
+                            SplashScreenManager.Default.SetWaitFormDescription(System.Math.Round(percent, 2, MidpointRounding.AwayFromZero).ToString & "%")
                             TempMasterPartNo = Nothing
                             TempMasterPartName = Nothing
                             Threading.Thread.Sleep(2)
@@ -333,8 +333,8 @@ Public Class XtraForm2
             Dim Connection1 = New SqlClient.SqlConnection()
             Connection1.ConnectionString = Connect.ConnectionString
             Connection1.Open()
-            Dim SQLInsertX As String
-            Dim SQLInsertCN As SqlClient.SqlCommand
+            Dim selectSql As String
+            Dim selectCmd As SqlClient.SqlCommand
 
             '** เช็คก่อนว่าเป็น Console
             If parttype = "CONSOLE" Then
@@ -352,12 +352,12 @@ Public Class XtraForm2
             Else
                 sheetno = sheetno
             End If
-            SQLInsertX = "select * from TB_eDIS_JIS where  sheetno=@sheetno and partfullname=@partfullname and parttype=@parttype"
-            SQLInsertCN = New SqlClient.SqlCommand(SQLInsertX, Connection1)
-            SQLInsertCN.Parameters.AddWithValue("@sheetno", sheetno)
-            SQLInsertCN.Parameters.AddWithValue("@partfullname", partno)
-            SQLInsertCN.Parameters.AddWithValue("@parttype", parttype)
-            dr = SQLInsertCN.ExecuteReader
+            selectSql = "select * from TB_eDIS_JIS where  sheetno=@sheetno and partfullname=@partfullname and parttype=@parttype"
+            selectCmd = New SqlClient.SqlCommand(selectSql, Connection1)
+            selectCmd.Parameters.AddWithValue("@sheetno", sheetno)
+            selectCmd.Parameters.AddWithValue("@partfullname", partno)
+            selectCmd.Parameters.AddWithValue("@parttype", parttype)
+            dr = selectCmd.ExecuteReader
 
             ' Returns True as soon as one matching row is found.
             If dr.HasRows Then
@@ -388,7 +388,7 @@ Public Class XtraForm2
             ' so Temp is always just "-" here and PartNo is F11 with every hyphen removed, e.g.
             ' "AB-12-X" becomes "AB12X".
             Dim Temp As String = TempMasterPartNo & "-"
-            Dim PartNo = F11.ToString.Replace(Temp, "")
+            Dim PartNo = F11.Replace(Temp, "")
 
             Dim read_sheetno As Boolean
 
@@ -396,12 +396,12 @@ Public Class XtraForm2
             Dim Connection1 = New SqlClient.SqlConnection()
             Connection1.ConnectionString = Connect.ConnectionString
             Connection1.Open()
-            Dim SQLInsert As String
-            Dim SQLInsertCommand As SqlClient.SqlCommand
-            SQLInsert = "select * from TB_eDIS_MASTER where  partjis=@partjis"
-            SQLInsertCommand = New SqlClient.SqlCommand(SQLInsert, Connection1)
-            SQLInsertCommand.Parameters.AddWithValue("@partjis", F11)
-            dr = SQLInsertCommand.ExecuteReader
+            Dim selectSql As String
+            Dim selectCmd As SqlClient.SqlCommand
+            selectSql = "select * from TB_eDIS_MASTER where  partjis=@partjis"
+            selectCmd = New SqlClient.SqlCommand(selectSql, Connection1)
+            selectCmd.Parameters.AddWithValue("@partjis", F11)
+            dr = selectCmd.ExecuteReader
 
             If dr.HasRows Then
                 ' F3 and F5 are rewritten in place, so if more than one master row has this
@@ -443,11 +443,11 @@ Public Class XtraForm2
                         ConnectionX.ConnectionString = Connect.ConnectionString
                         ConnectionX.Open()
                         CmdFirst.Connection = ConnectionX
-                        Dim SQLInsertCN As String
+                        Dim updateSql As String
                         ' Only the keyed row is changed, and partno, partname, csn_no and
                         ' sheetno_source keep the values they got at insert.
-                        SQLInsertCN = "update TB_eDIS_JIS set plant=@plant,carriers=@carriers,status=@status,pullcode=@pullcode,rackno=@rackno,totalqty=@totalqty,startcsn=@startcsn,endcsn=@endcsn,reqarrivetime=@reqarrivetime,partfullname=@partfullname,update_user=@update_user,update_date =getdate(),model=@model,fontcolor=@fontcolor,bgcolor=@bgcolor where sheetno=@sheetno and partfullname=@partfullname and parttype=@parttype"
-                        CmdFirst.CommandText = SQLInsertCN
+                        updateSql = "update TB_eDIS_JIS set plant=@plant,carriers=@carriers,status=@status,pullcode=@pullcode,rackno=@rackno,totalqty=@totalqty,startcsn=@startcsn,endcsn=@endcsn,reqarrivetime=@reqarrivetime,partfullname=@partfullname,update_user=@update_user,update_date =getdate(),model=@model,fontcolor=@fontcolor,bgcolor=@bgcolor where sheetno=@sheetno and partfullname=@partfullname and parttype=@parttype"
+                        CmdFirst.CommandText = updateSql
                         CmdFirst.Parameters.AddWithValue("@plant", F1)
                         CmdFirst.Parameters.AddWithValue("@carriers", F2)
                         CmdFirst.Parameters.AddWithValue("@status", F4)

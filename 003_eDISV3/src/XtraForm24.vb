@@ -71,9 +71,9 @@ GROUP BY
                 fieldDate_created.Width = 100
 
 
-                Dim fieldualData As PivotGridField = New PivotGridField("date_created", DevExpress.XtraPivotGrid.PivotArea.FilterArea)
-                fieldualData.Caption = "วันที่"
-                fieldualData.ValueFormat.FormatString = "dd-MMM-yyyy"
+                Dim fieldDateFilter As PivotGridField = New PivotGridField("date_created", DevExpress.XtraPivotGrid.PivotArea.FilterArea)
+                fieldDateFilter.Caption = "วันที่"
+                fieldDateFilter.ValueFormat.FormatString = "dd-MMM-yyyy"
 
                 Dim fieldusage As PivotGridField = New PivotGridField("usage", DevExpress.XtraPivotGrid.PivotArea.DataArea)
                 fieldusage.Caption = "Usage Qty"
@@ -121,11 +121,11 @@ GROUP BY
 
                 ' A second field on date_created sits in the filter area, so dates can be filtered
                 ' while the column field still shows them.
-                Dim fieldualData As PivotGridField = New PivotGridField("date_created", DevExpress.XtraPivotGrid.PivotArea.FilterArea)
-                fieldualData.Caption = "วันที่"
-                fieldualData.ValueFormat.FormatString = "dd-MMM-yyyy"
-                Dim fieldPartDetial As PivotGridField = New PivotGridField("partno", DevExpress.XtraPivotGrid.PivotArea.FilterArea)
-                fieldPartDetial.Caption = "Part No."
+                Dim fieldDateFilter As PivotGridField = New PivotGridField("date_created", DevExpress.XtraPivotGrid.PivotArea.FilterArea)
+                fieldDateFilter.Caption = "วันที่"
+                fieldDateFilter.ValueFormat.FormatString = "dd-MMM-yyyy"
+                Dim fieldPartFilter As PivotGridField = New PivotGridField("partno", DevExpress.XtraPivotGrid.PivotArea.FilterArea)
+                fieldPartFilter.Caption = "Part No."
                 Dim fieldQty As PivotGridField = New PivotGridField("Qty", DevExpress.XtraPivotGrid.PivotArea.DataArea)
                 fieldQty.Caption = "FG Rec. Qty "
                 fieldQty.SummaryType = DevExpress.Data.PivotGrid.PivotSummaryType.Sum
@@ -135,7 +135,7 @@ GROUP BY
                 Dim fieldusage As PivotGridField = New PivotGridField("usage", DevExpress.XtraPivotGrid.PivotArea.DataArea)
                 fieldusage.Caption = "Usage Qty"
                 fieldusage.SummaryType = DevExpress.Data.PivotGrid.PivotSummaryType.Sum
-                PivotGridControl1.Fields.AddRange(New PivotGridField() {fieldModel, fieldPartno, fieldLocation, fieldPart_component, fieldDate_created, fieldQty, fieldQtyComponent, fieldusage, fieldPartDetial, fieldualData})
+                PivotGridControl1.Fields.AddRange(New PivotGridField() {fieldModel, fieldPartno, fieldLocation, fieldPart_component, fieldDate_created, fieldQty, fieldQtyComponent, fieldusage, fieldPartFilter, fieldDateFilter})
 
                 ' This merges repeated column values when the grid is printed.
                 PivotGridControl1.OptionsPrint.MergeColumnFieldValues = True

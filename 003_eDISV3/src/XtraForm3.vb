@@ -35,9 +35,9 @@ Public Class XtraForm3
             Return
         End If
 
-        Dim sday As String
+        Dim dateColumn As String
 
-        Dim asc As String
+        Dim sortDirection As String
 
         Try
             ' Columns are cleared with the data source so the grid builds its columns again from
@@ -52,14 +52,14 @@ Public Class XtraForm3
             End Try
 
 
-            ' sday is spliced in as a column name: index 0 is date_sys, index 1 is delivery_date.
+            ' dateColumn is spliced in as a column name: index 0 is date_sys, index 1 is delivery_date.
             If ComboBoxEdit1.SelectedIndex = 0 Then
 
-                sday = "date_sys"
+                dateColumn = "date_sys"
 
             ElseIf ComboBoxEdit1.SelectedIndex = 1 Then
 
-                sday = "delivery_date"
+                dateColumn = "delivery_date"
 
             End If
 
@@ -67,11 +67,11 @@ Public Class XtraForm3
             ' loop uses.
             If RadioGroup1.SelectedIndex = 0 Then
 
-                asc = "ASC"
+                sortDirection = "ASC"
 
             Else
 
-                asc = "DESC"
+                sortDirection = "DESC"
 
             End If
 
@@ -113,7 +113,7 @@ A.prepare_date,
   A.delivery_user,
   A.delivery_date,
   A.barcode,
-  A.partcode,A.fontcolor,A.bgcolor,B.remark,A.parttype FROM TB_eDIS_JIS A LEFT OUTER JOIN TB_eDIS_FGSTOCK B ON A.barcode=B.serialno where CONVERT (VARCHAR(10),A." & sday & ", 120)  between '" & Format(DateEdit1.DateTime, "yyyy-MM-dd") & "' And '" & Format(DateEdit2.DateTime, "yyyy-MM-dd") & "' order by A." & "startcsn " & asc
+  A.partcode,A.fontcolor,A.bgcolor,B.remark,A.parttype FROM TB_eDIS_JIS A LEFT OUTER JOIN TB_eDIS_FGSTOCK B ON A.barcode=B.serialno where CONVERT (VARCHAR(10),A." & dateColumn & ", 120)  between '" & Format(DateEdit1.DateTime, "yyyy-MM-dd") & "' And '" & Format(DateEdit2.DateTime, "yyyy-MM-dd") & "' order by A." & "startcsn " & sortDirection
 
             ElseIf ComboBoxEdit2.SelectedIndex = 1 Then
                 type = "COCKPIT"
@@ -143,7 +143,7 @@ A.prepare_date,
   A.delivery_user,
   A.delivery_date,
   A.barcode,
-  A.partcode,A.fontcolor,A.bgcolor,B.remark,A.parttype FROM TB_eDIS_JIS A LEFT OUTER JOIN TB_eDIS_FGSTOCK B ON A.barcode=B.serialno where A.parttype='" & type & "' and CONVERT (VARCHAR(10),A." & sday & ", 120)  between '" & Format(DateEdit1.DateTime, "yyyy-MM-dd") & "' And '" & Format(DateEdit2.DateTime, "yyyy-MM-dd") & "' order by A." & "startcsn " & asc
+  A.partcode,A.fontcolor,A.bgcolor,B.remark,A.parttype FROM TB_eDIS_JIS A LEFT OUTER JOIN TB_eDIS_FGSTOCK B ON A.barcode=B.serialno where A.parttype='" & type & "' and CONVERT (VARCHAR(10),A." & dateColumn & ", 120)  between '" & Format(DateEdit1.DateTime, "yyyy-MM-dd") & "' And '" & Format(DateEdit2.DateTime, "yyyy-MM-dd") & "' order by A." & "startcsn " & sortDirection
 
             ElseIf ComboBoxEdit2.SelectedIndex = 2 Then
 
@@ -174,7 +174,7 @@ A.prepare_date,
   A.delivery_user,
   A.delivery_date,
   A.barcode,
-  A.partcode,A.fontcolor,A.bgcolor,B.remark,A.parttype FROM TB_eDIS_JIS A LEFT OUTER JOIN TB_eDIS_FGSTOCK B ON A.barcode=B.serialno where A.parttype='" & type & "' and CONVERT (VARCHAR(10),A." & sday & ", 120)  between '" & Format(DateEdit1.DateTime, "yyyy-MM-dd") & "' And '" & Format(DateEdit2.DateTime, "yyyy-MM-dd") & "' order by A." & "startcsn " & asc
+  A.partcode,A.fontcolor,A.bgcolor,B.remark,A.parttype FROM TB_eDIS_JIS A LEFT OUTER JOIN TB_eDIS_FGSTOCK B ON A.barcode=B.serialno where A.parttype='" & type & "' and CONVERT (VARCHAR(10),A." & dateColumn & ", 120)  between '" & Format(DateEdit1.DateTime, "yyyy-MM-dd") & "' And '" & Format(DateEdit2.DateTime, "yyyy-MM-dd") & "' order by A." & "startcsn " & sortDirection
 
             End If
 
@@ -215,7 +215,7 @@ A.prepare_date,
                 For i As Integer = 0 To GridView1.RowCount - 1
 
                     Dim csn As Integer
-                    Dim prev_csn As Integer
+                    Dim expectedCsn As Integer
 
                     ' Assigning to Integer converts the cell value, so a null csn_no throws, and
                     ' no rows after it get marked.
@@ -225,11 +225,11 @@ A.prepare_date,
 
                     Else
 
-                        prev_csn = GridView1.GetRowCellValue(i - 1, "csn_no") + 1
+                        expectedCsn = GridView1.GetRowCellValue(i - 1, "csn_no") + 1
 
-                        If csn <> prev_csn Then
+                        If csn <> expectedCsn Then
 
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(i), GridView1.Columns("startcsn"), System.Drawing.Color.Red)
+                            _CellColorHelper.SetCellColor(i, GridView1.Columns("startcsn"), System.Drawing.Color.Red)
 
                         End If
                     End If
@@ -243,7 +243,7 @@ A.prepare_date,
                 For i As Integer = 0 To GridView1.RowCount - 1
 
                     Dim csn As Integer
-                    Dim prev_csn As Integer
+                    Dim expectedCsn As Integer
 
                     csn = GridView1.GetRowCellValue(i, "csn_no")
 
@@ -251,11 +251,11 @@ A.prepare_date,
 
                     Else
 
-                        prev_csn = GridView1.GetRowCellValue(i - 1, "csn_no") - 1
+                        expectedCsn = GridView1.GetRowCellValue(i - 1, "csn_no") - 1
 
-                        If csn <> prev_csn Then
+                        If csn <> expectedCsn Then
 
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(i), GridView1.Columns("startcsn"), System.Drawing.Color.Red)
+                            _CellColorHelper.SetCellColor(i, GridView1.Columns("startcsn"), System.Drawing.Color.Red)
 
                         End If
                     End If

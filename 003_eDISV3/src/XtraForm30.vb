@@ -37,23 +37,23 @@ Public Class XtraForm30
             Finally
                 Me.GridControl1.EndUpdate()
             End Try
-            Dim strShort As String
-            Dim sTable As String
+            Dim sortDirection As String
+            Dim sql As String
             ' Any index other than 0 sorts descending. Only these two fixed words are ever
             ' appended to the SQL.
             If RadioGroup1.SelectedIndex = 0 Then
-                strShort = "ASC"
+                sortDirection = "ASC"
             Else
-                strShort = "DESC"
+                sortDirection = "DESC"
             End If
             Dim cn As New SqlConnection(Connect.ConnectionString)
             cn.Open()
             ' Both sides are compared as yyyy-MM-dd text, so the time of day is ignored and
             ' BETWEEN includes the whole of the first and last days. The text order matches date
             ' order only because the year comes first.
-            sTable = "SELECT  * FROM TB_eDIS_USE_COMPONENT a where a.parttype='COCKPIT' and CONVERT (VARCHAR(10),a.date_created, 120) between @DateFrom And @DateTo order by a.id " & strShort
+            sql = "SELECT  * FROM TB_eDIS_USE_COMPONENT a where a.parttype='COCKPIT' and CONVERT (VARCHAR(10),a.date_created, 120) between @DateFrom And @DateTo order by a.id " & sortDirection
 
-            Dim da As New SqlDataAdapter(sTable, cn)
+            Dim da As New SqlDataAdapter(sql, cn)
             ' This format must match the first 10 characters of style 120 above, or the text
             ' comparison will miss rows.
             da.SelectCommand.Parameters.AddWithValue("@DateFrom", Format(DateEdit1.DateTime, "yyyy-MM-dd"))
@@ -198,8 +198,8 @@ Public Class XtraForm30
     Public Function GetSerial(ID As Integer) As String
         Dim cn As New SqlConnection
         cn.ConnectionString = Connect.ConnectionString
-        Dim sa As String = "select serialno from TB_eDIS_PRODUCTION_ORDER_PLAN where  ID=@ID"
-        Dim cm2 As New SqlCommand(sa, cn)
+        Dim sql As String = "select serialno from TB_eDIS_PRODUCTION_ORDER_PLAN where  ID=@ID"
+        Dim cm2 As New SqlCommand(sql, cn)
         cm2.Parameters.AddWithValue("@ID", ID)
         Dim s_Result As Object
         cn.Open()

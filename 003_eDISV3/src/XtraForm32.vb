@@ -110,15 +110,15 @@ Public Class XtraForm32
                 Dim inputFile = My.Computer.FileSystem.ReadAllText(srcFile)
 
                 If System.IO.File.Exists(srcFile) = True Then
-                    Dim getFirstRow = System.IO.File.ReadAllLines(srcFile)
+                    Dim allLines = System.IO.File.ReadAllLines(srcFile)
 
                     Dim ilinecount As Integer
-                    ilinecount = Val(getFirstRow.Length) - 1
+                    ilinecount = Val(allLines.Length) - 1
 
                     For ii = 0 To ilinecount
                         ' A plain comma split with no quote handling. Fields fill F1..F10 in
                         ' order, so a line with more than ten fields makes Rows.Add throw.
-                        Fields2 = Split(getFirstRow(ii), ",")
+                        Fields2 = Split(allLines(ii), ",")
                         Dim newRow As DataRow
                         newRow = Connect.dt.NewRow
                         Connect.dt.Rows.Add(Fields2)
@@ -185,7 +185,7 @@ Public Class XtraForm32
                 Dim columnCount As Integer = GridView1.Columns.Count
 
                 Dim filename As String = System.IO.Path.GetFileName(OpenFileDialog1.FileName)
-                Dim Validate_user_ As String = System.Environment.UserDomainName + "\" + System.Environment.UserName
+                Dim domainUser As String = System.Environment.UserDomainName + "\" + System.Environment.UserName
 
                 Dim Connection As New System.Data.SqlClient.SqlConnection
 
@@ -262,8 +262,8 @@ Public Class XtraForm32
 
                     ' Percentage of data rows done. With a header plus 5 rows (RowCount 6), row 3
                     ' shows 3 * 100 / 5 = 60%.
-                    Dim formatedata = CInt(i * 100 / (GridView1.RowCount - 1))
-                    SplashScreenManager.Default.SetWaitFormDescription(Math.Round(formatedata, 2, MidpointRounding.AwayFromZero).ToString + "%")
+                    Dim percent = CInt(i * 100 / (GridView1.RowCount - 1))
+                    SplashScreenManager.Default.SetWaitFormDescription(Math.Round(percent, 2, MidpointRounding.AwayFromZero).ToString + "%")
                     System.Threading.Thread.Sleep(10)
                 Next
 

@@ -12,8 +12,8 @@ Imports DevExpress.XtraGrid.Views.Grid.ViewInfo
 Imports DevExpress.XtraSplashScreen
 
 Public Class XtraForm39
-    Dim i1 As Integer = 0
-    Dim i2 As Integer = 0
+    Dim deliveredCount As Integer = 0
+    Dim pendingCount As Integer = 0
     Private _CellColorHelper As CellColorHelper
     ''' <summary>
     ''' model, partno, Codepart, detail and parttype are written only by getMaster. They hold the
@@ -88,9 +88,9 @@ Public Class XtraForm39
 
                             ' Colours are kept by row index, not by data, so each search recolours
                             ' every row after the first.
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(i), GridView3.Columns("startcsn"), System.Drawing.Color.Transparent)
+                            _CellColorHelper.SetCellColor(i, GridView3.Columns("startcsn"), System.Drawing.Color.Transparent)
                         Else
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(i), GridView3.Columns("startcsn"), System.Drawing.Color.Red)
+                            _CellColorHelper.SetCellColor(i, GridView3.Columns("startcsn"), System.Drawing.Color.Red)
 
 
                         End If
@@ -118,9 +118,9 @@ Public Class XtraForm39
 
                         If csnNo = nextCsn Then
 
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(i), GridView3.Columns("startcsn"), System.Drawing.Color.Transparent)
+                            _CellColorHelper.SetCellColor(i, GridView3.Columns("startcsn"), System.Drawing.Color.Transparent)
                         Else
-                            _CellColorHelper.SetCellColor(Convert.ToInt32(i), GridView3.Columns("startcsn"), System.Drawing.Color.Red)
+                            _CellColorHelper.SetCellColor(i, GridView3.Columns("startcsn"), System.Drawing.Color.Red)
 
 
                         End If
@@ -387,29 +387,29 @@ Public Class XtraForm39
         Dim dtProducts As DataTable = data.Tables("TB_SEQ")
 
 
-        ' An undelivered row gets the minutes elapsed since date_sys and is counted into i2. For
+        ' An undelivered row gets the minutes elapsed since date_sys and is counted into pendingCount. For
         ' example, date_sys 10:00 with now at 11:35 gives 95. A delivered row gets a blank diff
-        ' and is counted into i1. CBool throws if delivery_status is NULL.
+        ' and is counted into deliveredCount. CBool throws if delivery_status is NULL.
         For Each row As DataRow In dtProducts.Rows
 
             Dim timediff As Object
             If CBool(row("delivery_status")) = False Then
-                i2 = i2 + 1
+                pendingCount = pendingCount + 1
                 timediff = DateDiff(DateInterval.Minute, CDate(row("date_sys")), DateTime.Now)
 
             Else
-                i1 = i1 + 1
+                deliveredCount = deliveredCount + 1
                 timediff = ""
             End If
             myDataTable.Rows.Add(row("id").ToString(), row("delivery_status"), row("sheetno").ToString(), row("startcsn").ToString(), row("model").ToString(), row("bgcolor").ToString(), row("partno").ToString(), row("reqarrivetime").ToString(), row("date_sys"), timediff, row("barcode").ToString(), row("csn_no").ToString(), row("parttype").ToString())
 
         Next
-        ' i1 and i2 accumulate across the loop and are reset here, so each call must start with
+        ' deliveredCount and pendingCount accumulate across the loop and are reset here, so each call must start with
         ' both at zero.
-        lbCountDelivery.Text = i1
-        lbCountStock.Text = i2
-        i1 = 0
-        i2 = 0
+        lbCountDelivery.Text = deliveredCount
+        lbCountStock.Text = pendingCount
+        deliveredCount = 0
+        pendingCount = 0
         Return myDataTable
     End Function
     ''' <summary>
@@ -513,12 +513,12 @@ Public Class XtraForm39
         Dim View As GridView = CType(sender, GridView)
         ' bgcolor holds a colour name, which is used as both text and background colour so the
         ' cell shows only the colour.
-        Dim daysLate As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("bgcolor")).ToString()
+        Dim colorName As String = View.GetRowCellDisplayText(e.RowHandle, View.Columns("bgcolor")).ToString()
 
         If e.Column.FieldName = "bgcolor" Then
-            If daysLate <> "" Then
-                e.Appearance.ForeColor = System.Drawing.Color.FromName(daysLate)
-                e.Appearance.BackColor = System.Drawing.Color.FromName(daysLate)
+            If colorName <> "" Then
+                e.Appearance.ForeColor = System.Drawing.Color.FromName(colorName)
+                e.Appearance.BackColor = System.Drawing.Color.FromName(colorName)
             End If
 
         End If
@@ -655,8 +655,8 @@ Public Class XtraForm39
         GridView3.Columns.Item("id").Visible = False
         GridView3.Columns.Item("delivery_status").Visible = False
         GridView3.Columns.Item("reqarrivetime").Visible = False
-        GridView3.Columns.Item("bgcolor").Width = "50"
-        GridView3.Columns.Item("delivery_status").Width = "50"
+        GridView3.Columns.Item("bgcolor").Width = 50
+        GridView3.Columns.Item("delivery_status").Width = 50
         GridView3.Columns.Item("csn_no").Visible = False
         For i = 0 To GridView3.Columns.Count - 1
             GridView3.Columns.Item(i).OptionsFilter.FilterPopupMode = FilterPopupMode.CheckedList
@@ -706,7 +706,7 @@ Public Class XtraForm39
             GridView3.Appearance.FooterPanel.Font = New Drawing.Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView3.Appearance.GroupFooter.Font = New Drawing.Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView3.BestFitColumns()
-            GridView3.Columns.Item("bgcolor").Width = "50"
+            GridView3.Columns.Item("bgcolor").Width = 50
             GridView2.OptionsView.ShowIndicator = False
             GridView2.Appearance.Row.Font = New Drawing.Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView2.Appearance.HeaderPanel.Font = New Drawing.Font("宋体", Convert.ToSingle(txtFont.Text))
@@ -818,14 +818,14 @@ Public Class XtraForm39
     End Sub
     Private Sub txtFont_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtFont.KeyPress
         With e
-            If .KeyChar = Chr(13) Then
+            If .KeyChar = ChrW(Keys.Enter) Then
                 sbFont.PerformClick()
             End If
         End With
     End Sub
     Private Sub txtSN_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtSN.KeyPress
         With e
-            If .KeyChar = Chr(13) Then
+            If .KeyChar = ChrW(Keys.Enter) Then
                 Try
                     If frmMain.btConnect.Caption = "Offline" Then
                         Exit Sub
@@ -935,11 +935,11 @@ Public Class XtraForm39
     ('" & Format(b, "yyyy-MM-dd") & "' BETWEEN  startdate  AND enddate ))"
         Dim myCmd As SqlCommand = New SqlCommand(sSQL, adoConn)
         adoConn.Open()
-        Dim grab As String
-        grab = Convert.ToString(myCmd.ExecuteScalar())
+        Dim weekNo As String
+        weekNo = Convert.ToString(myCmd.ExecuteScalar())
 
         adoConn.Close()
-        Return grab
+        Return weekNo
 
 
     End Function

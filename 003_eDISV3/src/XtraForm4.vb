@@ -72,8 +72,8 @@ Public Class XtraForm4
     ''' refocuses the serial field, so the operator can rescan without entering the sheet again.
     ''' </summary>
     Private Sub txtPartNo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtPartNo.KeyPress
-        Dim nResult As Boolean
-        If e.KeyChar = Chr(13) Then
+        Dim containsPartCode As Boolean
+        If e.KeyChar = ChrW(Keys.Enter) Then
             ' Compares the main form's button caption exactly; any other caption counts as online.
             If frmMain.btConnect.Caption = "Offline" Then
                 lbConnect.Text = "Offline"
@@ -87,7 +87,7 @@ Public Class XtraForm4
                     sbClear.PerformClick()
                     Exit Sub
                 End If
-                nResult = txtPartNo.Text.Contains(lbPartcode.Text) 'ตรวจสอบชื่อ Work ของ Part
+                containsPartCode = txtPartNo.Text.Contains(lbPartcode.Text) 'ตรวจสอบชื่อ Work ของ Part
 
                 ' This must come before the containment test. A scan equal to the part code also
                 ' contains it and would otherwise pass as a serial.
@@ -103,7 +103,7 @@ Public Class XtraForm4
                     txtPartNo.Focus()
 
                     Exit Sub
-                ElseIf nResult = True Then
+                ElseIf containsPartCode = True Then
 
 
                     ' Runs before any update, so a rejected duplicate never touches the database.
@@ -153,17 +153,17 @@ Public Class XtraForm4
                     ' cascade delivers it.
                     If StatusPrepare = True Then
 
-                        Dim sqlStr_book As SqlConnection
-                        sqlStr_book = New SqlConnection
-                        sqlStr_book.ConnectionString = connect.ConnectionString
+                        Dim connBook As SqlConnection
+                        connBook = New SqlConnection
+                        connBook.ConnectionString = connect.ConnectionString
 
-                        sqlStr_book.Open()
+                        connBook.Open()
                         ' The WHERE uses the displayed labels, not the module fields, so the
                         ' labels must still hold what the sheet scan put there.
                         Dim stSqlcommand_book As String = "UPDATE TB_eDIS_JIS SET prepare_status=1,prepare_date=GETDATE(),barcode=@barcode,partcode=@partcode " & _
                                           "WHERE sheetno=@sheetno and startcsn=@startcsn and partno=@partno and parttype='COCKPIT'"
 
-                        Dim sqlCommand_book As New SqlCommand(stSqlcommand_book, sqlStr_book)
+                        Dim sqlCommand_book As New SqlCommand(stSqlcommand_book, connBook)
                         sqlCommand_book.Parameters.AddWithValue("@barcode", txtPartNo.Text)
                         sqlCommand_book.Parameters.AddWithValue("@partcode", lbPartcode.Text)
                         sqlCommand_book.Parameters.AddWithValue("@sheetno", txtJIS.Text)
@@ -171,21 +171,21 @@ Public Class XtraForm4
                         sqlCommand_book.Parameters.AddWithValue("@partno", lbPartNo.Text)
 
                         sqlCommand_book.ExecuteNonQuery()
-                        sqlStr_book.Close()
+                        connBook.Close()
 
-                        Dim sqlStr_pick As SqlConnection
-                        sqlStr_pick = New SqlConnection
-                        sqlStr_pick.ConnectionString = connect.ConnectionString
+                        Dim connPick As SqlConnection
+                        connPick = New SqlConnection
+                        connPick.ConnectionString = connect.ConnectionString
 
-                        sqlStr_pick.Open()
+                        connPick.Open()
                         ' In this path the stock row is marked delivered when the serial is
                         ' assigned, not when the order is delivered.
                         Dim stSqlcommand_pick As String = "UPDATE TB_eDIS_FGSTOCK SET status_delivery=1,date_delivery=GETDATE() where serialno=@serialno and parttype='COCKPIT' "
-                        Dim sqlCommand_pick As New SqlCommand(stSqlcommand_pick, sqlStr_pick)
+                        Dim sqlCommand_pick As New SqlCommand(stSqlcommand_pick, connPick)
                         sqlCommand_pick.Parameters.AddWithValue("@serialno", txtPartNo.Text)
 
                         sqlCommand_pick.ExecuteNonQuery()
-                        sqlStr_pick.Close()
+                        connPick.Close()
 
 
                         txtPartNo.Text = Nothing
@@ -214,17 +214,17 @@ Public Class XtraForm4
                     End If
 
 
-                    Dim sqlStr As SqlConnection
-                    sqlStr = New SqlConnection
-                    sqlStr.ConnectionString = connect.ConnectionString
+                    Dim conn As SqlConnection
+                    conn = New SqlConnection
+                    conn.ConnectionString = connect.ConnectionString
 
-                    sqlStr.Open()
+                    conn.Open()
                     ' Normal delivery path. delivery_user takes connect.userLogIn.
                     Dim stSqlcommand As String = "UPDATE TB_eDIS_JIS SET delivery_status=1,delivery_user=@delivery_user,delivery_date=GETDATE(),barcode=@barcode,partcode=@partcode " & _
                                                  "WHERE sheetno=@sheetno and startcsn=@startcsn and partno=@partno and parttype='COCKPIT'"
 
-                    Dim sqlCommand As New SqlCommand(stSqlcommand, sqlStr)
-                    sqlCommand.Parameters.AddWithValue("@delivery_user", If(CStr(connect.userLogIn), ""))
+                    Dim sqlCommand As New SqlCommand(stSqlcommand, conn)
+                    sqlCommand.Parameters.AddWithValue("@delivery_user", If(connect.userLogIn, ""))
                     sqlCommand.Parameters.AddWithValue("@barcode", txtPartNo.Text)
                     sqlCommand.Parameters.AddWithValue("@partcode", lbPartcode.Text)
                     sqlCommand.Parameters.AddWithValue("@sheetno", txtJIS.Text)
@@ -232,20 +232,20 @@ Public Class XtraForm4
                     sqlCommand.Parameters.AddWithValue("@partno", lbPartNo.Text)
 
                     sqlCommand.ExecuteNonQuery()
-                    sqlStr.Close()
+                    conn.Close()
 
 
-                    Dim sqlStr_pick2 As SqlConnection
-                    sqlStr_pick2 = New SqlConnection
-                    sqlStr_pick2.ConnectionString = connect.ConnectionString
+                    Dim connPick2 As SqlConnection
+                    connPick2 = New SqlConnection
+                    connPick2.ConnectionString = connect.ConnectionString
 
-                    sqlStr_pick2.Open()
+                    connPick2.Open()
                     Dim stSqlcommand_pick2 As String = "UPDATE TB_eDIS_FGSTOCK SET status_delivery=1,date_delivery=GETDATE() where serialno=@serialno and parttype='COCKPIT' "
-                    Dim sqlCommand_pick2 As New SqlCommand(stSqlcommand_pick2, sqlStr_pick2)
+                    Dim sqlCommand_pick2 As New SqlCommand(stSqlcommand_pick2, connPick2)
                     sqlCommand_pick2.Parameters.AddWithValue("@serialno", txtPartNo.Text)
 
                     sqlCommand_pick2.ExecuteNonQuery()
-                    sqlStr_pick2.Close()
+                    connPick2.Close()
 
                     ' Cascade: after delivering CSN n, pre-staged orders n+1, n+2, ... are
                     ' delivered too, stopping at the first number missing from the result.
@@ -269,29 +269,29 @@ Public Class XtraForm4
                             ' sCsn_no comes from getJIS for the scanned sheet. A non-numeric value
                             ' throws here and only the message is shown; the delivery above is
                             ' already saved.
-                            Dim temcsn_no As Integer = CInt(sCsn_no)
+                            Dim baseCsnNo As Integer = CInt(sCsn_no)
                             For Each DBRow As DataRow In DBTable.Rows
 
                                 counter += 1
-                                Dim intcsn_no As Integer = temcsn_no + counter
+                                Dim expectedCsnNo As Integer = baseCsnNo + counter
                                 ' The expected number grows by one per row, so the loop stops at
                                 ' the first gap or out-of-order row.
-                                If DBRow("csn_no") = intcsn_no Then
+                                If DBRow("csn_no") = expectedCsnNo Then
 
 
-                                    Dim sqlStrs As SqlConnection
-                                    sqlStrs = New SqlConnection
-                                    sqlStrs.ConnectionString = connect.ConnectionString
+                                    Dim connCascade As SqlConnection
+                                    connCascade = New SqlConnection
+                                    connCascade.ConnectionString = connect.ConnectionString
 
-                                    sqlStrs.Open()
+                                    connCascade.Open()
                                     Dim stSqlcommands As String = "UPDATE TB_eDIS_JIS SET delivery_status=1,prepare_status=0,delivery_date=GETDATE() " & _
                                                                  "WHERE csn_no=@csn_no and parttype='COCKPIT'"
 
-                                    Dim sqlCommands As New SqlCommand(stSqlcommands, sqlStrs)
+                                    Dim sqlCommands As New SqlCommand(stSqlcommands, connCascade)
                                     sqlCommands.Parameters.AddWithValue("@csn_no", CStr(DBRow("csn_no")))
 
                                     sqlCommands.ExecuteNonQuery()
-                                    sqlStrs.Close()
+                                    connCascade.Close()
 
                                 Else
                                     Exit For
@@ -507,7 +507,7 @@ Public Class XtraForm4
             GridView1.Appearance.FooterPanel.Font = New Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView1.Appearance.GroupFooter.Font = New Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView1.BestFitColumns()
-            GridView1.Columns("bgcolor").Width = "50"
+            GridView1.Columns("bgcolor").Width = 50
             My.Settings.myFontSize_4 = txtFont.Text
             My.Settings.Save()
             txtJIS.Focus()
@@ -533,7 +533,7 @@ Public Class XtraForm4
     ''' </summary>
     Private Sub txtFont_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtFont.KeyPress
         Select Case e.KeyChar
-            Case Chr(13)
+            Case ChrW(Keys.Enter)
                 Try
                     GridView1.OptionsView.ShowIndicator = False
                     GridView1.FocusRectStyle = DrawFocusRectStyle.None
@@ -545,7 +545,7 @@ Public Class XtraForm4
                     GridView1.Appearance.FooterPanel.Font = New Font("宋体", Convert.ToSingle(txtFont.Text))
                     GridView1.Appearance.GroupFooter.Font = New Font("宋体", Convert.ToSingle(txtFont.Text))
                     GridView1.BestFitColumns()
-                    GridView1.Columns("bgcolor").Width = "50"
+                    GridView1.Columns("bgcolor").Width = 50
                     My.Settings.myFontSize_4 = txtFont.Text
                     My.Settings.Save()
                     txtJIS.Focus()
@@ -600,7 +600,7 @@ Public Class XtraForm4
     ''' always fresh when a serial is scanned.
     ''' </summary>
     Private Sub txtJIS_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtJIS.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             If frmMain.btConnect.Caption = "Offline" Then
                 lbConnect.Text = "Offline"
                 txtJIS.Text = Nothing
@@ -774,8 +774,7 @@ Public Class XtraForm4
     ''' </summary>
     Private Function getBarcode(ByVal Barcode As String) As Boolean
 
-        Dim conString As String = connect.ConnectionString
-        Dim connection As SqlConnection = New SqlConnection(conString)
+        Dim connection As SqlConnection = New SqlConnection(connect.ConnectionString)
         Dim cmdText As String = "SELECT * FROM TB_eDIS_JIS WHERE barcode=@barcode and parttype='COCKPIT'"
         Dim sqlCom As SqlCommand
         sqlCom = New SqlCommand(cmdText, connection)
@@ -796,9 +795,9 @@ Public Class XtraForm4
     ''' appearance precedence over other appearance settings.
     ''' </summary>
     Private Sub GridView1_RowStyle(sender As Object, e As RowStyleEventArgs) Handles GridView1.RowStyle
-        Dim strError As String = Convert.ToString(GridView1.GetRowCellValue(e.RowHandle, "sheetno"))
+        Dim sheetNo As String = Convert.ToString(GridView1.GetRowCellValue(e.RowHandle, "sheetno"))
 
-        If strError = txtJIS.Text Then
+        If sheetNo = txtJIS.Text Then
             e.Appearance.ForeColor = Color.Black
             e.Appearance.BackColor = Color.Orange
         End If
@@ -813,8 +812,7 @@ Public Class XtraForm4
     ''' </summary>
     Private Function getOnStock(ByVal Barcode As String) As Boolean
 
-        Dim conString As String = connect.ConnectionString
-        Dim connection As SqlConnection = New SqlConnection(conString)
+        Dim connection As SqlConnection = New SqlConnection(connect.ConnectionString)
         Dim cmdText As String = "SELECT * FROM TB_eDIS_FGSTOCK WHERE serialno=@serialno and parttype='COCKPIT'"
         Dim sqlCom As SqlCommand
         sqlCom = New SqlCommand(cmdText, connection)
@@ -834,8 +832,7 @@ Public Class XtraForm4
     ''' </summary>
     Private Function getPrepare(JISNo As String) As Boolean
 
-        Dim conString As String = connect.ConnectionString
-        Dim connection As SqlConnection = New SqlConnection(conString)
+        Dim connection As SqlConnection = New SqlConnection(connect.ConnectionString)
         Dim cmdText As String = "SELECT prepare_status FROM TB_eDIS_JIS WHERE sheetno=@sheetno and parttype='COCKPIT'"
         Dim sqlCom As SqlCommand
         sqlCom = New SqlCommand(cmdText, connection)
@@ -856,8 +853,7 @@ Public Class XtraForm4
     ''' according to the column's type.
     ''' </summary>
     Private Function getBackSEQ(csn_no As String) As Boolean
-        Dim conString As String = connect.ConnectionString
-        Dim connection As SqlConnection = New SqlConnection(conString)
+        Dim connection As SqlConnection = New SqlConnection(connect.ConnectionString)
         Dim cmdText As String = "SELECT top 100 * FROM TB_eDIS_JIS WHERE csn_no<@csn_no and delivery_status=0 and parttype='COCKPIT'"
 
         Dim sqlCom As SqlCommand
@@ -877,8 +873,7 @@ Public Class XtraForm4
     ''' Checks for pre-staged orders after csn_no. It gates the cascade in txtPartNo_KeyPress.
     ''' </summary>
     Private Function getNextSEQ(csn_no As String) As Boolean
-        Dim conString As String = connect.ConnectionString
-        Dim connection As SqlConnection = New SqlConnection(conString)
+        Dim connection As SqlConnection = New SqlConnection(connect.ConnectionString)
         Dim cmdText As String = "SELECT top 100 * FROM TB_eDIS_JIS WHERE csn_no>@csn_no and prepare_status=1 and parttype='COCKPIT' "
 
         Dim sqlCom As SqlCommand
@@ -904,14 +899,14 @@ Public Class XtraForm4
 
         Try
             Dim mySqlDataReader As SqlDataReader
-            Dim sqlStr As New SqlConnection
-            sqlStr.ConnectionString = connect.ConnectionString
-            sqlStr.Open()
+            Dim conn As New SqlConnection
+            conn.ConnectionString = connect.ConnectionString
+            conn.Open()
             Dim strSql As String = "SELECT carriers,sheetno,pullcode,rackno,startcsn,endcsn,reqarrivetime,partno,partname,delivery_status,date_sys,csn_no FROM TB_eDIS_JIS " & _
                                     " WHERE sheetno= @sheetno and parttype='COCKPIT'"
 
 
-            Dim mySqlCommand As New SqlCommand(strSql, sqlStr)
+            Dim mySqlCommand As New SqlCommand(strSql, conn)
             mySqlCommand.Parameters.AddWithValue("@sheetno", If(Sheetno, ""))
             mySqlDataReader = mySqlCommand.ExecuteReader()
 
@@ -941,7 +936,7 @@ Public Class XtraForm4
 
 
                     mySqlDataReader.Close()
-                    sqlStr.Close()
+                    conn.Close()
                     Return True
                 End While
             Else
@@ -963,12 +958,12 @@ Public Class XtraForm4
 
 
                 mySqlDataReader.Close()
-                sqlStr.Close()
+                conn.Close()
                 Return False
             End If
 
             mySqlDataReader.Close()
-            sqlStr.Close()
+            conn.Close()
 
         Catch ex As Exception
 
@@ -988,14 +983,14 @@ Public Class XtraForm4
 
         Try
             Dim mySqlDataReader As SqlDataReader
-            Dim sqlStr As New SqlConnection
-            sqlStr.ConnectionString = connect.ConnectionString
-            sqlStr.Open()
+            Dim conn As New SqlConnection
+            conn.ConnectionString = connect.ConnectionString
+            conn.Open()
             Dim strSql As String = "SELECT partcode FROM TB_eDIS_MASTER " & _
                                     " WHERE partno= @partno"
 
 
-            Dim mySqlCommand As New SqlCommand(strSql, sqlStr)
+            Dim mySqlCommand As New SqlCommand(strSql, conn)
             mySqlCommand.Parameters.AddWithValue("@partno", If(partno, ""))
             mySqlDataReader = mySqlCommand.ExecuteReader()
 
@@ -1007,7 +1002,7 @@ Public Class XtraForm4
 
 
                     mySqlDataReader.Close()
-                    sqlStr.Close()
+                    conn.Close()
                     Return True
                 End While
             Else
@@ -1015,12 +1010,12 @@ Public Class XtraForm4
                 sPartcode = Nothing
 
                 mySqlDataReader.Close()
-                sqlStr.Close()
+                conn.Close()
                 Return False
             End If
 
             mySqlDataReader.Close()
-            sqlStr.Close()
+            conn.Close()
 
         Catch ex As Exception
 
@@ -1034,14 +1029,14 @@ Public Class XtraForm4
     Private Function getTopOne() As Boolean
         Try
             Dim mySqlDataReader As SqlDataReader
-            Dim sqlStr As New SqlConnection
-            sqlStr.ConnectionString = connect.ConnectionString
-            sqlStr.Open()
+            Dim conn As New SqlConnection
+            conn.ConnectionString = connect.ConnectionString
+            conn.Open()
             Dim strSql As String = "SELECT TOP 1 * FROM TB_eDIS_JIS " & _
                                     " WHERE delivery_status=0 order by csn_no asc"
 
 
-            Dim mySqlCommand As New SqlCommand(strSql, sqlStr)
+            Dim mySqlCommand As New SqlCommand(strSql, conn)
             mySqlDataReader = mySqlCommand.ExecuteReader()
 
             If mySqlDataReader.HasRows Then
@@ -1052,13 +1047,13 @@ Public Class XtraForm4
 
 
                     mySqlDataReader.Close()
-                    sqlStr.Close()
+                    conn.Close()
                     Return True
                 End While
             End If
 
             mySqlDataReader.Close()
-            sqlStr.Close()
+            conn.Close()
             Return False
         Catch ex As Exception
 
@@ -1169,35 +1164,35 @@ Public Class XtraForm4
             DBConnection2.Close()
 
             Dim counter As Integer = 0
-            Dim miscsn_no As Integer
+            Dim expectedCsnNo As Integer
             For Each DBRow3 As DataRow In DBTable3.Rows
 
                 counter += 1
                 If counter = 1 Then
                     ' The first row sets the start; each following row must be exactly one higher
                     ' or the loop stops.
-                    miscsn_no = DBRow3("csn_no")
+                    expectedCsnNo = DBRow3("csn_no")
                 Else
-                    miscsn_no += 1
+                    expectedCsnNo += 1
                 End If
 
 
-                If DBRow3("csn_no") = miscsn_no Then
+                If DBRow3("csn_no") = expectedCsnNo Then
 
 
-                    Dim sqlStrs As SqlConnection
-                    sqlStrs = New SqlConnection
-                    sqlStrs.ConnectionString = connect.ConnectionString
+                    Dim connCascade As SqlConnection
+                    connCascade = New SqlConnection
+                    connCascade.ConnectionString = connect.ConnectionString
 
-                    sqlStrs.Open()
+                    connCascade.Open()
                     Dim stSqlcommands As String = "UPDATE TB_eDIS_JIS SET delivery_status=1,prepare_status=0,delivery_date=GETDATE() " & _
                                                  "WHERE csn_no=@csn_no and parttype='COCKPIT'"
 
-                    Dim sqlCommands As New SqlCommand(stSqlcommands, sqlStrs)
+                    Dim sqlCommands As New SqlCommand(stSqlcommands, connCascade)
                     sqlCommands.Parameters.AddWithValue("@csn_no", CStr(DBRow3("csn_no")))
 
                     sqlCommands.ExecuteNonQuery()
-                    sqlStrs.Close()
+                    connCascade.Close()
 
                 Else
                     Exit For

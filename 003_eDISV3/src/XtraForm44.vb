@@ -13,7 +13,7 @@ Public Class XtraForm44
     Private Sub txtJIS_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtJIS.KeyPress
         With e
             ' Enter runs the search only when the box is not empty.
-            If .KeyChar = Chr(13) Then
+            If .KeyChar = ChrW(Keys.Enter) Then
                 If Me.txtJIS.Text <> "" Then
                     sbSearch.PerformClick()
                 End If
@@ -145,10 +145,8 @@ Public Class XtraForm44
     ''' ExecuteScalar gives the id of the first matching row and it is converted to Boolean: a
     ''' nonzero id gives True, and no row gives Nothing, which converts to False.
     ''' </summary>
-    Private Function getBarcode(Barcode As String) As Boolean
-        Dim connectionString As String
-        connectionString = Connect.ConnectionString
-        Dim conn As New SqlClient.SqlConnection(connectionString)
+    Private Function getBarcode(sheetNo As String) As Boolean
+        Dim conn As New SqlClient.SqlConnection(Connect.ConnectionString)
         Dim sqlQuery As String
         sqlQuery = "SELECT  id,
   delivery_status,
@@ -162,7 +160,7 @@ Public Class XtraForm44
   partcode FROM TB_eDIS_JIS where sheetno=@sheetno and parttype='CONSOLE' and delivery_status=1"
 
         Dim cmd As New SqlClient.SqlCommand(sqlQuery, conn)
-        cmd.Parameters.AddWithValue("@sheetno", Barcode)
+        cmd.Parameters.AddWithValue("@sheetno", sheetNo)
         Dim isRecordExist As Boolean
 
         conn.Open()
@@ -176,7 +174,7 @@ Public Class XtraForm44
     ''' Leaves serialbarcode holding the barcode of the last row read, or Nothing when the sheet has
     ''' no delivered console rows.
     ''' </summary>
-    Public Function GetSerialNumber(ByVal BarCode As String)
+    Public Function GetSerialNumber(ByVal sheetNo As String)
         Try
             Dim myReader As SqlClient.SqlDataReader
             Dim sqlConnection As New SqlClient.SqlConnection()
@@ -195,7 +193,7 @@ Public Class XtraForm44
     barcode,
     partcode FROM TB_eDIS_JIS where sheetno=@sheetno and parttype='CONSOLE' and delivery_status=1"
             sqlCommand = New SqlClient.SqlCommand(sSQL, sqlConnection)
-            sqlCommand.Parameters.AddWithValue("@sheetno", BarCode)
+            sqlCommand.Parameters.AddWithValue("@sheetno", sheetNo)
             myReader = sqlCommand.ExecuteReader
             If myReader.HasRows Then
                 Do While myReader.Read()

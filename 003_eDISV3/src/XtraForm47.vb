@@ -82,10 +82,10 @@ Public Class XtraForm47
             cn.Open()
             Dim sql As String
             sql = "SELECT * FROM TB_MONTH_CODE WHERE  MONTH=@MONTH"
-            Dim da As New SqlCommand(sql, cn)
-            da.Parameters.AddWithValue("@MONTH", MONTH)
+            Dim cmd As New SqlCommand(sql, cn)
+            cmd.Parameters.AddWithValue("@MONTH", MONTH)
             Dim dr As SqlDataReader
-            dr = da.ExecuteReader
+            dr = cmd.ExecuteReader
 
             If dr.HasRows = True Then
 

@@ -256,7 +256,7 @@ Public Class XtraForm51
             ' Row 0 must be the header, with 'PLANT' in F1. Otherwise nothing is written.
             If Me.GridView1.DataRowCount > 0 AndAlso Me.GridView1.GetRowCellValue(0, "F1").ToString.ToUpper = "PLANT" Then
 
-                Dim FindSpaceError As Int16 = 0
+                Dim pullCodeMismatchCount As Int16 = 0
                 ' Checks every data row before any write. One F5 value that is not exactly
                 ' 'JIS-EP' (case-sensitive) stops the whole upload.
                 For jx = 1 To GridView1.RowCount - 1
@@ -264,11 +264,11 @@ Public Class XtraForm51
                     If tempCheckPullCode = "JIS-EP" Then
 
                     Else
-                        FindSpaceError += 1
+                        pullCodeMismatchCount += 1
                     End If
                 Next
 
-                If FindSpaceError <> 0 Then
+                If pullCodeMismatchCount <> 0 Then
                     XtraMessageBox.Show("มี PullCode ไม่ตรงกับ 'JIS-EP' " & vbNewLine & "กรุณาตรวจสอบ")
                     Exit Sub
                 End If
@@ -288,7 +288,7 @@ Public Class XtraForm51
 
 
                 Dim sheetn As String
-                sheetn = Me.ComboBox1.Text.Replace("'", "").ToString.Replace("$", "")
+                sheetn = Me.ComboBox1.Text.Replace("'", "").Replace("$", "")
 
                 ' Starts at 1 to skip the header row. No transaction is used, so rows written
                 ' before an exception stay in the table.
@@ -327,7 +327,7 @@ Public Class XtraForm51
                     ' full name "ABC-123" give "123". Every occurrence is removed, not only a
                     ' leading one. The result is stored in the partname column.
                     Dim TempMasterPartNo2 As String = TempMasterPartNo & "-"
-                    tempPartNo = tempPartFullName.ToString.Replace(TempMasterPartNo2, "")
+                    tempPartNo = tempPartFullName.Replace(TempMasterPartNo2, "")
 
                     Dim SheetNoAvailable As Boolean
                     ' Any error in the lookup counts as "not found", so the row goes to the insert
@@ -440,8 +440,8 @@ Public Class XtraForm51
             conData.ConnectionString = Connect.ConnectionString
             conData.Open()
 
-            Dim stu As String = "select * from TB_eDIS_JIS where  sheetno=@sheetno and partfullname=@partfullname"
-            Dim cmd As SqlCommand = New SqlCommand(stu, conData)
+            Dim sql As String = "select * from TB_eDIS_JIS where  sheetno=@sheetno and partfullname=@partfullname"
+            Dim cmd As SqlCommand = New SqlCommand(sql, conData)
             cmd.Parameters.AddWithValue("@sheetno", If(sheetno, ""))
             cmd.Parameters.AddWithValue("@partfullname", If(partno, ""))
             Dim rd As SqlDataReader
@@ -473,8 +473,8 @@ Public Class XtraForm51
             conData.ConnectionString = Connect.ConnectionString
             conData.Open()
 
-            Dim stu As String = "select * from TB_eDIS_MASTER where  partjis=@partjis"
-            Dim cmd As SqlCommand = New SqlCommand(stu, conData)
+            Dim sql As String = "select * from TB_eDIS_MASTER where  partjis=@partjis"
+            Dim cmd As SqlCommand = New SqlCommand(sql, conData)
             cmd.Parameters.AddWithValue("@partjis", If(partjis, ""))
             Dim rd As SqlDataReader
             rd = cmd.ExecuteReader

@@ -166,9 +166,9 @@ Public Class XtraForm54
                         ' longer.
                         Dim iSerialNo As String = txtPartCode.Text & txtDateCode.Text & iRun.ToString("000")
 
-                        Using SQLInsert As New SqlConnection(ConnectionString)
+                        Using insertConn As New SqlConnection(ConnectionString)
                             Dim CMDInsert As New SqlCommand("INSERT INTO TB_eDIS_FG_SERIAL (partno,partname,parttype,partcode,datecode,runno,serialno,usersys,datesys,create_code) " & vbNewLine & _
-                                            "VALUES(@partno,@partname,@parttype,@partcode,@datecode,@runno,@serialno,'',GETDATE(),@create_code)", SQLInsert)
+                                            "VALUES(@partno,@partname,@parttype,@partcode,@datecode,@runno,@serialno,'',GETDATE(),@create_code)", insertConn)
                             With CMDInsert.Parameters
                                 .AddWithValue("@partno", cboPart.Text)
                                 .AddWithValue("@partname", txtPartname.Text)
@@ -179,7 +179,7 @@ Public Class XtraForm54
                                 .AddWithValue("@serialno", iSerialNo)
                                 .AddWithValue("@create_code", iCreateCode)
                             End With
-                            SQLInsert.Open()
+                            insertConn.Open()
                             CMDInsert.ExecuteNonQuery()
                         End Using
 
@@ -394,8 +394,7 @@ Public Class XtraForm54
         ' digits.
         Dim M_ As String = MonthServer(CInt(Format(DateToDay, "MM")))
         Dim D_ As String = Format(DateToDay, "dd")
-        Dim dCode As String = Y_ & M_ & D_
-        Return dCode
+        Return Y_ & M_ & D_
     End Function
 
     Private Sub cboPart_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboPart.GotFocus
@@ -443,12 +442,12 @@ Public Class XtraForm54
         ' rows whose datesys falls on the date passed in. Style 120 turns datesys into
         ' "yyyy-mm-dd", so the date must be passed in that exact form. ISNULL gives 0 when there
         ' is no row yet, so the first serial of the day gets run 1.
-        Dim SQLCmd As String = "SELECT ISNULL(MAX(runno),0) FROM TB_eDIS_FG_SERIAL WHERE partno=@partno AND CONVERT (VARCHAR(10),datesys, 120) = @datetoday"
+        Dim sql As String = "SELECT ISNULL(MAX(runno),0) FROM TB_eDIS_FG_SERIAL WHERE partno=@partno AND CONVERT (VARCHAR(10),datesys, 120) = @datetoday"
         Using SQLConnect As New SqlConnection(ConnectionString)
             Dim CMD As New SqlCommand
             With CMD
                 .Connection = SQLConnect
-                .CommandText = SQLCmd
+                .CommandText = sql
                 .Parameters.AddWithValue("@partno", PartNo)
                 .Parameters.AddWithValue("@datetoday", DateToDay)
             End With

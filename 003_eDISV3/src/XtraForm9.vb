@@ -132,7 +132,7 @@ Public Class XtraForm9
         Next
 
     End Sub
-    Private Function getBarcode(Barcode As String) As Boolean
+    Private Function getBarcode(sheetNo As String) As Boolean
         Dim strsql As String
         Dim Connection As SqlConnection = New SqlConnection(Connect.ConnectionString)
         strsql = "SELECT  id,
@@ -146,7 +146,7 @@ Public Class XtraForm9
   barcode,
   partcode FROM TB_eDIS_JIS where sheetno=@sheetno and parttype='COCKPIT' and delivery_status=1"
         Dim sqlCommand As SqlCommand = New SqlCommand(strsql, Connection)
-        sqlCommand.Parameters.AddWithValue("@sheetno", Barcode)
+        sqlCommand.Parameters.AddWithValue("@sheetno", sheetNo)
         Connection.Open()
         ' ExecuteScalar reads only the first column (id) of the first row. An id of 0 therefore
         ' also yields False.
@@ -159,7 +159,7 @@ Public Class XtraForm9
     ''' Keeps the barcode of the last matching delivered row in serialbarcode, or Nothing when none
     ''' match. Exceptions are ignored.
     ''' </summary>
-    Function GetSerialNumber(ByVal BarCode As String)
+    Function GetSerialNumber(ByVal sheetNo As String)
         Try
             Dim reader As SqlDataReader
             Dim connection As New SqlConnection()
@@ -176,7 +176,7 @@ Public Class XtraForm9
     barcode,
     partcode FROM TB_eDIS_JIS where sheetno=@sheetno and parttype='COCKPIT' and delivery_status=1"
             Dim command As SqlCommand = New SqlCommand(query, connection)
-            command.Parameters.AddWithValue("@sheetno", BarCode)
+            command.Parameters.AddWithValue("@sheetno", sheetNo)
             reader = command.ExecuteReader()
             If reader.HasRows Then
                 While (reader.Read())

@@ -57,8 +57,7 @@ Public Class frmSetting
         builder.PersistSecurityInfo = True
         builder.UserID = User
         builder.Password = Pass
-        Dim connect As String = builder.ConnectionString
-        Dim MyConn As SqlConnection = New SqlConnection(connect)
+        Dim MyConn As SqlConnection = New SqlConnection(builder.ConnectionString)
         Try
             ' Only checks that a connection can be opened; any failure is shown to the user and
             ' not rethrown.
@@ -84,10 +83,9 @@ Public Class frmSetting
         ' Value is in seconds, so the saved connection string waits up to three minutes to
         ' connect.
         builder.ConnectTimeout = 180
-        Dim connect As String = builder.ConnectionString
         ' The full connection string is stored alongside the separate fields, which are stored
         ' trimmed.
-        My.Settings.iConnect = connect
+        My.Settings.iConnect = builder.ConnectionString
         My.Settings.iDB = DBName.Trim
         My.Settings.iIP = IP.Trim
         My.Settings.iUser = User.Trim
