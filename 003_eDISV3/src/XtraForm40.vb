@@ -244,7 +244,7 @@ Public Class XtraForm40
             GridView1.Appearance.FooterPanel.Font = New Font("宋体", Convert.ToSingle(Me.txtFont.Text))
             GridView1.Appearance.GroupFooter.Font = New Font("宋体", Convert.ToSingle(Me.txtFont.Text))
             GridView1.BestFitColumns()
-            GridView1.Columns("bgcolor").Width = "50"
+            GridView1.Columns("bgcolor").Width = 50
 
             ' Saved only after all four fonts were built, so a value that fails to convert is
             ' never stored.

@@ -463,7 +463,7 @@ Public Class XtraForm43
             GridView1.Appearance.FooterPanel.Font = New System.Drawing.Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView1.Appearance.GroupFooter.Font = New System.Drawing.Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView1.BestFitColumns()
-            GridView1.Columns("bgcolor").Width = "50"
+            GridView1.Columns("bgcolor").Width = 50
 
             ' Settings are saved only after every font is built. A size that fails
             ' Convert.ToSingle throws first and is never persisted.
@@ -501,7 +501,7 @@ Public Class XtraForm43
                 GridView1.Appearance.FooterPanel.Font = New System.Drawing.Font("宋体", Convert.ToSingle(txtFont.Text))
                 GridView1.Appearance.GroupFooter.Font = New System.Drawing.Font("宋体", Convert.ToSingle(txtFont.Text))
                 GridView1.BestFitColumns()
-                GridView1.Columns("bgcolor").Width = "50"
+                GridView1.Columns("bgcolor").Width = 50
 
                 ' Same rule as sbFont: the size is saved only after all fonts are built from it.
                 My.Settings.myFontSize_4 = txtFont.Text

@@ -592,8 +592,8 @@ Public Class XtraForm7
         GridView3.Columns("id").Visible = False
         GridView3.Columns("delivery_status").Visible = False
         GridView3.Columns("reqarrivetime").Visible = False
-        GridView3.Columns("bgcolor").Width = "50"
-        GridView3.Columns("delivery_status").Width = "50"
+        GridView3.Columns("bgcolor").Width = 50
+        GridView3.Columns("delivery_status").Width = 50
         GridView3.Columns("csn_no").Visible = False
         For i As Integer = 0 To GridView3.Columns.Count - 1
             GridView3.Columns(i).OptionsFilter.FilterPopupMode = DevExpress.XtraGrid.Columns.FilterPopupMode.CheckedList
@@ -634,7 +634,7 @@ Public Class XtraForm7
             GridView3.Appearance.FooterPanel.Font = New Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView3.Appearance.GroupFooter.Font = New Font("宋体", Convert.ToSingle(txtFont.Text))
             GridView3.BestFitColumns()
-            GridView3.Columns("bgcolor").Width = "50"
+            GridView3.Columns("bgcolor").Width = 50
 
             GridView2.OptionsView.ShowIndicator = False
             GridView2.Appearance.Row.Font = New Font("宋体", Convert.ToSingle(txtFont.Text))

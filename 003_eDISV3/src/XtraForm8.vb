@@ -355,7 +355,7 @@ Public Class XtraForm8
         GridView1.BestFitColumns()
         ' The footer shows a row count on the first column.
         GridView1.Columns.Item(0).SummaryItem.SummaryType = DevExpress.Data.SummaryItemType.Count
-        GridView1.Columns.Item("bgcolor").Width = "50"
+        GridView1.Columns.Item("bgcolor").Width = 50
         ' csn_no is hidden but still read by the sequence check after a search.
         GridView1.Columns("csn_no").Visible = False
 
@@ -382,7 +382,7 @@ Public Class XtraForm8
             GridView1.Appearance.FooterPanel.Font = New Font("宋体", Convert.ToSingle(mFont))
             GridView1.Appearance.GroupFooter.Font = New Font("宋体", Convert.ToSingle(mFont))
             GridView1.BestFitColumns()
-            GridView1.Columns.Item("bgcolor").Width = "50"
+            GridView1.Columns.Item("bgcolor").Width = 50
             ' The size is saved only after it has been applied. Invalid text throws before this
             ' line and nothing is stored.
             My.Settings.myFontSize_8 = txtFont.Text
