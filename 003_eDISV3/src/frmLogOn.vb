@@ -130,7 +130,7 @@ Public Class frmLogOn
     End Function
 
     Private  Sub TextEdit1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextEdit1.KeyPress
-        ' 13 is the Enter key, which moves focus to the password box.
+        ' Enter moves focus to the password box.
         If Asc(e.KeyChar) = Keys.Enter Then
             TextEdit2.Focus()
         End If
