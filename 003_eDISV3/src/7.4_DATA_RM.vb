@@ -25,6 +25,7 @@ Public Class XtraForm28
 
         Dim sqlConn As New SqlConnection(Connect.ConnectionString)
         sqlConn.Open()
+        Try
 
         ' The CONVERT with style 120 turns date_created into a 'yyyy-mm-dd' string, so the time is
         ' dropped and both bounds are inclusive whole days. A record created late on the end day
@@ -34,7 +35,9 @@ Public Class XtraForm28
         Dim ds As DataSet = New DataSet
         adapter.Fill(ds)
         GridControl1.DataSource = ds.Tables(0)
-        sqlConn.Close()
+        Finally
+            sqlConn.Close()
+        End Try
         GridView1.BestFitColumns()
         ' The count summary goes on the first column, so the footer shows the row count even when
         ' no rows match.
