@@ -32,8 +32,8 @@ Module Connect
         Dim form As PrintPreviewFormEx = CType(sender, PrintPreviewFormEx)
     End Sub
     ''' <summary>
-    ''' Runs one non-query statement. Any exception is caught and only closes the connection, so a
-    ''' failed statement is not reported to the caller. There is no Return, so the result is always
+    ''' Runs one non-query statement. Any exception closes the connection and is then passed on to
+    ''' the caller. There is no Return, so the result is always
     ''' Nothing.
     ''' </summary>
     Public Function cmdSQLExecute(ByVal sql As String)
@@ -51,6 +51,7 @@ Module Connect
 
         Catch ex As Exception
             c.Close()
+            Throw
         End Try
     End Function
     ''' <summary>
@@ -68,13 +69,13 @@ Module Connect
                 If Not view.IsMasterRow(i) Then
                     Exit For
                 End If
-                view.SetMasterRowExpanded(i, False)
                 ' If no detail view exists for the row, TypeOf yields False and no recursion
                 ' happens.
                 Dim detailView As DevExpress.XtraGrid.Views.Base.BaseView = view.GetDetailView(i, 0)
                 If TypeOf detailView Is DevExpress.XtraGrid.Views.Grid.GridView Then
                     ViewCollapseAll(CType(detailView, DevExpress.XtraGrid.Views.Grid.GridView))
                 End If
+                view.SetMasterRowExpanded(i, False)
             Next
         Finally
             view.EndUpdate()
