@@ -31,6 +31,7 @@ Public Class XtraForm11
       orders = "DESC"
     End If
     Dim sqlConn As New SqlConnection(ConnectionString)
+    Try
     sqlConn.Open()
     Dim strSelect As String
     ' Index 0 is the first list item and selects the query with no part type filter. Load sets
@@ -53,7 +54,12 @@ Public Class XtraForm11
     Dim ds As New DataSet
     DA.Fill(ds)
     GridControl1.DataSource = ds.Tables(0)
-    sqlConn.Close()
+    Catch ex As Exception
+      XtraMessageBox.Show(ex.Message, "Error!")
+      Exit Sub
+    Finally
+      sqlConn.Close()
+    End Try
     GridView1.BestFitColumns()
     ' The grid builds its columns from the new DataSource, so the count summary is attached to
     ' whatever column comes first in the result.
@@ -255,8 +261,8 @@ Public Class XtraForm11
     Try
       Dim View As GridView = TryCast(sender, GridView)
       ' Both focus events fill the same boxes. With no row focused, GetRowCellValue returns
-      ' Nothing and ToString throws. The empty Catch then leaves the boxes holding their previous
-      ' values.
+      ' Nothing and ToString throws. The empty Catch here then leaves the boxes holding their
+      ' previous values.
       Dim id As String = CType(View.GetRowCellValue(GridView1.FocusedRowHandle, "id"), String)
       Dim serial As String = (View.GetRowCellValue(GridView1.FocusedRowHandle, "serialno")).ToString
       Dim remark As String = (View.GetRowCellValue(GridView1.FocusedRowHandle, "remark")).ToString
@@ -315,7 +321,9 @@ Public Class XtraForm11
       txtSN.Text = serial
       txtRemark.Text = remark
     Catch ex As Exception
-
+      txtID.Text = Nothing
+      txtSN.Text = Nothing
+      txtRemark.Text = Nothing
     End Try
   End Sub
 End Class
