@@ -34,7 +34,7 @@ Public Class XtraForm12
         ' the selected text.
         If ComboBoxEdit2.SelectedIndex = 0 Then
             ' This WHERE clause must match the details query below. Every detail row needs a
-            ' summary row with the same partno, or adding the relation fails.
+            ' summary row with the same partno, or it has no master row to appear under.
             summarySql = "
         SELECT a.parttype, b.model, a.partno, COUNT(a.partno) AS qty
         FROM TB_eDIS_FGSTOCK a
@@ -84,9 +84,9 @@ Public Class XtraForm12
 
         ds.Tables.Add(dtmain)
         ds.Tables.Add(dtdetail)
-        ' The relation makes partno unique in the summary table. If a part number appears under
-        ' two types or models, it appears in more than one summary row and this call throws.
-        ds.Relations.Add("Detail", ds.Tables("summary").Columns("partno"), ds.Tables("detail").Columns("partno"))
+        ' The relation adds no constraints, so a part number that appears under two types or
+        ' models, and so in more than one summary row, does not make this call throw.
+        ds.Relations.Add("Detail", ds.Tables("summary").Columns("partno"), ds.Tables("detail").Columns("partno"), False)
         GridControl1.DataSource = ds
         GridControl1.DataMember = "summary"
 
@@ -197,8 +197,11 @@ Public Class XtraForm12
         da.SelectCommand = New SqlCommand(cmd, con)
         ' A null combo text is sent as an empty string, so the parameter always holds a string.
         da.SelectCommand.Parameters.AddWithValue("@parttype", If(parttype, ""))
-        da.Fill(dt)
-        CloseSQL()
+        Try
+            da.Fill(dt)
+        Finally
+            CloseSQL()
+        End Try
         Return dt
     End Function
 

@@ -162,6 +162,9 @@ Public Class WarehouseTests
         Assert.Equal({"11-S78A", "11-S78B"}, Column(detail, "serialno"))
         Program.Run(Sub() form.SimpleButton2.PerformClick())
         Assert.False(Program.Run(Function() form.GridView1.GetMasterRowExpanded(row)))
+        AddFgStock("11-S78D", "11-P78", "COCKPIT")
+        Program.Run(Sub() form.sbSearch.PerformClick())
+        Assert.Equal(2, Column(form.GridView1, "partno").Where(Function(p) p = "11-P78").Count())
     End Sub
 
     <Fact>
