@@ -36,7 +36,7 @@ Public Class XtraForm14
         If frmMain.sShowFooter.Checked = True Then
             GridView1.OptionsView.ShowFooter = True
         Else
-            GridView1.OptionsView.ShowFooter = True
+            GridView1.OptionsView.ShowFooter = False
         End If
 
         ' Save and Delete are enabled only for this exact, case-sensitive caption. The check runs
@@ -91,13 +91,16 @@ Public Class XtraForm14
         Dim sqlCommand1 As New SqlClient.SqlCommand
         Dim myReader As SqlClient.SqlDataReader
         sqlConnection1.Open()
+        Try
         Dim str As String = "SELECT * FROM TB_eDIS_MASTER  ORDER BY ID ASC"
         Dim DA As New SqlClient.SqlDataAdapter(str, sqlConnection1)
         Dim dt As New DataSet
         DA.Fill(dt)
 
         GridControl1.DataSource = dt.Tables(0)
+        Finally
         sqlConnection1.Close()
+        End Try
 
         GridView1.Columns(0).SummaryItem.SummaryType = DevExpress.Data.SummaryItemType.Count
         GridView1.BestFitColumns()
@@ -132,7 +135,7 @@ Public Class XtraForm14
         GridView1.Columns("date_created").Caption = "Date Created"
         GridView1.Columns("date_created").DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         GridView1.Columns("date_created").DisplayFormat.FormatString = "dd-MMM-yyyy HH:mm:ss"
-        GridView1.Columns("user_edited").Caption = "User Created"
+        GridView1.Columns("user_edited").Caption = "User Edited"
         GridView1.Columns("parttype").Caption = "Part Type"
         GridView1.Columns("date_edited").Caption = "Date Edited"
         GridView1.Columns("fontcolor").Caption = "Font Color"
@@ -236,13 +239,15 @@ Public Class XtraForm14
     End Sub
 
     Private Sub RepositoryItemComboBox1_DrawItem(sender As Object, e As DevExpress.XtraEditors.ListBoxDrawItemEventArgs) Handles RepositoryItemComboBox1.DrawItem
-        Dim bmp As New Bitmap(16, 12)
-        Dim gr As Graphics = Graphics.FromImage(bmp)
+        Using bmp As New Bitmap(16, 12)
+        Using gr As Graphics = Graphics.FromImage(bmp)
         gr.Clear(Color.FromName(e.Item.ToString))
         gr.DrawRectangle(Pens.Black, New Rectangle(1, 1, 14, 10))
         ' The swatch is drawn at a fixed x of 100 in every item, inside a black 14x10 frame on a
         ' 16x12 bitmap.
         e.Graphics.DrawImage(bmp, New Point(100, e.Bounds.Y + 3))
+        End Using
+        End Using
         ' when focused draw only background gradient & vertical text
         If e.State = DrawItemState.Selected Then
             Using brush As New Drawing2D.LinearGradientBrush(e.Bounds, Color.AntiqueWhite, Color.Transparent, Drawing2D.LinearGradientMode.Horizontal)
@@ -260,7 +265,7 @@ Public Class XtraForm14
     Private Function getColumnName(ByVal name As String) As String
         Try
             Dim myReader As SqlDataReader
-            Dim myConnection As New SqlConnection
+            Using myConnection As New SqlConnection
             myConnection.ConnectionString = Connect.ConnectionString
             myConnection.Open()
 
@@ -284,8 +289,9 @@ Public Class XtraForm14
             myReader.Close()
             'CommandConnection variable is opened, we will close it .
             myConnection.Close()
+            End Using
         Catch ex As Exception
-            Return False
+            Return ""
         End Try
     End Function
 
