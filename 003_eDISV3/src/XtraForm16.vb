@@ -97,9 +97,9 @@ Public Class XtraForm16
     ''' CStr(False) when the lookup throws.
     ''' </summary>
     Private Function getColumnName(ByVal name As String) As String
+        Dim dr As SqlDataReader = Nothing
+        Dim cn As New SqlConnection
         Try
-            Dim dr As SqlDataReader
-            Dim cn As New SqlConnection
             cn.ConnectionString = Connect.ConnectionString
             cn.Open()
             Dim sql As String = "select * from TB_eDIS_COMPONENT where columnid=@columnid"
@@ -122,6 +122,9 @@ Public Class XtraForm16
             cn.Close()
         Catch ex As Exception
             Return CStr(False)
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cn.Close()
         End Try
     End Function
     Private Sub GridView1_RowCellStyle(sender As Object, e As RowCellStyleEventArgs) Handles GridView1.RowCellStyle
@@ -246,6 +249,7 @@ Public Class XtraForm16
             My.Settings.myRefresh_16 = CStr(1)
             My.Settings.Save()
             Dim con As New SqlConnection(Connect.ConnectionString)
+            Try
             con.Open()
             ' Pending orders are COCKPIT rows with status_fgstock = 0, in id order.
             Dim sql As String = "SELECT *" & vbCrLf &
@@ -263,6 +267,11 @@ Public Class XtraForm16
             con.Close()
             ' Captions, visibility and widths are applied again after each load.
             SettingGridview()
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            Finally
+                con.Close()
+            End Try
         Else
             lbCount.Text = CStr(0)
             Timer1.Enabled = False
@@ -290,6 +299,7 @@ Public Class XtraForm16
                 ' data.
                 lbCount.Text = CStr(0)
                 Dim con As New SqlConnection(Connect.ConnectionString)
+                Try
                 con.Open()
                 Dim sql As String = "SELECT *" & vbCrLf &
                     "FROM" & vbCrLf &
@@ -305,6 +315,9 @@ Public Class XtraForm16
                 GridControl1.DataSource = ds.Tables(0)
                 con.Close()
                 SettingGridview()
+                Finally
+                    con.Close()
+                End Try
             End If
 
         Catch ex As Exception
