@@ -17,9 +17,9 @@ Public Class XtraForm17
     ''' </summary>
     Private Function getColumnName(ByVal name As String) As String
         Dim _name As String
+        Dim sqlConn As New SqlClient.SqlConnection
         Try
             Dim drco As SqlClient.SqlDataReader
-            Dim sqlConn As New SqlClient.SqlConnection
             sqlConn.ConnectionString = ConnectionString
             sqlConn.Open()
             Dim sqlquery As String = "select * from TB_eDIS_COMPONENT where columnid=@columnid"
@@ -38,7 +38,9 @@ Public Class XtraForm17
             drco.Close()
             sqlConn.Close()
         Catch ex As Exception
-            _name = False
+            Throw
+        Finally
+            sqlConn.Close()
         End Try
 
         Return _name
@@ -78,7 +80,11 @@ Public Class XtraForm17
             sqlda.SelectCommand.Parameters.AddWithValue("@datefrom", Format(Me.DateEdit1.DateTime, "yyyy-MM-dd"))
             sqlda.SelectCommand.Parameters.AddWithValue("@dateto", Format(Me.DateEdit2.DateTime, "yyyy-MM-dd"))
             Dim dts As New DataSet
-            sqlda.Fill(dts)
+            Try
+                sqlda.Fill(dts)
+            Finally
+                sqlCon.Close()
+            End Try
             GridControl1.DataSource = dts.Tables(0)
             sqlCon.Close()
             GridView1.BestFitColumns()
