@@ -57,6 +57,7 @@ Public Class XtraForm19
             End If
 
             Dim cnect As New SqlConnection(ConnectionString)
+            Try
             cnect.Open()
             ' The chosen date column is cut to its first 10 characters of style 120 (yyyy-mm-dd),
             ' so the time part is ignored and both end days count in full. A row stamped 17:40 on
@@ -70,7 +71,9 @@ Public Class XtraForm19
             Dim ds As New DataSet
             da.Fill(ds)
             GridControl1.DataSource = ds.Tables(0)
+            Finally
             cnect.Close()
+            End Try
 
             '-------- best fit column ---------------
             GridView1.BestFitColumns()
