@@ -109,7 +109,7 @@ Public Class XtraForm21
         GridControl1.DataSource = table
 
 
-        Dim conn As New SqlConnection(Connect.ConnectionString)
+        Using conn As New SqlConnection(Connect.ConnectionString)
 
         conn.Open()
 
@@ -133,13 +133,12 @@ where CONVERT(VARCHAR(10), B.date_sys, 120) ='" & Format(DateEdit1.DateTime, "yy
 group by D.model,B.partno,B.parttype,CONVERT(VARCHAR(10), B.date_sys, 120)) order by c.model,a.partno asc"
 
         Else
-            ' Only the JIS half is filtered by @parttype; parts from the plan half are listed
-            ' whatever their type.
+            ' Both halves are filtered by @parttype.
             selectSQL = "
 (SELECT C.model,A.[partno] as 'partno',C.parttype,CONVERT(VARCHAR(10), A.orderdate1, 120) as dateorder FROM TB_eDIS_ORDER_PLAN   A 
  LEFT JOIN tb_EDIS_MASTER C ON A.partno=C.partno
 
- where CONVERT(VARCHAR(10),A.orderdate1 , 120) ='" & Format(DateEdit1.DateTime, "yyyy-MM-dd") & "'
+ where C.parttype=@parttype and CONVERT(VARCHAR(10),A.orderdate1 , 120) ='" & Format(DateEdit1.DateTime, "yyyy-MM-dd") & "'
   group by C.model,A.partno,C.parttype,CONVERT(VARCHAR(10),A.orderdate1 , 120)
 UNION 
 SELECT D.[model],B.[partno],B.parttype,CONVERT(VARCHAR(10), B.date_sys, 120) FROM TB_eDIS_JIS B  
@@ -195,6 +194,7 @@ group by D.model,B.partno,B.parttype,CONVERT(VARCHAR(10), B.date_sys, 120)) orde
         SettingGridview()
         'เปลี่ยนขนาดความกว้างของขนาดตัวหนังชือ
         GridView1.BestFitColumns()
+        End Using
     End Sub
 
     'Function getPlanOrder

@@ -138,6 +138,8 @@ Public Class ReportTests
     <Fact>
     Public Sub ComparesPlanJisDeliveryAndStockOfTheDay()
         AddSummaryRows()
+        Db.Execute("INSERT INTO TB_eDIS_MASTER (partno,model,parttype) VALUES ('6-P25C','M625','CONSOLE')")
+        Db.Execute("INSERT INTO TB_eDIS_ORDER_PLAN (partno,orderdate1,qty) VALUES ('6-P25C','2006-06-25',1)")
         Dim form = Summary(New Date(2006, 6, 25), 0)
         Assert.Equal({"COCKPIT", "M625", "6-P25A", "15", "3", "2", "2", "1", "12", "-11"}, SummaryRow(form, "6-P25A"))
         Assert.Equal({"CONSOLE", "", "6-P25B", "0", "1", "1", "1", "0", "-1", "2"}, SummaryRow(form, "6-P25B"))
@@ -145,13 +147,14 @@ Public Class ReportTests
         Assert.Equal(Color.Red, CellColor(form.GridView1, row, "CDA"))
         Assert.Equal(Color.Green, CellColor(form.GridView1, Column(form.GridView1, "part").IndexOf("6-P25B"), "CDA"))
         Assert.Equal("2006-06-25", Program.Run(Function() form.GridView1.ViewCaption))
-        ' The type filters the JIS half only: the planned part stays, the other type's JIS part goes.
+        ' The type filters both halves: the other type's JIS part and planned part go.
         Program.Run(Sub()
                         form.ComboBoxEdit2.SelectedIndex = 1
                         form.sbSearch.PerformClick()
                     End Sub)
         Assert.NotNull(SummaryRow(form, "6-P25A"))
         Assert.Null(SummaryRow(form, "6-P25B"))
+        Assert.Null(SummaryRow(form, "6-P25C"))
         Program.Run(Sub() form.ComboBoxEdit2.SelectedIndex = 0)
     End Sub
 
