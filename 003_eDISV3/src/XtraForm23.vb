@@ -41,6 +41,7 @@ Public Class XtraForm23
 
         adapter.FillSchema(ds, SchemaType.Source, "TB_SEQ")
         adapter.Fill(ds, "TB_SEQ")
+        _con.Close()
         table = ds.Tables("TB_SEQ")
         Dim dr2 As DataRow
 
@@ -152,6 +153,7 @@ Public Class XtraForm23
 
         adapter.FillSchema(ds2, SchemaType.Source, "TB_SEQ")
         adapter.Fill(ds2, "TB_SEQ")
+        _con.Close()
         Dim table2 As DataTable = ds2.Tables("TB_SEQ")
 
         Dim dr2 As DataRow
@@ -206,8 +208,12 @@ Public Class XtraForm23
         Dim objCmd As New SqlCommand(objStr, objConnect)
         objCmd.Parameters.AddWithValue("@part_fg", If(part_fg, String.Empty))
         objConnect.Open()
-        Dim _result As Object = objCmd.ExecuteScalar()
-        objConnect.Close()
+        Dim _result As Object = Nothing
+        Try
+            _result = objCmd.ExecuteScalar()
+        Finally
+            objConnect.Close()
+        End Try
 
         Return CInt(_result)
     End Function
@@ -232,9 +238,9 @@ Public Class XtraForm23
     ''' </summary>
     Public Function getFGComponent(ByVal part_fg As String, ByVal part_component As String) As Boolean
 
+        Dim Reader As SqlDataReader = Nothing
+        Dim Connection As New SqlConnection
         Try
-            Dim Reader As SqlDataReader
-            Dim Connection As New SqlConnection
             Connection.ConnectionString = Connect.ConnectionString
             Connection.Open()
             Dim StrSql As String = "select qty,chkdup from TB_eDIS_BOMLIST where  part_fg=@part_fg and part_component=@part_component"
@@ -264,6 +270,8 @@ Public Class XtraForm23
             Reader.Close()
             Connection.Close()
         Catch ex As Exception
+            If Reader IsNot Nothing Then Reader.Close()
+            Connection.Close()
             XtraMessageBox.Show(ex.Message.ToString)
 
         End Try
@@ -356,6 +364,7 @@ Public Class XtraForm23
                 Dim DS1 As New DataSet
                 Dim SQL1 As String = ""
                 cnn1.ConnectionString = Connect.ConnectionString
+                Try
                 If [check] = True Then
 
                     ' Inserts when no link exists yet and updates when one does. The call also
@@ -403,6 +412,9 @@ Public Class XtraForm23
                     CMD.ExecuteNonQuery()
                     cnn1.Close()
                 End If
+                Finally
+                    cnn1.Close()
+                End Try
 
 
             Next
@@ -449,6 +461,7 @@ Public Class XtraForm23
 
             adapter.FillSchema(ds, SchemaType.Source, "TB_SEQ")
             adapter.Fill(ds, "TB_SEQ")
+            _con.Close()
             table = ds.Tables("TB_SEQ")
             Dim dr2 As DataRow
 
@@ -514,7 +527,8 @@ Public Class XtraForm23
             End Try
 
         Catch ex As Exception
-
+            GridControl1.DataSource = Nothing
+            XtraMessageBox.Show(ex.Message.ToString())
         End Try
 
     End Sub
