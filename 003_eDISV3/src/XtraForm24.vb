@@ -40,7 +40,7 @@ Public Class XtraForm24
                 ' the message box reports.
                 Dim sSQL As String = "SELECT  (select location from TB_eDIS_MASTER_COMPONENT d where b.part_component=d.partno) as location,
  
-  CONVERT(VARCHAR(10), a.date_created, 120) as date_created ,
+  CONVERT(DATETIME, CONVERT(VARCHAR(10), a.date_created, 120), 120) as date_created ,
   Count(a.partno) AS Qty,b.part_component,b.qty as 'Qty Component',( Count(a.partno)*b.qty) as 'usage'
 FROM
   TB_eDIS_FGSTOCK a  LEFT OUTER JOIN TB_eDIS_BOMLIST  b ON a.partno=b.part_fg 
@@ -86,7 +86,7 @@ GROUP BY
                 ' shows its own rows.
                 Dim sSQL As String = "SELECT  (select model from TB_eDIS_MASTER c where a.partno=c.partno) as model,(select location from TB_eDIS_MASTER_COMPONENT d where b.part_component=d.partno) as location,
   a.partno,
-  CONVERT(VARCHAR(10), a.date_created, 120) as date_created ,
+  CONVERT(DATETIME, CONVERT(VARCHAR(10), a.date_created, 120), 120) as date_created ,
   Count(a.partno) AS Qty,b.part_component,b.qty as 'Qty Component',( Count(a.partno)*b.qty) as 'usage'
 FROM
   TB_eDIS_FGSTOCK a  LEFT OUTER JOIN TB_eDIS_BOMLIST  b ON a.partno=b.part_fg 

@@ -251,7 +251,7 @@ Public Class PlanningTests
         Next
         Program.OpenMenu(Function(m) m.NavBarItem75)
         Dim form = Program.Forms.XtraForm24
-        Dim today = Day(0)
+        Dim today = Date.Today.ToString("dd-MMM-yyyy")
         Search(form.RadioGroup1, form.sbSearch, True)
         Dim row = PivotRow(form.PivotGridControl1, "12-C92")
         Assert.Equal({"L92", "6"}, {row("Location"), row(today)})

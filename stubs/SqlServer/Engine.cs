@@ -145,12 +145,12 @@ sealed class Engine : IDisposable
 
     static string NormDate(string s) => ParseDate(s) is DateTime d ? d.ToString(Canon, Inv) : s;
 
-    /// <summary>CONVERT(type, value[, style]) for the character types; style 120/121 formats a date.</summary>
+    /// <summary>CONVERT(type, value[, style]) for the character types, where style 120/121 formats a date, and to a date.</summary>
     static object Convert(string type, object v, object style)
     {
         if (v is null or DBNull) return null;
         var t = type.ToUpperInvariant();
-        if (!t.Contains("CHAR")) return v;
+        if (!t.Contains("CHAR")) return t.Contains("DATE") && v is string text && ParseDate(text) is DateTime date ? date.ToString(Canon, Inv) : v;
         int len = int.TryParse(Regex.Match(t, @"\d+").Value, out var n) ? n : 30;
         var s = v is string str && style is long st && (st == 120 || st == 121) && ParseDate(str) is DateTime d
             ? d.ToString(st == 121 ? Canon : "yyyy-MM-dd HH:mm:ss", Inv)
