@@ -144,7 +144,7 @@ Public Class XtraForm25
         End Try
     End Sub
 
-    Private Sub pivotGridControl1_CustomDrawFieldHeader(ByVal sender As Object, ByVal e As PivotCustomDrawFieldHeaderEventArgs)
+    Private Sub pivotGridControl1_CustomDrawFieldHeader(ByVal sender As Object, ByVal e As PivotCustomDrawFieldHeaderEventArgs) Handles PivotGridControl1.CustomDrawFieldHeader
         ' Setting Font also turns on UseFont, so each data-field header is changed only once.
         If e.Info.Caption = PivotGridControl1.OptionsDataField.Caption AndAlso Not e.Field.Appearance.Header.Options.UseFont Then
             e.Field.Appearance.Header.Font = New System.Drawing.Font(System.Drawing.FontFamily.GenericSerif, 24)

@@ -135,6 +135,8 @@ namespace DevExpress.XtraPivotGrid
         public PivotGridOptionsDataField OptionsDataField { get; } = new PivotGridOptionsDataField();
         public PivotGridAppearances Appearance { get; } = new PivotGridAppearances();
         public event EventHandler<PivotCustomAppearanceEventArgs> CustomAppearance;
+        /// <summary>Raised for each field header shown; a header font set here is used for its column.</summary>
+        public event EventHandler<PivotCustomDrawFieldHeaderEventArgs> CustomDrawFieldHeader;
 
         public void BeginInit() { }
         public void EndInit() { }
@@ -210,7 +212,7 @@ namespace DevExpress.XtraPivotGrid
             if (OptionsView.ShowRowGrandTotals && rowFields.Count > 0 && records.Count > 0)
                 AddRow(rowFields.Select((f, i) => (object)(i == 0 ? "Grand Total" : "")).ToArray(),
                        ck => ck == null ? records : byCol.TryGetValue(ck, out var items) ? items : null);
-            Show(styles);
+            Show(styles, rowFields.Concat(columns.Select(c => c.data)).ToList());
         }
 
         static object Summarise(IEnumerable<object> values, PivotSummaryType type)
@@ -227,12 +229,17 @@ namespace DevExpress.XtraPivotGrid
             }
         }
 
-        void Show(List<(int row, int col, AppearanceObject a)> styles)
+        void Show(List<(int row, int col, AppearanceObject a)> styles, List<PivotGridField> headerFields)
         {
             Rows.Clear();
             Columns.Clear();
             foreach (var h in table.Headers) Columns.Add(new DataGridViewTextBoxColumn { HeaderText = h, SortMode = DataGridViewColumnSortMode.NotSortable });
             if (Columns.Count == 0) return;
+            for (int i = 0; i < headerFields.Count; i++)
+            {
+                CustomDrawFieldHeader?.Invoke(this, new PivotCustomDrawFieldHeaderEventArgs(headerFields[i]));
+                if (headerFields[i].Appearance.Header.Font != null) Columns[i].HeaderCell.Style.Font = headerFields[i].Appearance.Header.Font;
+            }
             foreach (var r in table.Rows) Rows.Add(r.Select(v => v is DateTime d ? (object)d.ToString() : v).ToArray());
             foreach (var (row, col, a) in styles)
             {
