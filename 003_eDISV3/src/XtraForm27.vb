@@ -128,15 +128,7 @@ Public Class XtraForm27
                     tBoxno = splitbarcode(4)
                     tKD = splitbarcode(5)
 
-                    id += 1
-                    table.Rows.Add(id, tLocation, tPartno, tBoxcode, tQty, tBoxno, tKD, txtSN.Text, Date.Now)
-
-                    ' Column 0 is "id", so the newest scan sorts to the top.
-                    GridView1.Columns(0).SortOrder = DevExpress.Data.ColumnSortOrder.Descending
-
-                    GridView1.BestFitColumns()
-
-                    Dim conn As New SqlConnection
+                    Using conn As New SqlConnection
                     Dim cmd As New SqlCommand
                     Dim da As New SqlDataAdapter
                     Dim ds As New DataSet
@@ -159,6 +151,15 @@ Public Class XtraForm27
                     cmd.ExecuteNonQuery()
 
                     conn.Close()
+                    End Using
+
+                    id += 1
+                    table.Rows.Add(id, tLocation, tPartno, tBoxcode, tQty, tBoxno, tKD, txtSN.Text, Date.Now)
+
+                    ' Column 0 is "id", so the newest scan sorts to the top.
+                    GridView1.Columns(0).SortOrder = DevExpress.Data.ColumnSortOrder.Descending
+
+                    GridView1.BestFitColumns()
 
                     lbKD.Text = tKD
                     lbLocation.Text = tLocation
@@ -193,7 +194,7 @@ Public Class XtraForm27
     End Sub
     Private Function getRM(barcode As String) As Boolean
         Try
-            Dim conn As New SqlConnection
+            Using conn As New SqlConnection
             conn.ConnectionString = Connect.ConnectionString
             conn.Open()
 
@@ -218,8 +219,9 @@ Public Class XtraForm27
 
             drHD.Close()
             conn.Close()
+            End Using
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Function
