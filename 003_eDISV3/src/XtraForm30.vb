@@ -46,7 +46,7 @@ Public Class XtraForm30
             Else
                 sortDirection = "DESC"
             End If
-            Dim cn As New SqlConnection(Connect.ConnectionString)
+            Using cn As New SqlConnection(Connect.ConnectionString)
             cn.Open()
             ' Both sides are compared as yyyy-MM-dd text, so the time of day is ignored and
             ' BETWEEN includes the whole of the first and last days. The text order matches date
@@ -63,6 +63,7 @@ Public Class XtraForm30
             da.Fill(ds)
             Me.GridControl1.DataSource = ds.Tables(0)
             cn.Close()
+            End Using
 
             Me.GridView1.BestFitColumns()
             ' The footer count uses the first column, so the result needs at least one column.
@@ -203,9 +204,11 @@ Public Class XtraForm30
         cm2.Parameters.AddWithValue("@ID", ID)
         Dim s_Result As Object
         cn.Open()
-        s_Result = cm2.ExecuteScalar
-
-        cn.Close()
+        Try
+            s_Result = cm2.ExecuteScalar
+        Finally
+            cn.Close()
+        End Try
         Return CStr(s_Result)
     End Function
 End Class
