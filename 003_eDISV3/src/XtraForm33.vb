@@ -288,6 +288,7 @@ Public Class XtraForm33
                     Dim ds2 As New DataSet
                     cn2.ConnectionString = ConnectionString
                     cn2.Open()
+                    Try
                     cms2.Connection = cn2
                     cms2.CommandText = "INSERT INTO dbo.TB_eDIS_VC_WORKSHOP (vin,tps,plant,workshop,currentstation,vehiclecode,vehiclestatus,workshop_serialno,timeinto,retentiontime,station_report,user_created,date_created,model,partno,detail) " & vbCrLf &
                         "VALUES (@vin,@tps,@plant,@workshop,@currentstation,@vehiclecode,@vehiclestatus,@workshop_serialno,@timeinto,@retentiontime,@station_report,@user_created,GETDATE(),@model,@partno,@detail);"
@@ -309,7 +310,9 @@ Public Class XtraForm33
                     cms2.Parameters.AddWithValue("@partno", If(tPartNo, ""))
                     cms2.Parameters.AddWithValue("@detail", If(tDetail, ""))
                     cms2.ExecuteNonQuery()
+                    Finally
                     cn2.Close()
+                    End Try
 
                     Dim tTemp As Integer
                     ' The Double quotient is rounded into an Integer. Example: 4 grid rows (header
@@ -329,6 +332,7 @@ Public Class XtraForm33
                 Dim ds As DataSet = New DataSet("Pubs2")
                 da.FillSchema(ds, SchemaType.Source, "TB_SEQ2")
                 da.Fill(ds, "TB_SEQ2")
+                Connection.Close()
                 Dim dt As DataTable = ds.Tables("TB_SEQ2")
 
                 ' The nocal flag is set on every matching row in the table, not only on the
@@ -376,9 +380,9 @@ Public Class XtraForm33
     ''' no match it clears the three fields and returns False.
     ''' </summary>
     Private Function getPartMaster(ByVal vccode As String) As Boolean
+        Dim connection As New SqlConnection
         Try
 
-            Dim connection As New SqlConnection
             connection.ConnectionString = ConnectionString
             connection.Open()
 
@@ -411,6 +415,10 @@ Public Class XtraForm33
             connection.Close()
 
         Catch ex As Exception
+            tPartNo = Nothing
+            tDetail = Nothing
+            tModel = Nothing
+            connection.Close()
             Return False
         End Try
 
