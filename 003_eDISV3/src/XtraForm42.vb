@@ -51,7 +51,7 @@ Public Class XtraForm42
             Else
                 sortDirection = "DESC"
             End If
-            Dim conn As New SqlConnection(Connect.ConnectionString)
+            Using conn As New SqlConnection(Connect.ConnectionString)
             conn.Open()
             Dim sqlText As String
             ' The date is cut to its first 10 characters in style 120 ("yyyy-MM-dd") and compared
@@ -69,6 +69,7 @@ Public Class XtraForm42
             da.Fill(ds)
             GridControl1.DataSource = ds.Tables(0)
             conn.Close()
+            End Using
 
             GridView1.BestFitColumns()
             ' The footer record count hangs on the first auto-built column, so the result must
@@ -216,9 +217,13 @@ Public Class XtraForm42
         Str_SQL = "select serialno from TB_eDIS_PRODUCTION_ORDER_PLAN where  ID=@ID"
         Dim MySQLcommand As SqlCommand = New SqlCommand(Str_SQL, DB_Connect_SQL)
         MySQLcommand.Parameters.AddWithValue("@ID", CStr(ID))
+        Dim xout As Object
         DB_Connect_SQL.Open()
-        Dim xout As Object = MySQLcommand.ExecuteScalar()
-        DB_Connect_SQL.Close()
+        Try
+            xout = MySQLcommand.ExecuteScalar()
+        Finally
+            DB_Connect_SQL.Close()
+        End Try
         Return xout
     End Function
 
