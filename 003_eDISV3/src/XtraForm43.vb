@@ -230,9 +230,9 @@ Public Class XtraForm43
                                 If getNextSEQ(sCsn_no) = True Then
                                     Try
 
-                                        Dim myCn As New SqlConnection(Connect.ConnectionString)
+                                        Using myCn As New SqlConnection(Connect.ConnectionString)
                                         myCn.Open()
-                                        Dim myCm As New SqlDataAdapter("SELECT top 100 * FROM TB_eDIS_JIS WHERE csn_no>@csn_no and prepare_status=1 and parttype='CONSOLE'", myCn)
+                                        Dim myCm As New SqlDataAdapter("SELECT top 100 * FROM TB_eDIS_JIS WHERE csn_no>@csn_no and prepare_status=1 and parttype='CONSOLE' order by csn_no asc", myCn)
                                         myCm.SelectCommand.Parameters.AddWithValue("@csn_no", If(sCsn_no, ""))
                                         Dim myDs As New DataSet("Pubs")
                                         myCm.FillSchema(myDs, SchemaType.Source, "TB_SEQ")
@@ -266,6 +266,7 @@ Public Class XtraForm43
                                                 Exit For
                                             End If
                                         Next myRow2
+                                        End Using
 
                                     Catch ex As Exception
                                         ' By this point the sheet and stock updates above are
@@ -818,7 +819,7 @@ Public Class XtraForm43
     Private Function getJIS(ByVal Sheetno As String) As Boolean
 
         Try
-            Dim myConnection As SqlConnection = New SqlConnection
+            Using myConnection As SqlConnection = New SqlConnection
             myConnection.ConnectionString = Connect.ConnectionString
             myConnection.Open()
             Dim strSQL As String = "SELECT carriers,sheetno,pullcode,rackno,startcsn,endcsn,reqarrivetime,partno,partname,delivery_status,date_sys,csn_no FROM TB_eDIS_JIS WHERE sheetno= @sheetno and parttype='CONSOLE'"
@@ -869,8 +870,10 @@ Public Class XtraForm43
             End If
             myReader.Close()
             myConnection.Close()
+            End Using
 
         Catch ex As Exception
+            MsgBox(ex.Message.ToString)
         End Try
 
     End Function
@@ -975,6 +978,7 @@ Public Class XtraForm43
         Dim myDs As New DataSet("Pubs")
         myCm.FillSchema(myDs, SchemaType.Source, "TB_SEQ")
         myCm.Fill(myDs, "TB_SEQ")
+        myCn.Close()
 
         Dim myTbl As DataTable = myDs.Tables("TB_SEQ")
 
@@ -1029,6 +1033,7 @@ Public Class XtraForm43
 
             adapterItem.FillSchema(DaSetItem, SchemaType.Source, "TB_SEQ2")
             adapterItem.Fill(DaSetItem, "TB_SEQ2")
+            conItem.Close()
 
             Dim MyTable2 As DataTable = DaSetItem.Tables("TB_SEQ2")
 

@@ -55,7 +55,7 @@ Public Class DeliveryTests
     <InlineData("CONSOLE")>
     Public Sub ScanSerialPreparesOrDelivers(type As String)
         Part("I7P32", "I7C32", type)
-        For Each s In {"A", "B", "C", "D"}
+        For Each s In {"A", "D", "C", "B"}
             Jis(type, "I7S32" & s, -7203 + Asc(s) - Asc("A"), "I7P32")
             Stock(type, "I7C32" & s)
         Next
