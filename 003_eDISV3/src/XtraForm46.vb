@@ -5,7 +5,7 @@ Imports DevExpress.XtraEditors
 Public Class XtraForm46
     ''' <summary>
     ''' ID of the row last clicked in the grid. Edit and delete act on this ID, not on the year
-    ''' typed in the box. It stays 0 until a row is clicked, and Clear does not reset it.
+    ''' typed in the box. It stays 0 until a row is clicked, and Clear sets it back to 0.
     ''' </summary>
     Dim gID As Integer
 
@@ -67,13 +67,14 @@ Public Class XtraForm46
     ''' </summary>
     Private Function getYEAR(YEAR As String) As Boolean
         Try
-            Dim dr As SqlDataReader
+            Dim dr As SqlDataReader = Nothing
             Dim cn As New SqlConnection
             cn.ConnectionString = ConnectionString
             cn.Open()
             Dim sql As String = "SELECT * FROM TB_YEAR_CODE WHERE  YEAR=@YEAR"
             Dim cmd As New SqlCommand(sql, cn)
             cmd.Parameters.AddWithValue("@YEAR", YEAR)
+            Try
             dr = cmd.ExecuteReader
             If dr.HasRows Then
                 Do While dr.Read
@@ -84,6 +85,10 @@ Public Class XtraForm46
             End If
             dr.Close()
             cn.Close()
+            Finally
+                If dr IsNot Nothing Then dr.Close()
+                cn.Close()
+            End Try
         Catch ex As Exception
             Return False
         End Try
@@ -136,6 +141,7 @@ Public Class XtraForm46
 
                     cnAdd.ConnectionString = ConnectionString
                     cnAdd.Open()
+                    Try
 
                     Dim ar1() As Byte
                     Dim SqlAdd As String
@@ -148,7 +154,9 @@ Public Class XtraForm46
                     cmdAdd.Parameters.AddWithValue("@YEAR", txtYear.Text)
                     cmdAdd.Parameters.AddWithValue("@CODE", txtCode.Text)
                     cmdAdd.ExecuteNonQuery()
+                    Finally
                     cnAdd.Close()
+                    End Try
                     ' Reloads before the boxes are cleared, so the grid shows the new row.
                     Call GETDATA()
                     txtYear.Text = ""
@@ -188,6 +196,7 @@ Public Class XtraForm46
                     Dim dsUpdate As New DataSet
                     cnUpdate.ConnectionString = ConnectionString
                     cnUpdate.Open()
+                    Try
                     cmdUpdate.Connection = cnUpdate
                     Dim Sql2 As String
                     Sql2 = "UPDATE TB_YEAR_CODE SET YEAR=@YEAR,CODE=@CODE  WHERE ID=@ID"
@@ -196,8 +205,12 @@ Public Class XtraForm46
                     cmdUpdate.Parameters.AddWithValue("@CODE", txtCode.Text)
                     cmdUpdate.Parameters.AddWithValue("@ID", gID)
 
-                    cmdUpdate.ExecuteNonQuery()
+                    If cmdUpdate.ExecuteNonQuery() = 0 Then
+                        XtraMessageBox.Show("ไม่พบข้อมูล!")
+                    End If
+                    Finally
                     cnUpdate.Close()
+                    End Try
                     Call GETDATA()
                 End If
             Else
@@ -228,6 +241,7 @@ Public Class XtraForm46
             GridControl1.EndUpdate()
         End Try
         txtYear.Text = ""
+        gID = 0
         txtYear.Focus()
     End Sub
 
