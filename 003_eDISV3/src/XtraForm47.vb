@@ -76,8 +76,8 @@ Public Class XtraForm47
     Private Function getMONTH(ByVal MONTH As String) As Boolean
 
 
+        Dim cn As New SqlConnection
         Try
-            Dim cn As New SqlConnection
             cn.ConnectionString = Connect.ConnectionString
             cn.Open()
             Dim sql As String
@@ -101,6 +101,8 @@ Public Class XtraForm47
             cn.Close()
         Catch ex As Exception
             getMONTH = False
+        Finally
+            cn.Close()
         End Try
 
     End Function
@@ -114,13 +116,16 @@ Public Class XtraForm47
         Dim cn As New SqlConnection(Connect.ConnectionString)
 
         cn.Open()
-        Dim sql As String = "SELECT * FROM TB_MONTH_CODE ORDER BY ID ASC"
+        Try
+            Dim sql As String = "SELECT * FROM TB_MONTH_CODE ORDER BY ID ASC"
 
-        da = New SqlDataAdapter(sql, cn)
-        ds = New DataSet
-        da.Fill(ds)
-        GridControl1.DataSource = (ds.Tables(0))
-        cn.Close()
+            da = New SqlDataAdapter(sql, cn)
+            ds = New DataSet
+            da.Fill(ds)
+            GridControl1.DataSource = (ds.Tables(0))
+        Finally
+            cn.Close()
+        End Try
         ' The first column returned by SELECT * gets a row count in the footer. It shows only when
         ' the footer setting from the main window is on.
         GridView1.Columns(0).SummaryItem.SummaryType = DevExpress.Data.SummaryItemType.Count
@@ -151,15 +156,16 @@ Public Class XtraForm47
                         Dim sql As String
                         cn.ConnectionString = Connect.ConnectionString
                         cn.Open()
+                        Try
                         sql = "INSERT INTO TB_MONTH_CODE(MONTH,CODE) VALUES (@MONTH,@CODE)"
                         Dim cm As New SqlCommand(sql, cn)
                         cm.Connection = cn
                         cm.Parameters.AddWithValue("@MONTH", txtMONTH.Text)
                         cm.Parameters.AddWithValue("@CODE", txtCode.Text)
                         cm.ExecuteNonQuery()
-
-
-                        cn.Close()
+                        Finally
+                            cn.Close()
+                        End Try
                         GETDATA()
                         txtMONTH.Text = ""
                         txtCode.Text = ""
@@ -201,6 +207,7 @@ Public Class XtraForm47
                         Dim cn As New SqlConnection
                         cn.ConnectionString = Connect.ConnectionString
                         cn.Open()
+                        Try
                         cmd.Connection = cn
                         Dim sqlup As String = "UPDATE TB_MONTH_CODE SET MONTH=@MONTH,CODE=@CODE  WHERE ID=@ID"
                         cmd.CommandText = sqlup
@@ -209,9 +216,9 @@ Public Class XtraForm47
                         ' Updates the row last clicked; before any click this is ID 0.
                         cmd.Parameters.AddWithValue("@ID", gID)
                         cmd.ExecuteNonQuery()
-
-
-                        cn.Close()
+                        Finally
+                            cn.Close()
+                        End Try
                         GETDATA()
 
 
