@@ -57,11 +57,11 @@ Public Class XtraForm5
             ' open rows for the part. ISNULL turns a part with no matching rows into 0. The A-B
             ' and (C+D)-A columns repeat their subqueries because a SELECT list cannot refer to
             ' its own aliases, so any change to one copy must be made in every copy.
-            sql = "SELECT a.partno,CONVERT(VARCHAR(10), a.orderdate1, 120) as  orderdate1," & vbNewLine _
+            sql = "SELECT a.partno,CONVERT(DATETIME, CONVERT(VARCHAR(10), a.orderdate1, 120), 120) as  orderdate1," & vbNewLine _
                 & "" & vbNewLine _
             & "ISNULL((select sum(qty) as plan1 from TB_eDIS_ORDER_PLAN e " & vbNewLine _
             & "WHERE  a.partno=e.partno and CONVERT(VARCHAR(10), a.orderdate1, 120)= CONVERT(VARCHAR(10), e.orderdate1, 120)  " & vbNewLine _
-            & " group by e.partno ,e.orderdate1),0) as 'Plan (A)'," & vbNewLine _
+            & " group by e.partno),0) as 'Plan (A)'," & vbNewLine _
             & " " & vbNewLine _
             & " ISNULL((select count(partno) from TB_eDIS_JIS g where a.partno=g.partno and CONVERT(VARCHAR(10), a.orderdate1, 120)= " & vbNewLine _
             & " CONVERT(VARCHAR(10), g.date_sys, 120) group by g.partno,CONVERT(VARCHAR(10), g.date_sys, 120)),0) as 'JIS (B)'," & vbNewLine _
@@ -78,7 +78,7 @@ Public Class XtraForm5
             & " " & vbNewLine _
             & " ISNULL((select sum(qty) as plan1 from TB_eDIS_ORDER_PLAN f " & vbNewLine _
             & "WHERE  a.partno=f.partno and CONVERT(VARCHAR(10), a.orderdate1, 120)= CONVERT(VARCHAR(10), f.orderdate1, 120)  " & vbNewLine _
-            & " group by f.partno ,f.orderdate1),0)" & vbNewLine _
+            & " group by f.partno),0)" & vbNewLine _
             & " -" & vbNewLine _
             & " ISNULL((SELECT Count(h.partno) FROM TB_eDIS_JIS h WHERE a.partno=h.partno and " & vbNewLine _
             & " CONVERT(VARCHAR(10),a.orderdate1, 120)= CONVERT(VARCHAR(10), h.date_sys, 120)  Group by h.partno,CONVERT(VARCHAR(10), h.date_sys, 120) ),0) as 'A-B'," & vbNewLine _
@@ -91,7 +91,7 @@ Public Class XtraForm5
             & "-" & vbNewLine _
             & "(ISNULL((select sum(qty) as plan1 from TB_eDIS_ORDER_PLAN e " & vbNewLine _
             & "WHERE  a.partno=e.partno and CONVERT(VARCHAR(10), a.orderdate1, 120)= CONVERT(VARCHAR(10), e.orderdate1, 120)  " & vbNewLine _
-            & " group by e.partno ,e.orderdate1),0) ) as '(C+D)-A'" & vbNewLine _
+            & " group by e.partno),0) ) as '(C+D)-A'" & vbNewLine _
             & "" & vbNewLine _
             & " FROM  TB_eDIS_ORDER_PLAN a  WHERE " & vbNewLine _
             & "CONVERT(VARCHAR(10),a.orderdate1, 120)= @orderdate    Group by a.partno,CONVERT(VARCHAR(10), a.orderdate1, 120) "
