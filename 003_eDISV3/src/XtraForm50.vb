@@ -91,7 +91,7 @@ Public Class XtraForm50
         table1.Columns.Add("SYSUSER", GetType(String))
         table1.Columns.Add("SYSDATE", GetType(DateTime))
 
-        Dim sqlConnection1 As New SqlConnection(ConnectionString)
+        Using sqlConnection1 As New SqlConnection(ConnectionString)
         sqlConnection1.Open()
         ' Style 120 turns SYSDATE into a 'yyyy-MM-dd' string, so the time of day is dropped and
         ' BETWEEN compares text. A row stamped at 23:59 on the end day still matches, and a single
@@ -111,6 +111,7 @@ Public Class XtraForm50
             ' column type.
             table1.Rows.Add({0, drParentRow("ID").ToString, drParentRow("SERIALNO").ToString, drParentRow("PARTNO").ToString, drParentRow("PARTNAME").ToString, drParentRow("PROD_DATE"), drParentRow("SYSUSER").ToString, drParentRow("SYSDATE")})
         Next
+        End Using
         Return table1
     End Function
     Private Sub sbSearch_Click(sender As Object, e As EventArgs) Handles sbSearch.Click
@@ -256,6 +257,7 @@ Public Class XtraForm50
         ' Waiting for the batch file to exit keeps the next label from deleting CODE.TXT while it
         ' is still in use. The form stays unresponsive until the batch ends.
         p1.WaitForExit()
+        p1.Dispose()
     End Function
     Private Function PRINT_FGBARCODE50x20(ByVal xPart As String, ByVal xFGBarcode As String)
         System.Threading.Thread.Sleep(200)
