@@ -172,6 +172,7 @@ Public Class XtraForm53
 
                     ' Built once, before the loop, so every serial in this batch carries the same
                     ' create code. The summary row in GRIDVIEW2 carries it too.
+                    txtDateCode.Text = getDateCode()
                     Dim createcode As String = txtPartCode.Text & " " & Format(DateServer, "yyyyMMdd HHmmss")
 
                     ' CShort throws for quantities above 32767. CInt at the check above throws for
@@ -294,7 +295,7 @@ VALUES(@partno,@partname,@parttype,@partcode,@datecode,@runno,@serialno,'',GETDA
 
             Dim sSql As String
             '----------------------------------------------------------------------------------------
-            Dim cn1 As New SqlConnection(ConnectionString)
+            Using cn1 As New SqlConnection(ConnectionString)
 
             cn1.Open()
 
@@ -310,6 +311,7 @@ VALUES(@partno,@partname,@parttype,@partcode,@datecode,@runno,@serialno,'',GETDA
             cboPart.Properties.NullText = ""
             cboPart.Properties.ValueMember = "PartNo"
             cn1.Close()
+            End Using
             '----------------------------------------------------------------------------------------
         Catch ex As Exception
             XtraMessageBox.Show(ex.Message.ToString)
