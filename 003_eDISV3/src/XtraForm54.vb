@@ -399,7 +399,7 @@ Public Class XtraForm54
 
     Private Sub cboPart_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboPart.GotFocus
         Try
-            Dim SQLCon As New SqlConnection(ConnectionString)
+            Using SQLCon As New SqlConnection(ConnectionString)
             SQLCon.Open()
             ' The aliases Model, PartNo, Name and Code are the column names read in
             ' cboPart_EditValueChanged and used as Display/ValueMember. Renaming one breaks those
@@ -415,6 +415,7 @@ Public Class XtraForm54
             cboPart.Properties.NullText = ""
             cboPart.Properties.ValueMember = "PartNo"
             SQLCon.Close()
+            End Using
         Catch ex As Exception
             XtraMessageBox.Show(ex.Message.ToString)
         End Try
