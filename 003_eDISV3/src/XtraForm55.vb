@@ -29,6 +29,7 @@ Public Class XtraForm55
         End If
 
         Dim connection As SqlConnection = New SqlConnection(ConnectionString)
+        Try
         connection.Open()
 
         ' datesys is cut to its first ten characters ('yyyy-MM-dd') before comparing, so times are
@@ -40,7 +41,12 @@ Public Class XtraForm55
         adapter.Fill(dataSet)
 
         GridControl1.DataSource = dataSet.Tables(0)
-        connection.Close()
+        Catch ex As Exception
+            DevExpress.XtraEditors.XtraMessageBox.Show(ex.Message.ToString(), "Error!")
+            Exit Sub
+        Finally
+            connection.Close()
+        End Try
 
         GridView1.BestFitColumns()
         'ให้ Sum ด้านล่าง
