@@ -27,7 +27,7 @@ Public Class XtraForm56
         Else
             sort = "DESC"
         End If
-        Dim cn As New SqlConnection(Connect.ConnectionString)
+        Using cn As New SqlConnection(Connect.ConnectionString)
         cn.Open()
         ' DATESYS is cut to its date part as 'yyyy-MM-dd' text and compared as text, so BETWEEN
         ' includes the whole end day whatever the time. The sort value is only ever one of two
@@ -44,6 +44,7 @@ Public Class XtraForm56
         ' columns it names.
         GridControl1.DataSource = ds.Tables(0)
         cn.Close()
+        End Using
         Me.GridView1.BestFitColumns()
         ' The count on the first column is the record count shown in the footer.
         Me.GridView1.Columns.Item(0).SummaryItem.SummaryType = DevExpress.Data.SummaryItemType.Count
