@@ -40,7 +40,7 @@ Public Class XtraForm60
             Return
         End If
 
-        Dim conn As New SqlConnection(Connect.ConnectionString)
+        Using conn As New SqlConnection(Connect.ConnectionString)
         conn.Open()
         ' Newest component rows come first.
         Dim sqlcomm As String = "SELECT * FROM TB_eDIS_FGBARCODE_ITEM WHERE SERIALNO=@SERIALNO ORDER BY id DESC"
@@ -50,6 +50,7 @@ Public Class XtraForm60
         da.Fill(ds)
         GridControl1.DataSource = ds.Tables(0)
         conn.Close()
+        End Using
 
         ' Every column named below must be in the query result. A missing column makes Columns()
         ' return Nothing and the caption line throw.
