@@ -339,6 +339,7 @@ Public Class XtraForm7
 
         da.FillSchema(ds, SchemaType.Source, "TB_SEQ")
         da.Fill(ds, "TB_SEQ")
+        cn.Close()
 
         Dim table2 As DataTable
         table2 = ds.Tables("TB_SEQ")
@@ -394,6 +395,7 @@ Public Class XtraForm7
 
         da.FillSchema(ds, SchemaType.Source, "TB_SEQ2")
         da.Fill(ds, "TB_SEQ2")
+        cn.Close()
 
         Dim table2 As DataTable
         table2 = ds.Tables("TB_SEQ2")
@@ -431,6 +433,7 @@ Public Class XtraForm7
 
         da.FillSchema(ds, SchemaType.Source, "TB_SEQ3")
         da.Fill(ds, "TB_SEQ3")
+        cn.Close()
 
         Dim table2 As DataTable
         table2 = ds.Tables("TB_SEQ3")
@@ -752,8 +755,8 @@ Public Class XtraForm7
                     Exit Sub
                 End If
                 ' The exact-serial duplicate check runs before any master lookup, so a repeated
-                ' scan is never inserted twice. If the query fails, the exception is swallowed and
-                ' the result is False, the same as "not found".
+                ' scan is never inserted twice. If the query fails, the error is shown and the scan
+                ' is not inserted.
                 If getProOrderPlan(txtSN.Text) Then
                     lbStatus.Text = "ข้อมูลซ้ำ"
                     lbStatus.ForeColor = Color.White
@@ -951,6 +954,7 @@ R1:
         Dim dt As DataTable
         Dim dr As DataRow
         cn.Open()
+        Try
 
 
         da = New SqlDataAdapter("SELECT * FROM  VIEW_PRODUCTION_GUILD WHERE nocal<>1 ORDER BY F ASC", cn)
@@ -1068,7 +1072,9 @@ R1:
             End If
         Next
 
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
         Return table
     End Function
@@ -1151,7 +1157,7 @@ R1:
             sc.Close()
 
         Catch ex As Exception
-
+            Throw
         End Try
         Return Nothing
     End Function
