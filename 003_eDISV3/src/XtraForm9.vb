@@ -69,7 +69,7 @@ Public Class XtraForm9
             Finally
                 GridControl1.EndUpdate()
             End Try
-            Dim connection As New SqlConnection(Connect.ConnectionString)
+            Using connection As New SqlConnection(Connect.ConnectionString)
             connection.Open()
             ' delivery_status=1 limits the grid to sheets currently recorded as delivered, which
             ' are the only ones that can be cancelled.
@@ -91,6 +91,7 @@ Public Class XtraForm9
             adapter.Fill(ds)
             GridControl1.DataSource = ds.Tables(0)
             connection.Close()
+            End Using
             GridView1.BestFitColumns()
             ' Columns(0) is id, so the footer counts the delivered rows found.
             GridView1.Columns(0).SummaryItem.SummaryType = DevExpress.Data.SummaryItemType.Count
@@ -134,7 +135,7 @@ Public Class XtraForm9
     End Sub
     Private Function getBarcode(sheetNo As String) As Boolean
         Dim strsql As String
-        Dim Connection As SqlConnection = New SqlConnection(Connect.ConnectionString)
+        Using Connection As SqlConnection = New SqlConnection(Connect.ConnectionString)
         strsql = "SELECT  id,
   delivery_status,
   sheetno,
@@ -153,6 +154,7 @@ Public Class XtraForm9
         Dim Result As Boolean = CBool(sqlCommand.ExecuteScalar())
         Connection.Close()
         Return Result
+        End Using
     End Function
     Private serialbarcode As String
     ''' <summary>
@@ -235,25 +237,25 @@ Public Class XtraForm9
                         cm3.CommandText = "UPDATE TB_eDIS_JIS SET delivery_status=0,partcode=null,barcode=null,delivery_user=null,delivery_date=null where sheetno =@sheetno and parttype='COCKPIT'"
                         cm3.Parameters.AddWithValue("@sheetno", txtJIS.Text)
                         cm3.ExecuteNonQuery()
-                    Finally
-                        cn3.Close()
                         XtraMessageBox.Show("ยกเลิกสำเร็จ!!")
                         sbClear.PerformClick()
+                    Finally
+                        cn3.Close()
                     End Try
                 End If
             End If
         Catch ex As Exception
-
+            XtraMessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
     ''' <summary>
     ''' Reads the first COCKPIT row for the sheet whatever its delivery_status and keeps its barcode
-    ''' in sn. Returns False when no row exists or when any exception is swallowed below.
+    ''' in sn. Returns False when no row exists. Exceptions are passed on to the caller.
     ''' </summary>
     Private Function getSN(Sheetno As String) As Boolean
         Try
             Dim reader As SqlDataReader
-            Dim connection As New SqlConnection()
+            Using connection As New SqlConnection()
             connection.ConnectionString = Connect.ConnectionString
             connection.Open()
             Dim query As String = "SELECT * FROM TB_eDIS_JIS  WHERE sheetno= @sheetno and parttype='COCKPIT'"
@@ -274,9 +276,10 @@ Public Class XtraForm9
             reader.Close()
 
             connection.Close()
+            End Using
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Function
