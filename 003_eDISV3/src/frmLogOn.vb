@@ -69,7 +69,7 @@ Public Class frmLogOn
                 XtraMessageBox.Show("Cannot connect, Error:" & ex.Message)
             End Try
         Catch ex As Exception
-
+            XtraMessageBox.Show("Cannot connect, Error:" & ex.Message)
         End Try
     End Sub
 
@@ -97,6 +97,7 @@ Public Class frmLogOn
         ' return means the domain rejected the name or password.
         If LogonUser(userName, domain, password, LOGON32_LOGON_INTERACTIVE, LOGON32_PROVIDER_DEFAULT, returnValue) <> 0 Then
             If returnValue.Equals(IntPtr.Zero) = False Then
+                CloseHandle(returnValue)
 
                 'tag user logon to new variable
                 Connect.userLogIn = TextEdit1.Text
@@ -152,7 +153,7 @@ Public Class frmLogOn
                     XtraMessageBox.Show("Cannot connect, Error:" & ex.Message)
                 End Try
             Catch ex As Exception
-
+                XtraMessageBox.Show("Cannot connect, Error:" & ex.Message)
             End Try
         End If
     End Sub

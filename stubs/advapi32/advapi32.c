@@ -41,3 +41,11 @@ int LogonUser(const char *user, const char *domain, const char *password, int ty
     *token = listed(user, password) ? (void *)1 : NULL;
     return *token != NULL;
 }
+
+/* kernel32.dll CloseHandle, which frmLogOn calls on the token. Mono's config maps kernel32.dll to
+ * its own process, where this library's functions are found once LogonUser has loaded it. The
+ * token holds nothing, so closing it only reports success for a nonzero handle. */
+int CloseHandle(void *handle)
+{
+    return handle != NULL;
+}
