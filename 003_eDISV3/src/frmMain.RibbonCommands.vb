@@ -20,9 +20,8 @@ Partial Public Class frmMain
     ''' </summary>
     Sub iExport1_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles iExport1.ItemClick
         Try
-            ' With no active MDI child this throws, and the empty Catch turns the click into a
-            ' no-op. Errors from the dialog or from the export are swallowed the same way, with no
-            ' message.
+            ' With no active MDI child this throws, and the Catch turns the click into a no-op.
+            ' Errors from the dialog or from the export are shown to the user in a message.
             Dim formname As String = Me.ActiveMdiChild.Name
             Select Case formname
                 Case "XtraForm1"
@@ -138,6 +137,7 @@ Partial Public Class frmMain
                     If svf.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then XtraForm37.BandedGridView1.ExportToXls(svf.FileName)
             End Select
         Catch ex As Exception
+            If Me.ActiveMdiChild IsNot Nothing Then MessageBox.Show(Me, ex.Message, "Export", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
