@@ -342,6 +342,7 @@ Partial Public Class frmMain
     ''' the export handlers read.
     ''' </summary>
     Private Sub NavBarItem7_LinkClicked(sender As Object, e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles NavBarItem31.LinkClicked
+        XtraForm4.MdiParent = Me
         XtraForm4.Show()
         XtraForm4.Focus()
     End Sub
