@@ -37,14 +37,14 @@ Partial Public Class frmMain
     ''' <summary>
     ''' The value PingAsync returns is discarded and not awaited. This Catch therefore sees only
     ''' exceptions thrown before the call returns; a failure that happens later never reaches it.
-    ''' After a caught failure the caption holds the exception text, and the next tick passes that
-    ''' text as the first argument.
+    ''' After a caught failure the caption keeps the server address, so the next tick pings it
+    ''' again.
     ''' </summary>
     Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
         Try
             Call PingHelper.PingAsync(BarServer.Caption, 2000, PictureBox1)
         Catch ex As Exception
-            BarServer.Caption = ex.Message.ToString
+            System.Diagnostics.Debug.WriteLine(ex.Message.ToString)
         End Try
     End Sub
 
