@@ -66,6 +66,8 @@ Public Class frmSetting
             XtraMessageBox.Show("Successfully connected to database!")
         Catch ex As Exception
             XtraMessageBox.Show("Cannot connect, Error:" & ex.Message)
+        Finally
+            MyConn.Dispose()
         End Try
     End Sub
     Private Sub sbSave_Click(sender As Object, e As EventArgs) Handles sbSave.Click
@@ -84,12 +86,12 @@ Public Class frmSetting
         ' connect.
         builder.ConnectTimeout = 180
         ' The full connection string is stored alongside the separate fields, which are stored
-        ' trimmed.
+        ' trimmed, except the password, which is stored as entered.
         My.Settings.iConnect = builder.ConnectionString
         My.Settings.iDB = DBName.Trim
         My.Settings.iIP = IP.Trim
         My.Settings.iUser = User.Trim
-        My.Settings.iPass = Pass.Trim
+        My.Settings.iPass = Pass
         My.Settings.myFormLoad = FormName.Trim
         My.Settings.Save()
         ' Save writes the settings out; Reload reads the stored values back into My.Settings.
