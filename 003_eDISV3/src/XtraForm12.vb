@@ -245,12 +245,12 @@ Public Class XtraForm12
                     Exit For
 
                 End If
-                view.SetMasterRowExpanded(i, False)
                 Dim v = TryCast(view.GetDetailView(i, 0), GridView)
                 If v IsNot Nothing Then
                     ViewCollapseAll(v)
 
                 End If
+                view.SetMasterRowExpanded(i, False)
             Next i
         Finally
             view.EndUpdate()
