@@ -77,8 +77,11 @@ Public Class XtraForm36
         Dim dt As New DataTable
         Dim da As New SqlDataAdapter
         da.SelectCommand = New SqlCommand(cmd, con)
-        da.Fill(dt)
-        Call CloseSQL()
+        Try
+            da.Fill(dt)
+        Finally
+            Call CloseSQL()
+        End Try
         Return dt
     End Function
     Private Sub SettingGridview()
