@@ -93,8 +93,8 @@ Public Class XtraForm16
 
     End Sub
     ''' <summary>
-    ''' Returns columnname from the first matching row, an empty string when no row matches, and
-    ''' CStr(False) when the lookup throws.
+    ''' Returns columnname from the first matching row, or an empty string when no row matches or
+    ''' the lookup throws.
     ''' </summary>
     Private Function getColumnName(ByVal name As String) As String
         Dim dr As SqlDataReader = Nothing
@@ -121,7 +121,7 @@ Public Class XtraForm16
             dr.Close()
             cn.Close()
         Catch ex As Exception
-            Return CStr(False)
+            Return ""
         Finally
             If dr IsNot Nothing Then dr.Close()
             cn.Close()

@@ -110,7 +110,7 @@ Public Class XtraForm40
     ''' </summary>
     Private Function getColumnName(ByVal name As String) As String
         Try
-            Dim conDB2 As SqlConnection = New SqlConnection
+            Using conDB2 As SqlConnection = New SqlConnection
             conDB2.ConnectionString = Connect.ConnectionString
             conDB2.Open()
 
@@ -130,8 +130,9 @@ Public Class XtraForm40
             End If
             rs.Close()
             conDB2.Close()
+            End Using
         Catch ex As Exception
-            getColumnName = False
+            getColumnName = ""
         End Try
     End Function
     ''' <summary>

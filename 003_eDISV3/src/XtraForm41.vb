@@ -37,7 +37,7 @@ Public Class XtraForm41
         Try
             Dim reader As SqlDataReader
             Dim sql1 As String
-            Dim cn As New SqlConnection
+            Using cn As New SqlConnection
             cn.ConnectionString = ConnectionString
             cn.Open()
             sql1 = "select * from TB_eDIS_COMPONENT where columnid=@columnid"
@@ -58,8 +58,9 @@ Public Class XtraForm41
             reader.Close()
 
             cn.Close()
+            End Using
         Catch ex As Exception
-            columnName = False
+            columnName = ""
         End Try
         Return columnName
     End Function
