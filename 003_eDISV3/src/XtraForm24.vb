@@ -152,7 +152,7 @@ GROUP BY
 
     End Sub
 
-    Private Sub pivotGridControl1_CustomDrawFieldHeader(ByVal sender As Object, ByVal e As DevExpress.XtraPivotGrid.PivotCustomDrawFieldHeaderEventArgs)
+    Private Sub pivotGridControl1_CustomDrawFieldHeader(ByVal sender As Object, ByVal e As DevExpress.XtraPivotGrid.PivotCustomDrawFieldHeaderEventArgs) Handles PivotGridControl1.CustomDrawFieldHeader
         If (e.Info.Caption = PivotGridControl1.OptionsDataField.Caption) Then
             If Not e.Field.Appearance.Header.Options.UseFont Then
                 e.Field.Appearance.Header.Font = New Font(FontFamily.GenericSerif, 24)
