@@ -257,7 +257,7 @@ Public Class XtraForm4
                             Dim DBConnection As SqlConnection = New SqlConnection(connect.ConnectionString)
                             DBConnection.Open()
 
-                            Dim DBAdapter As SqlDataAdapter = New SqlDataAdapter("SELECT top 100 * FROM TB_eDIS_JIS WHERE csn_no>@csn_no and prepare_status=1 and parttype='COCKPIT'", DBConnection)
+                            Dim DBAdapter As SqlDataAdapter = New SqlDataAdapter("SELECT top 100 * FROM TB_eDIS_JIS WHERE csn_no>@csn_no and prepare_status=1 and parttype='COCKPIT' order by csn_no asc", DBConnection)
                             DBAdapter.SelectCommand.Parameters.AddWithValue("@csn_no", If(sCsn_no, ""))
                             Dim DBDataSet As DataSet = New DataSet("Pubs")
                             DBAdapter.FillSchema(DBDataSet, SchemaType.Source, "TB_SEQ")
