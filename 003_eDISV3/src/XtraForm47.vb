@@ -5,7 +5,7 @@ Imports System.Data
 Public Class XtraForm47
     ''' <summary>
     ''' Row ID from the last grid click. Edit and Delete act on this ID, not on the month typed in
-    ''' the box; it stays 0 until a row is clicked and is not reset by Clear or Delete.
+    ''' the box; it stays 0 until a row is clicked, Clear sets it back to 0, and Delete does not.
     ''' </summary>
     Dim gID As Integer
 
@@ -215,7 +215,9 @@ Public Class XtraForm47
                         cmd.Parameters.AddWithValue("@CODE", txtCode.Text)
                         ' Updates the row last clicked; before any click this is ID 0.
                         cmd.Parameters.AddWithValue("@ID", gID)
-                        cmd.ExecuteNonQuery()
+                        If cmd.ExecuteNonQuery() = 0 Then
+                            XtraMessageBox.Show("ไม่พบข้อมูล!")
+                        End If
                         Finally
                             cn.Close()
                         End Try
@@ -251,7 +253,7 @@ Public Class XtraForm47
             GridControl1.EndUpdate()
         End Try
         txtMONTH.Text = ""
-
+        gID = 0
         txtMONTH.Focus()
 
     End Sub
