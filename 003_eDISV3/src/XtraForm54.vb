@@ -151,6 +151,7 @@ Public Class XtraForm54
                     ' One create code is shared by every serial in this batch and by the batch row
                     ' in GridView2. It is the part code, a space, and the server time as "yyyyMMdd
                     ' HHmmss".
+                    txtDateCode.Text = getDateCode()
                     Dim iCreateCode As String = txtPartCode.Text & " " & _
                                                 Format(DateServer(), "yyyyMMdd HHmmss")
                     ' Quantities above 32767 overflow Int16, and text that is empty or not numeric
