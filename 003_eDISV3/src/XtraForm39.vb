@@ -383,6 +383,7 @@ Public Class XtraForm39
 
         adapter.FillSchema(data, SchemaType.Source, "TB_SEQ")
         adapter.Fill(data, "TB_SEQ")
+        conn.Close()
 
         Dim dtProducts As DataTable = data.Tables("TB_SEQ")
 
@@ -440,6 +441,7 @@ Public Class XtraForm39
 
         adapter.FillSchema(data, SchemaType.Source, "TB_SEQ2")
         adapter.Fill(data, "TB_SEQ2")
+        conn.Close()
 
         Dim dtProducts As DataTable = data.Tables("TB_SEQ2")
         ' The running number is a Short, so it covers up to 32767 rows.
@@ -479,6 +481,7 @@ Public Class XtraForm39
 
         adapter.FillSchema(data, SchemaType.Source, "TB_SEQ3")
         adapter.Fill(data, "TB_SEQ3")
+        conn.Close()
 
         Dim dtProducts As DataTable = data.Tables("TB_SEQ3")
         Dim i As Short = 0
@@ -831,9 +834,8 @@ Public Class XtraForm39
                         Exit Sub
                     End If
 
-                    ' getProOrderPlan returns False when its query throws, because its Catch falls
-                    ' off the end of the function. A database error therefore counts as "not yet
-                    ' scanned", and the scan goes ahead.
+                    ' If the query of getProOrderPlan fails, the error is shown and the scan is not
+                    ' inserted.
                     If getProOrderPlan(txtSN.Text) = True Then
                         lbStatus.Text = "ข้อมูลซ้ำ"
                         lbStatus.ForeColor = Color.White
@@ -1031,6 +1033,7 @@ Public Class XtraForm39
         Dim conn As New SqlConnection(ConnectionString)
 
         conn.Open()
+        Try
 
         Dim adapter As New SqlDataAdapter("SELECT * FROM  VIEW_PRODUCTION_GUILD WHERE nocal<>1 ORDER BY F ASC", conn)
 
@@ -1154,7 +1157,9 @@ Public Class XtraForm39
         Next
 
 
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
         Return myDataTable
     End Function
     ''' <summary>
@@ -1235,7 +1240,7 @@ Public Class XtraForm39
             reader.Close()
             adoConn.Close()
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Function
