@@ -254,28 +254,27 @@ Public Class XtraForm44
                         cmd.CommandText = "UPDATE TB_eDIS_JIS SET delivery_status=0,partcode=null,barcode=null,delivery_user=null,delivery_date=null where sheetno =@sheetno and parttype='CONSOLE'"
                         cmd.Parameters.AddWithValue("@sheetno", txtJIS.Text)
                         cmd.ExecuteNonQuery()
-                    Finally
-                        conn.Close()
                         DevExpress.XtraEditors.XtraMessageBox.Show("ยกเลิกสำเร็จ!!")
                         sbClear.PerformClick()
+                    Finally
+                        conn.Close()
                     End Try
 
                 End If
             End If
         Catch ex As Exception
-
+            DevExpress.XtraEditors.XtraMessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
 
     ''' <summary>
     ''' Reads rows of any delivery status and stops at the first one, so only one barcode is taken
-    ''' even when the sheet has several console rows. If an exception is caught, the default False
-    ''' is returned.
+    ''' even when the sheet has several console rows. Exceptions are passed on to the caller.
     ''' </summary>
     Private Function getSN(Sheetno As String) As Boolean
         Try
             Dim myReader As SqlClient.SqlDataReader
-            Dim sqlConnection As New SqlClient.SqlConnection()
+            Using sqlConnection As New SqlClient.SqlConnection()
             Dim sqlCommand As SqlClient.SqlCommand
             Dim sSQL As String
             sqlConnection.ConnectionString = Connect.ConnectionString
@@ -295,8 +294,9 @@ Public Class XtraForm44
             End If
             myReader.Close()
             sqlConnection.Close()
+            End Using
         Catch ex As Exception
-
+            Throw
         End Try
     End Function
 
