@@ -82,7 +82,7 @@ Public Class XtraForm20
       "  a.partno," & vbNewLine &
       "  a.model," & vbNewLine &
       "  a.partname,a.parttype," & vbNewLine &
-      "  CONVERT(VARCHAR(10), a.delivery_date, 120) AS date_sys," & vbNewLine &
+      "  CONVERT(DATETIME, CONVERT(VARCHAR(10), a.delivery_date, 120), 120) AS date_sys," & vbNewLine &
       "  Count(a.partno) AS Qty" & vbNewLine &
       "FROM" & vbNewLine &
       "  TB_eDIS_JIS a" & vbNewLine &
@@ -98,7 +98,7 @@ Public Class XtraForm20
       "  a.partno," & vbNewLine &
       "  a.model," & vbNewLine &
       "  a.partname,a.parttype," & vbNewLine &
-      "  CONVERT(VARCHAR(10), a.delivery_date, 120) AS date_sys," & vbNewLine &
+      "  CONVERT(DATETIME, CONVERT(VARCHAR(10), a.delivery_date, 120), 120) AS date_sys," & vbNewLine &
       "  Count(a.partno) AS Qty" & vbNewLine &
       "FROM" & vbNewLine &
       "  TB_eDIS_JIS a" & vbNewLine &
@@ -174,7 +174,7 @@ Public Class XtraForm20
             SqlCmd = "SELECT " & vbNewLine &
             "  a.partno," & vbNewLine &
             "  a.model," & vbNewLine &
-            "  a.partname,a.parttype,  CONVERT(VARCHAR(10), a.date_sys, 120) AS date_sys," & vbNewLine &
+            "  a.partname,a.parttype,  CONVERT(DATETIME, CONVERT(VARCHAR(10), a.date_sys, 120), 120) AS date_sys," & vbNewLine &
             "  CONVERT(VARCHAR(10), a.delivery_date, 120) AS delivery_date," & vbNewLine &
             "  Count(a.partno) AS Qty" & vbNewLine &
             "FROM" & vbNewLine &
@@ -192,7 +192,7 @@ Public Class XtraForm20
             SqlCmd = "SELECT " & vbNewLine &
         "  a.partno," & vbNewLine &
         "  a.model," & vbNewLine &
-        "  a.partname, a.parttype, CONVERT(VARCHAR(10), a.date_sys, 120) AS date_sys," & vbNewLine &
+        "  a.partname, a.parttype, CONVERT(DATETIME, CONVERT(VARCHAR(10), a.date_sys, 120), 120) AS date_sys," & vbNewLine &
         "  CONVERT(VARCHAR(10), a.delivery_date, 120) AS delivery_date," & vbNewLine &
         "  Count(a.partno) AS Qty" & vbNewLine &
         "FROM" & vbNewLine &

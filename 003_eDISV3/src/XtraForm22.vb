@@ -31,7 +31,7 @@ Public Class XtraForm22
   a.parttype,a.partno,
   b.model,
   b.detail,
-  CONVERT(VARCHAR(10), a.date_created, 120) as date_ ,
+  CONVERT(DATETIME, CONVERT(VARCHAR(10), a.date_created, 120), 120) as date_ ,
   Count(a.partno) AS Qty
 FROM
   TB_eDIS_FGSTOCK a LEFT JOIN TB_eDIS_MASTER b ON a.partno=b.partno 
@@ -49,7 +49,7 @@ GROUP BY
    a.parttype,a.partno,
   b.model,
   b.detail,
-  CONVERT(VARCHAR(10), a.date_created, 120) as date_ ,
+  CONVERT(DATETIME, CONVERT(VARCHAR(10), a.date_created, 120), 120) as date_ ,
   Count(a.partno) AS Qty
 FROM
   TB_eDIS_FGSTOCK a LEFT JOIN TB_eDIS_MASTER b ON a.partno=b.partno 

@@ -213,7 +213,7 @@ Public Class ReportTests
         Dim form = Pivots(New Date(2006, 6, 28), New Date(2006, 6, 29))
         Program.Run(Sub() form.sbSearch.PerformClick())
         Dim shown = Cells(form.PivotGridControl1)
-        Assert.Equal({"Model", "Type", "Part Name", "Part No.", "2006-06-28", "2006-06-29"}, shown(0))
+        Assert.Equal({"Model", "Type", "Part Name", "Part No.", "28-Jun-2006", "29-Jun-2006"}, shown(0))
         Assert.Contains({"M6-P28", "COCKPIT", "Part 6-P28", "6-P28", "2", "1"}, shown)
     End Sub
 
@@ -225,7 +225,7 @@ Public Class ReportTests
         Dim form = Pivots(New Date(2006, 6, 21), New Date(2006, 6, 21))
         Program.Run(Sub() form.SimpleButton1.PerformClick())
         Dim shown = Cells(form.PivotGridControl2)
-        Assert.Equal({"Model", "Type", "Part Name", "Part No.", "2006-06-21 | จำนวนที่ส่ง", "2006-06-21 | วันที่ส่ง"}, shown(0))
+        Assert.Equal({"Model", "Type", "Part Name", "Part No.", "21-Jun-2006 | จำนวนที่ส่ง", "21-Jun-2006 | วันที่ส่ง"}, shown(0))
         Assert.Contains({"M6-P29", "COCKPIT", "Part 6-P29", "6-P29", "2", "2006-06-22"}, shown)
     End Sub
 

@@ -180,7 +180,7 @@ Public Class WarehouseTests
             First(Function(r) r.Contains("11-P79")))
         Assert.Equal({"COCKPIT", "M79", "FG 79", "11-P79"}, cells.Take(4))
         Assert.Equal("2", cells.Skip(4).First(Function(c) c <> ""))
-        Assert.Equal(Date.Today.ToString("yyyy-MM-dd"), Program.Run(Function() form.PivotGridControl1.Columns(4).HeaderText))
+        Assert.Equal(Date.Today.ToString("dd-MMM-yyyy"), Program.Run(Function() form.PivotGridControl1.Columns(4).HeaderText))
     End Sub
 
     ' ---- 7.1 RM scan, 7.2 RM manual
