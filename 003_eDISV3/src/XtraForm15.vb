@@ -208,9 +208,9 @@ Public Class XtraForm15
                         .Parameters.AddWithValue("@columnname", txtColumnName.Text)
                         .ExecuteNonQuery()
                     End With
+                    XtraMessageBox.Show("เพิ่มข้อมูลสำเร็จ!!")
                 Finally
                     cn.Close()
-                    XtraMessageBox.Show("เพิ่มข้อมูลสำเร็จ!!")
                 End Try
 
 
@@ -267,6 +267,7 @@ Public Class XtraForm15
 
         txtColumnName.Text = Nothing
         gID = Nothing
+        gCID = Nothing
         txtColumnName.Focus()
     End Sub
 
@@ -297,9 +298,9 @@ Public Class XtraForm15
 
                         .ExecuteNonQuery()
                     End With
+                    XtraMessageBox.Show("แก้ไขสำเร็จ!!")
                 Finally
                     cn.Close()
-                    XtraMessageBox.Show("แก้ไขสำเร็จ!!")
                 End Try
 
                 GETDATA()
@@ -335,9 +336,9 @@ Public Class XtraForm15
                         .Parameters.AddWithValue("@id", If(gID, ""))
                         .ExecuteNonQuery()
                     End With
+                    XtraMessageBox.Show("ลบข้อมูลสำเร็จ!!")
                 Finally
                     cn.Close()
-                    XtraMessageBox.Show("ลบข้อมูลสำเร็จ!!")
                 End Try
 
 
