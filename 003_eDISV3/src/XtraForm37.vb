@@ -606,6 +606,7 @@ Public Class XtraForm37
         SqlConnection(Connect.ConnectionString)
 
         conn.Open()
+        Try
 
         ' The source columns are read by name below, including "nocal" and "Total WIP" with a
         ' space. Renaming any of them in the view breaks the copy loop.
@@ -646,9 +647,11 @@ Public Class XtraForm37
 
         Next
 
-        SplashScreenManager.CloseForm(False)
+        Finally
+            SplashScreenManager.CloseForm(False)
 
-        conn.Close()
+            conn.Close()
+        End Try
 
         Return Tb
 
@@ -722,13 +725,13 @@ Public Class XtraForm37
             connSQL.Close()
 
 
-            ' Only rows within the view's RowCount are visited. Rows hidden by the auto-filter row
-            ' are neither updated nor inserted again, so their ticks are lost after the DELETE.
-            For i As Integer = 0 To BandedGridView1.RowCount - 1
+            ' Every row of the data source is visited, including rows hidden by the auto-filter
+            ' row, so their ticks are written again after the DELETE.
+            For i As Integer = 0 To BandedGridView1.DataController.ListSourceRowCount - 1
 
-                Dim partNo As String = BandedGridView1.GetRowCellValue(i, "partno").ToString().Trim()
+                Dim partNo As String = BandedGridView1.GetListSourceRowCellValue(i, "partno").ToString().Trim()
                 ' The tick is read back through its text. CBool accepts "True" or "False".
-                Dim isChecked As Boolean = CBool(BandedGridView1.GetRowCellValue(i, "check").ToString().Trim())
+                Dim isChecked As Boolean = CBool(BandedGridView1.GetListSourceRowCellValue(i, "check").ToString().Trim())
 
                 Dim connSQL1 As SqlConnection
                 Dim editcmd1 As SqlCommand

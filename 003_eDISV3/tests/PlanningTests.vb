@@ -388,5 +388,24 @@ Public Class PlanningTests
         Assert.Equal({"คุณต้องการแก้ไข  ?"}, Program.Messages)
         Assert.Equal({"12-P97A"}, Db.Rows("SELECT partno FROM TB_eDIS_VC_PARTCHK WHERE partno LIKE '12-P97%'").Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString()))
         Assert.Equal({"True", "False"}, {Workshop("12-V97A"), Workshop("12-V97B")}.Select(Function(w) w.Split("|"c)(5)))
+        ' A tick on a row that the auto-filter row hides is saved again too.
+        Dim filter = Program.Run(Function()
+                                     form.BandedGridView1.OptionsView.ShowAutoFilterRow = True
+                                     Dim cell = HostCell(form.GridControl1, 0, "partno")
+                                     Dim x = cell.DataGridView.GetColumnDisplayRectangle(cell.ColumnIndex, False).X
+                                     Return form.GridControl1.Controls.OfType(Of Panel)().SelectMany(Function(p) p.Controls.OfType(Of TextBox)()).First(Function(b) b.Visible AndAlso b.Left = x)
+                                 End Function)
+        Try
+            Program.Run(Sub()
+                            filter.Text = "12-P97B"
+                            form.SimpleButton3.PerformClick()
+                        End Sub)
+            Assert.Equal({"12-P97A"}, Db.Rows("SELECT partno FROM TB_eDIS_VC_PARTCHK WHERE partno LIKE '12-P97%'").Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString()))
+        Finally
+            Program.Run(Sub()
+                            filter.Text = ""
+                            form.BandedGridView1.OptionsView.ShowAutoFilterRow = False
+                        End Sub)
+        End Try
     End Sub
 End Class

@@ -16,6 +16,13 @@ namespace DevExpress.Data
 {
     public enum ColumnSortOrder { None, Ascending, Descending }
     public enum SummaryItemType { Sum, Min, Max, Count, Average, Custom, None }
+
+    /// <summary>The view's rows as they stand in the data source, before any filter or sort.</summary>
+    public class DataController
+    {
+        internal DataController(int listSourceRowCount) { ListSourceRowCount = listSourceRowCount; }
+        public int ListSourceRowCount { get; }
+    }
 }
 
 namespace DevExpress.XtraGrid.Columns

@@ -234,6 +234,10 @@ namespace DevExpress.XtraGrid.Views.Base
             IsValidRow(rowHandle) ? ValueAt(rows[rowHandle], fieldName) : null;
         public object GetRowCellValue(int rowHandle, GridColumn column) =>
             column == null ? null : GetRowCellValue(rowHandle, column.FieldName);
+        /// <summary>Cell value by index in the data source, whether or not a filter hides the row.</summary>
+        public object GetListSourceRowCellValue(int listSourceRowIndex, string fieldName) =>
+            listSourceRowIndex >= 0 && listSourceRowIndex < (list?.Count ?? 0) ? ValueAt(listSourceRowIndex, fieldName) : null;
+        public DataController DataController => new DataController(list?.Count ?? 0);
         public string GetRowCellDisplayText(int rowHandle, GridColumn column) =>
             column == null ? "" : column.DisplayFormat.GetDisplayText(GetRowCellValue(rowHandle, column));
         public string GetRowCellDisplayText(int rowHandle, string fieldName) => GetRowCellDisplayText(rowHandle, Columns[fieldName]);
