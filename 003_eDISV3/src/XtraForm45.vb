@@ -388,9 +388,9 @@ Public Class XtraForm45
         If e.KeyChar = ChrW(Keys.Enter) Then
             If txtBarcode.Text <> "" Then
 
-                ' Scans are handled only when the BOM grid holds two or more rows. With zero or
-                ' one row, Enter does nothing.
-                If GridView1.RowCount > 1 Then
+                ' Scans are handled only when the BOM grid holds at least one row. With none,
+                ' Enter does nothing.
+                If GridView1.RowCount >= 1 Then
                     Dim matchCount As Short = 0
 
                     For i As Integer = 0 To GridView1.RowCount - 1
