@@ -122,12 +122,15 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Each call reads one line, shows it and then arms the next callback, so it loops until an
-    ''' exception. After that it shows the disconnect text and stops re-arming.
+    ''' exception or the end of the stream. After that it shows the disconnect text and stops
+    ''' re-arming.
     ''' </summary>
     Sub read(ByVal ar As IAsyncResult)
         Try
-            Dim sReader = New StreamReader(client.GetStream())
+            If sReader Is Nothing Then sReader = New StreamReader(client.GetStream())
             Dim str = sReader.ReadLine()
+            ' ReadLine gives Nothing once the server has closed the connection.
+            If str Is Nothing Then Throw New EndOfStreamException()
             xUpdate(str)
             Dim Buf As Byte() = New Byte(0) {}
             client.GetStream().BeginRead(Buf, 0, 0, AddressOf read, Nothing)

@@ -101,6 +101,10 @@ Partial Public Class frmMain
     ''' gone.
     ''' </summary>
     Private sWriter As StreamWriter
+    ''' <summary>
+    ''' Kept for the connection's life, so lines that one read has buffered are not lost.
+    ''' </summary>
+    Private sReader As StreamReader
 #Region " Variables "
 #End Region
 
