@@ -77,9 +77,11 @@ Public Class XtraForm26
             dr = SQLCommand.ExecuteReader
             If dr.HasRows Then
                 Do While dr.Read
+                    SQLConnect.Close()
                     Return True
                 Loop
             Else
+                SQLConnect.Close()
                 Return False
             End If
 
