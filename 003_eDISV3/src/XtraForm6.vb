@@ -296,12 +296,14 @@ Public Class XtraForm6
 
                 Do While sdrGetMaster.Read
                     result = True
+                    p_sqlconn.Close()
                     Return result
 
                 Loop
 
             Else
                 result = False
+                p_sqlconn.Close()
                 Return result
             End If
 
@@ -356,11 +358,10 @@ Public Class XtraForm6
                         cmd.Parameters.AddWithValue("@bgcolor", If(ComboBox2.Text, ""))
                         cmd.Parameters.AddWithValue("@user", If(Connect.userLogIn, ""))
                         cmd.ExecuteNonQuery()
-
+                        XtraMessageBox.Show("เพิ่มข้อมูลสำเร็จ!!")
 
                     Finally
                         con.Close()
-                        XtraMessageBox.Show("เพิ่มข้อมูลสำเร็จ!!")
                     End Try
 
                     GETDATA()
@@ -412,9 +413,9 @@ Public Class XtraForm6
                     cmd.Parameters.AddWithValue("@user", If(Connect.userLogIn, ""))
                     cmd.Parameters.AddWithValue("@id", If(gID, ""))
                     cmd.ExecuteNonQuery()
+                    XtraMessageBox.Show("แก้ไขสำเร็จ!!")
                 Finally
                     con.Close()
-                    XtraMessageBox.Show("แก้ไขสำเร็จ!!")
                 End Try
 
                 GETDATA()
@@ -450,9 +451,9 @@ Public Class XtraForm6
                     cmd.CommandText = "DELETE FROM TB_eDIS_MASTER WHERE id =@id"
                     cmd.Parameters.AddWithValue("@id", If(gID, ""))
                     cmd.ExecuteNonQuery()
+                    XtraMessageBox.Show("ลบข้อมูลสำเร็จ!!")
                 Finally
                     con.Close()
-                    XtraMessageBox.Show("ลบข้อมูลสำเร็จ!!")
                 End Try
 
                 GETDATA()
