@@ -196,6 +196,7 @@ Public Class XtraForm32
 
                 Connection.ConnectionString = Connect.ConnectionString
                 Connection.Open()
+                Try
 
                 ' Starts at 1 to skip the header row. RowCount - 1 is the index of the last data
                 ' row.
@@ -267,8 +268,9 @@ Public Class XtraForm32
                     System.Threading.Thread.Sleep(10)
                 Next
 
-
-                Connect.Connection.Close()
+                Finally
+                    Connection.Close()
+                End Try
                 SplashScreenManager.CloseForm(False)
                 XtraMessageBox.Show("Import Success..")
 
