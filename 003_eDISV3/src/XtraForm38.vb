@@ -32,7 +32,7 @@ Public Class XtraForm38
             SettingGridview()
             GridView1.Columns("bgcolor").Width = 50
         Catch ex As Exception
-
+            XtraMessageBox.Show(ex.Message.ToString, "Error!")
         End Try
 
     End Sub
@@ -154,6 +154,7 @@ Public Class XtraForm38
         Dim ds1 As New DataSet("Pubs")
         da.FillSchema(ds1, SchemaType.Source, "TB_SEQ")
         da.Fill(ds1, "TB_SEQ")
+        conn.Close()
         Dim t1 As DataTable = ds1.Tables("TB_SEQ")
         For Each r1 As DataRow In t1.Rows
             Dim timediff As Object

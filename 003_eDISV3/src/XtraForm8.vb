@@ -32,13 +32,14 @@ Public Class XtraForm8
                 DateEdit2.EditValue = Date.Now
             Else
             End If
-            ' Errors from loading or column setup are swallowed here. The sequence check below
-            ' then runs on whatever the grid currently holds.
+            ' Errors from loading or column setup are shown here. The sequence check below then
+            ' runs on whatever the grid currently holds.
             GridControl1.DataSource = GetTable()
 
             SettingGridview()
             GridView1.Columns.Item("bgcolor").Width = 50
         Catch ex As Exception
+            XtraMessageBox.Show(ex.Message.ToString, "Error!")
         End Try
         Try
             If RadioGroup1.SelectedIndex = 0 Then
@@ -231,6 +232,7 @@ Public Class XtraForm8
         ' the copy loop below.
         objAdapter.FillSchema(objDataSet, SchemaType.Source, "TB_SEQ")
         objAdapter.Fill(objDataSet, "TB_SEQ")
+        objConn.Close()
 
         '--- Process the DataSet. 
         Dim table As DataTable = objDataSet.Tables("TB_SEQ")
