@@ -275,6 +275,7 @@ Public Class XtraForm40
 
             ' Loads at once when checked, instead of waiting up to five ticks for Timer1.
             Dim conDB As SqlConnection = New SqlConnection(Connect.ConnectionString)
+            Try
             conDB.Open()
 
             Dim strSql As String = "SELECT *" & vbCrLf & _
@@ -292,6 +293,11 @@ Public Class XtraForm40
             conDB.Close()
 
             SettingGridview()
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            Finally
+                conDB.Close()
+            End Try
         Else
             lbCount.Text = 0
             Timer1.Enabled = False
