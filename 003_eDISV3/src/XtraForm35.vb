@@ -88,6 +88,7 @@ Public Class XtraForm35
             End Try
             Call GETDATA()
         Catch ex As Exception
+            XtraMessageBox.Show(ex.Message.ToString, "Error!")
         End Try
     End Sub
     Private Sub GETDATA()
