@@ -378,8 +378,8 @@ Public Class XtraForm2
         End Try
     End Function
     ''' <summary>
-    ''' Every error is swallowed and returns False, so a failing row is skipped without notice and
-    ''' the import loop carries on. On success no value is returned.
+    ''' An error is passed on to the import, which shows it and stops, as for a bad StartCSN. No
+    ''' value is returned.
     ''' </summary>
     Private Function getPartMaster(ByVal F1 As String, ByVal F2 As String, ByVal F3 As String, ByVal F4 As String, ByVal F5 As String, ByVal F6 As String, ByVal F7 As String, ByVal F8 As String, ByVal F8_1 As String, ByVal F9 As String, ByVal F10 As String, ByVal F11 As String)
         Try
@@ -521,7 +521,7 @@ Public Class XtraForm2
             dr.Close()
             Connection1.Close()
         Catch ex As Exception
-            Return False
+            Throw
         End Try
 
     End Function
