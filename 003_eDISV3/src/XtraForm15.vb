@@ -217,11 +217,12 @@ Public Class XtraForm15
                 GETDATA()
             Catch ex As Exception
                 XtraMessageBox.Show(ex.Message.ToString)
+                Exit Sub
             End Try
 
 
-            ' The master column is added only after the insert block, so its name matches the
-            ' columnid just stored. Any error from this ALTER is not reported to the user.
+            ' The master column is added only after the insert block has succeeded, so its name
+            ' matches the columnid just stored. An error from this ALTER is shown to the user.
             Try
 
                 Dim cn As SqlConnection = New SqlConnection
@@ -247,7 +248,7 @@ Public Class XtraForm15
                 End Try
 
             Catch ex As Exception
-
+                XtraMessageBox.Show(ex.Message.ToString)
             End Try
         End If
 

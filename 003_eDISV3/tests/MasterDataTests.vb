@@ -271,6 +271,15 @@ Public Class MasterDataTests
             Assert.Equal({name}, Values("SELECT columnid FROM TB_eDIS_COMPONENT WHERE columnname='13 added'"))
             Assert.Contains(name, MasterColumns())
             Assert.NotEqual(-1, RowOf(form.GridControl1, "columnid", name))
+            ' With the row gone the next add names the same column again, which the master still
+            ' has, so its ALTER fails and says so.
+            Db.Execute("DELETE FROM TB_eDIS_COMPONENT WHERE columnname='13 added'")
+            Program.Run(Sub()
+                            Program.Messages.Clear()
+                            form.sbAdd.PerformClick()
+                        End Sub)
+            Assert.Equal(3, Program.Messages.Count)
+            Assert.Contains(name, Program.Messages(2))
         Finally
             Db.Execute("DELETE FROM TB_eDIS_COMPONENT WHERE columnname='13 added'")
             If MasterColumns().Contains(name) Then Db.Execute("ALTER TABLE TB_eDIS_MASTER DROP COLUMN " & name)
