@@ -93,6 +93,8 @@ ByVal e As System.EventArgs) Handles MyBase.Load
     Private Sub GetExcelSheetNames(ByVal fileName As String)
         Dim excelConnectionString As String = (("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" _
                         + (fileName + ";Extended Properties=""Excel 12.0 Xml;HDR=YES"";")))
+        ' An .xls workbook is listed through the Jet provider, as sbLoad_Click loads it.
+        If Path.GetExtension(fileName).ToUpper <> ".XLSX" Then excelConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & fileName & ";Extended Properties=""Excel 8.0;HDR=YES"";"
         Dim MyConnection As OleDbConnection = New OleDbConnection(excelConnectionString)
         MyConnection.Open()
         ' Only the table list is read, so the HDR setting here does not change which names are
