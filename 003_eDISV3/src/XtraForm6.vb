@@ -22,7 +22,7 @@ Public Class XtraForm6
     Dim tempQty As String
     ''' <summary>
     ''' Id of the last clicked grid row, kept as text. It stays Nothing until a row is clicked, and
-    ''' Clear does not reset it.
+    ''' Clear resets it to Nothing.
     ''' </summary>
     Dim gID As String
     Private Sub XtraForm6_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -412,8 +412,11 @@ Public Class XtraForm6
                     cmd.Parameters.AddWithValue("@bgcolor", If(ComboBox2.Text, ""))
                     cmd.Parameters.AddWithValue("@user", If(Connect.userLogIn, ""))
                     cmd.Parameters.AddWithValue("@id", If(gID, ""))
-                    cmd.ExecuteNonQuery()
-                    XtraMessageBox.Show("แก้ไขสำเร็จ!!")
+                    If cmd.ExecuteNonQuery() = 0 Then
+                        XtraMessageBox.Show("ไม่พบข้อมูล!")
+                    Else
+                        XtraMessageBox.Show("แก้ไขสำเร็จ!!")
+                    End If
                 Finally
                     con.Close()
                 End Try
@@ -430,7 +433,7 @@ Public Class XtraForm6
     Private Sub sbDelete_Click(sender As Object, e As EventArgs) Handles sbDelete.Click
         Try
             If frmMain.btConnect.Caption = "Offline" Then Exit Sub
-            ' Deletes the row in gID, which is the last clicked row even after Clear.
+            ' Deletes the row in gID, the last clicked row; Clear forgets it.
             If XtraMessageBox.Show("คุณต้องการลบ  ID  :" + gID + "  ?", "ยืนยัน", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                 Dim con As New SqlConnection
                 Dim cmd As New SqlCommand
@@ -450,8 +453,11 @@ Public Class XtraForm6
                     cmd.Connection = con
                     cmd.CommandText = "DELETE FROM TB_eDIS_MASTER WHERE id =@id"
                     cmd.Parameters.AddWithValue("@id", If(gID, ""))
-                    cmd.ExecuteNonQuery()
-                    XtraMessageBox.Show("ลบข้อมูลสำเร็จ!!")
+                    If cmd.ExecuteNonQuery() = 0 Then
+                        XtraMessageBox.Show("ไม่พบข้อมูล!")
+                    Else
+                        XtraMessageBox.Show("ลบข้อมูลสำเร็จ!!")
+                    End If
                 Finally
                     con.Close()
                 End Try
@@ -487,7 +493,7 @@ Public Class XtraForm6
         ComboBox1.SelectedIndex = 0
         ComboBox2.SelectedIndex = 0
 
-        gID = gID
+        gID = Nothing
         txtPartno.Focus()
     End Sub
 
