@@ -4,8 +4,7 @@
 ''' </summary>
 Public Class XtraForm44
     ''' <summary>
-    ''' Set by getSN and read by the stock update in sbConfirm_Click; it holds the barcode of the
-    ''' sheet's first console row.
+    ''' Set by getSN; it holds the barcode of the sheet's first console row.
     ''' </summary>
     Private sn As String
     Private serialbarcode As String
@@ -222,7 +221,7 @@ Public Class XtraForm44
                     'Cancel FG
                     If getSN(txtJIS.Text) = True Then
                         ' This stock reset must run before the sheet update below, because that
-                        ' update nulls the barcode that getSN reads to find the stock record.
+                        ' update nulls the barcodes of the sheet's rows, which find the stock records.
                         Dim sqlConnection = New SqlClient.SqlConnection
                         Dim SqlCmd = New SqlClient.SqlCommand
                         Dim da As New SqlClient.SqlDataAdapter
@@ -231,10 +230,8 @@ Public Class XtraForm44
                             sqlConnection.ConnectionString = Connect.ConnectionString
                             sqlConnection.Open()
                             SqlCmd.Connection = sqlConnection
-                            SqlCmd.CommandText = "UPDATE TB_eDIS_FGSTOCK SET  status_delivery=0,date_delivery=null where serialno =@serialno and parttype='CONSOLE'"
-                            ' A Nothing serial is sent as NULL, and "serialno = NULL" matches no
-                            ' row, so no stock record is reset.
-                            SqlCmd.Parameters.AddWithValue("@serialno", If(sn, CObj(DBNull.Value)))
+                            SqlCmd.CommandText = "UPDATE TB_eDIS_FGSTOCK SET  status_delivery=0,date_delivery=null where serialno IN (SELECT barcode FROM TB_eDIS_JIS WHERE sheetno=@sheetno and parttype='CONSOLE') and parttype='CONSOLE'"
+                            SqlCmd.Parameters.AddWithValue("@sheetno", txtJIS.Text)
                             SqlCmd.ExecuteNonQuery()
                         Finally
                             sqlConnection.Close()

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports DevExpress.XtraEditors
 Public Class XtraForm9
      ''' <summary>
-     ''' Set by getSN and read by the stock update in sbConfirm_Click.
+     ''' Set by getSN to the barcode of the sheet's first COCKPIT row.
      ''' </summary>
      Private sn As String
     Private Sub txtJIS_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtJIS.KeyPress
@@ -217,10 +217,10 @@ Public Class XtraForm9
                             cn.Open()
                             cm.Connection = cn
                             ' This must run before the JIS update below. That update nulls the
-                            ' barcode, and sn is that barcode read by getSN, which is what links
-                            ' the sheet to its finished-goods stock row.
-                            cm.CommandText = "UPDATE TB_eDIS_FGSTOCK SET  status_delivery=0,date_delivery=null where serialno =@serialno and parttype='COCKPIT'"
-                            cm.Parameters.AddWithValue("@serialno", sn)
+                            ' barcodes of the sheet's rows, which link the sheet to its
+                            ' finished-goods stock rows.
+                            cm.CommandText = "UPDATE TB_eDIS_FGSTOCK SET  status_delivery=0,date_delivery=null where serialno IN (SELECT barcode FROM TB_eDIS_JIS WHERE sheetno=@sheetno and parttype='COCKPIT') and parttype='COCKPIT'"
+                            cm.Parameters.AddWithValue("@sheetno", txtJIS.Text)
                             cm.ExecuteNonQuery()
                         Finally
                             cn.Close()

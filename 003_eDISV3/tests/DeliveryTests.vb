@@ -164,13 +164,17 @@ Public Class DeliveryTests
         Assert.Equal("I7C39A", Program.Run(Function() view.GetRowCellValue(0, "barcode")))
     End Sub
 
-    ''' <summary>Confirming the cancel resets the sheet and its stock serial.</summary>
+    ''' <summary>Confirming the cancel resets the sheet and the stock serials of all its rows, and no other.</summary>
     <Theory>
     <InlineData("COCKPIT")>
     <InlineData("CONSOLE")>
     Public Sub CancelDelivery(type As String)
         Jis(type, "I7S40", -7400, "I7P40", delivered:=True, barcode:="I7C40A")
         Stock(type, "I7C40A", delivered:=True)
+        Jis(type, "I7S40", -7399, "I7P40", delivered:=True, barcode:="I7C40B")
+        Stock(type, "I7C40B", delivered:=True)
+        Jis(type, "I7S40X", -7398, "I7P40", delivered:=True, barcode:="I7C40X")
+        Stock(type, "I7C40X", delivered:=True)
         Dim f = Open(type, cancel:=True)
         ScanInto(f, "txtJIS", "I7S40")
         Dim seen = Program.Messages.Count
@@ -178,7 +182,7 @@ Public Class DeliveryTests
         Assert.Equal({"คุณต้องการยกเลิกการส่ง JIS หมายเลข  :I7S40 ใช่หรือไม่ ?", "ยกเลิกสำเร็จ!!"}, Program.Messages.Skip(seen))
         Dim r = JisRow("I7S40")
         Assert.Equal({False, True, True, True, True}, {r("delivery_status"), IsDBNull(r("barcode")), IsDBNull(r("partcode")), IsDBNull(r("delivery_user")), IsDBNull(r("delivery_date"))})
-        Assert.False(Delivered("I7C40A"))
+        Assert.Equal({False, False, True}, {Delivered("I7C40A"), Delivered("I7C40B"), Delivered("I7C40X")})
         Assert.True(IsDBNull(Db.Scalar("SELECT date_delivery FROM TB_eDIS_FGSTOCK WHERE serialno='I7C40A'")))
         Dim view = Grid(f)
         Assert.Equal({"", "0"}, {Text(f, "txtJIS"), CStr(Program.Run(Function() view.RowCount))})
