@@ -856,7 +856,9 @@ Public Class XtraForm39
                     Do
                         Part = Mid(txtSN.Text, 1, i)
                         If getMaster(Part) = True Then
-
+                            ' The components are charged before the order row is inserted, so a
+                            ' failure here leaves no order row and the serial can be scanned again.
+                            GetUSEComponent(partno, txtSN.Text, model)
 
                             Dim adoConn As New SqlConnection()
                             Dim adoCmd As New SqlCommand()
@@ -885,11 +887,6 @@ Public Class XtraForm39
                             SettingGridview1()
                             GridView1.Columns(0).SortOrder = DevExpress.Data.ColumnSortOrder.Descending
                             GridView1.BestFitColumns()
-                            ' This runs after the order row is already inserted, and the two
-                            ' writes share no transaction. If this call throws, the order row
-                            ' stays in place, and a rescan of the same serial is then reported as
-                            ' a duplicate.
-                            GetUSEComponent(partno, txtSN.Text, model)
                             lbStatus.Text = "บันทึกเรียบร้อย"
                             lbStatus.ForeColor = Color.White
                             lbStatus.BackColor = System.Drawing.Color.DarkGreen

@@ -92,6 +92,21 @@ Public Class ProductionTests
     Public Sub ScanRegistersConsoleOrder()
         Program.OpenMenu(Function(m) m.NavBarItem7)
         RegisterOrder(Program.Forms.XtraForm39, "P9KA01", "CONSOLE")
+        ' With no week row for today the components can't be charged: no order row is left, so the
+        ' serial scans again once the week is back.
+        AddPart("P9KA02-FG", "P9KA02", "CONSOLE")
+        Dim sn = Find(Of TextEdit)(Program.Forms.XtraForm39, "txtSN")
+        Dim week = Db.Rows("SELECT weekno, startdate, enddate FROM TB_eQC_WEEK_MASTER WHERE startdate<=@p0 AND enddate>=@p0", Date.Today).Rows(0)
+        Db.Execute("DELETE FROM TB_eQC_WEEK_MASTER WHERE weekno=@p0 AND startdate=@p1", week(0), week(1))
+        Try
+            Program.Scan(sn, "P9KA02X0001")
+        Finally
+            Db.Execute("INSERT INTO TB_eQC_WEEK_MASTER (weekno, startdate, enddate) VALUES (@p0, @p1, @p2)", week.ItemArray)
+        End Try
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM TB_eDIS_PRODUCTION_ORDER_PLAN WHERE serialno='P9KA02X0001'")))
+        Program.Scan(sn, "P9KA02X0001")
+        Assert.Equal("บันทึกเรียบร้อย", Program.Run(Function() Find(Of LabelControl)(Program.Forms.XtraForm39, "lbStatus").Text))
+        Assert.Equal(2, CInt(Db.Scalar("SELECT COUNT(*) FROM TB_eDIS_USE_COMPONENT WHERE serial='P9KA02X0001'")))
     End Sub
 
     ' ---- The production boards ----
